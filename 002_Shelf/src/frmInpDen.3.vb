@@ -1,0 +1,4 @@
+Partial Public Class frmInpDen
+    Inherits System.Windows.Forms.Form
+
+End Class
