@@ -169,4 +169,13 @@ namespace FBR
         poPrintToFit = 2,
         poProportional = 1
     }
+
+    // The report object that the control hands out (AxFBRX.FbReports): IFbReports plus the
+    // layout file, the title and the paper name that every printing form sets.
+    public interface FbReports : IFbReports
+    {
+        string FileName { get; set; }
+        string Title { get; set; }
+        string PaperName { get; set; }
+    }
 }

@@ -618,4 +618,154 @@ Pass1:
         End Try
 
     End Function
+    ''' <summary>
+    '''　２月の日数を返す（閏年：29、平年：28）
+    ''' </summary>
+    ''' <param name="inpNen" >年（西暦または元号付きの表示年）</param>
+    Public Function leapyear(ByVal inpNen As String) As Integer
+        Dim nen As Integer
+        Try
+            If reKi() Or IsNumeric(inpNen) Then
+                nen = CInt(inpNen)
+            Else
+                nen = CInt(Replace(inpNen, genGo, "")) + CInt(rCnv())
+            End If
+            If Date.IsLeapYear(nen) Then
+                leapyear = 29
+            Else
+                leapyear = 28
+            End If
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+    ''' <summary>
+    '''　年コンボに最初の伝票の年から翌年までをセットし、日付の年を選択する
+    ''' </summary>
+    ''' <param name="inpDate" >日付（Nothing：今日）</param>
+    ''' <param name="cnvSw" >西暦の日付を表示形式に変換する場合TRUE</param>
+    ''' <param name="tgSw" >手形期日：西暦で今年から５年先までの場合TRUE</param>
+    Public Function setNen(ByVal cmb As ComboBox, ByVal inpDate As String, ByVal cnvSw As Boolean, ByVal tgSw As Boolean) As Boolean
+        Dim fromNen As Integer = Today.Year
+        Dim toNen As Integer = Today.Year + 1
+        Dim selNen As String
+        Dim i As Integer
+        Try
+            If inpDate = Nothing Then
+                inpDate = Format(Today, "yyyy/MM/dd")
+                cnvSw = True
+            End If
+            If cnvSw And Not tgSw Then inpDate = cnvReki(inpDate)
+            selNen = VB.Split(inpDate, sMark)(0)
+            If tgSw Then
+                toNen = Today.Year + 5
+            ElseIf FS50FirstDate <> Nothing Then
+                fromNen = Math.Min(fromNen, CInt(VB.Left(FS50FirstDate, 4)))
+            End If
+            cmb.Items.Clear()
+            For i = fromNen To toNen
+                If tgSw Or reKi() Then
+                    cmb.Items.Add(CStr(i))
+                Else
+                    cmb.Items.Add(genGo() & (i - CInt(rCnv())))
+                End If
+            Next
+            If cmb.Items.IndexOf(selNen) < 0 Then cmb.Items.Insert(0, selNen)
+            cmb.SelectedIndex = cmb.Items.IndexOf(selNen)
+            Return True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+    ''' <summary>
+    '''　月コンボをセットし、日付の月を選択する
+    ''' </summary>
+    Public Function setMdate(ByVal cmb As ComboBox, ByVal inpDate As String, ByVal cnvSw As Boolean) As Boolean
+        Try
+            If inpDate = Nothing Then inpDate = Format(Today, "yyyy/MM/dd")
+            cmb.Items.Clear()
+            cmb.Items.AddRange(setMonth)
+            cmb.SelectedIndex = cmb.Items.IndexOf(VB.Split(inpDate, sMark)(1))
+            Return True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+    ''' <summary>
+    '''　日コンボに日付の月の日数分をセットし、日付の日を選択する
+    ''' </summary>
+    ''' <param name="inpDate" >西暦の日付（Nothing：今日）</param>
+    Public Function setDay(ByVal cmb As ComboBox, ByVal inpDate As String) As Boolean
+        Dim buf() As String
+        Dim i As Integer
+        Try
+            If inpDate = Nothing Then inpDate = Format(Today, "yyyy/MM/dd")
+            buf = VB.Split(inpDate, sMark)
+            cmb.Items.Clear()
+            For i = 1 To Date.DaysInMonth(CInt(buf(0)), CInt(buf(1)))
+                cmb.Items.Add(Format(i, "00"))
+            Next
+            cmb.SelectedIndex = cmb.Items.IndexOf(VB.Left(buf(2), 2))
+            Return True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+    ''' <summary>
+    '''　空の文字列をスペースにする
+    ''' </summary>
+    Public Function spaceSet(ByVal inpChar As String) As String
+        If Trim(inpChar) = Nothing Then
+            spaceSet = " "
+        Else
+            spaceSet = inpChar
+        End If
+    End Function
+    ''' <summary>
+    '''　数値をSQLの値にする（空は0）
+    ''' </summary>
+    Public Function zeroSet(ByVal inpVal As Long) As String
+        zeroSet = CStr(inpVal)
+    End Function
+    Public Function SngzeroSet(ByVal inpChar As String) As String
+        If IsNumeric(inpChar) Then
+            SngzeroSet = CSng(inpChar).ToString(Globalization.CultureInfo.InvariantCulture)
+        Else
+            SngzeroSet = "0"
+        End If
+    End Function
+    ''' <summary>
+    '''　伝票明細の符号（仕入：1、返品・値引：-1）
+    ''' </summary>
+    Public Function cmpMark(ByVal denKub As String, ByVal trKub As String) As Integer
+        If (denKub = "3" Or denKub = "1") And (trKub = "2" Or trKub = "3") Then
+            cmpMark = -1
+        Else
+            cmpMark = 1
+        End If
+    End Function
+    ''' <summary>
+    '''　期首からの経過月数
+    ''' </summary>
+    Public Function keiM(ByVal inpMonth As String) As String
+        keiM = CStr(((CInt(inpMonth) - CInt(FC00240K) + 11) Mod 12) + 1)
+    End Function
+    ''' <summary>
+    '''　伝票の退避データをクリアする
+    ''' </summary>
+    Public Function clrSaveData() As Boolean
+        Dim i As Integer
+        Dim j As Integer
+        For i = 0 To 1
+            SaveDenDate(i) = Nothing
+            For j = 0 To 9
+                SaveSyCode(i, j) = Nothing
+                SaveSu(i, j) = 0
+                SaveTanka(i, j) = 0
+                SaveGenka(i, j) = 0
+                SaveKin(i, j) = 0
+            Next
+        Next
+        clrSaveData = True
+    End Function
 End Module

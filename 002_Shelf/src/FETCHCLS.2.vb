@@ -3,7 +3,11 @@ Option Explicit On
 Imports DAO
 
 Partial Public Class FETCHCLS
-    Private Shared DbEngine As DAO.DBEngine
+    Private Shared ReadOnly Property DbEngine As DAO.DBEngine
+        Get
+            Return dbEng
+        End Get
+    End Property
 
     ''' <summary>
     ''' Clears the list and refills it with one FS30TYPE per row of strSQL. Returns True when rows
@@ -14,7 +18,7 @@ Partial Public Class FETCHCLS
         Try
             ' Opened shared and writable, since both flags are False. The connect string supplies
             ' the database password.
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             ' Cleared only after the open and the query succeed, so if either throws, the caller's
             ' list keeps its previous contents.
@@ -66,7 +70,7 @@ Partial Public Class FETCHCLS
 
     Public Shared Function fetchFS40(ByVal strSQL As String, ByRef FS40ArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FS40ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -98,7 +102,7 @@ Partial Public Class FETCHCLS
 
     Public Shared Function fetchFS42(ByVal strSQL As String, ByRef FS42ArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FS42ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -129,7 +133,7 @@ Partial Public Class FETCHCLS
 
     Public Shared Function fetchFT47(ByVal strSQL As String, ByRef FT47ArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FT47ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -189,7 +193,7 @@ Partial Public Class FETCHCLS
                 ' Returns before xyLaf.Clear, so the caller's list keeps its old contents.
                 Return False
             End If
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             xyLaf.Clear()
             If rs.RecordCount <> 0 Then
@@ -230,7 +234,7 @@ Partial Public Class FETCHCLS
 
     Public Shared Function fetchFS48(ByVal strSQL As String, ByRef FS48ArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FS48ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -264,7 +268,7 @@ Partial Public Class FETCHCLS
     ''' </summary>
     Public Shared Function fetchFS48OLD(ByVal strSQL As String, ByRef FS48OLDArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FS48OLDArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -297,7 +301,7 @@ Partial Public Class FETCHCLS
     ''' </summary>
     Public Shared Function fetchFS480OLD(ByVal strSQL As String, ByRef FS480OLDArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FS480OLDArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -331,7 +335,7 @@ Partial Public Class FETCHCLS
     ''' </summary>
     Public Shared Function fetchFT10(ByVal strSQL As String, ByRef FT10ArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FT10ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -375,7 +379,7 @@ Partial Public Class FETCHCLS
     ''' </summary>
     Public Shared Function fetchTana(ByVal strSQL As String, ByRef FS49ArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FS49ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -406,7 +410,7 @@ Partial Public Class FETCHCLS
 
     Public Shared Function fetchBANK(ByVal strSQL As String, ByRef BANKArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             BANKArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -443,7 +447,7 @@ Partial Public Class FETCHCLS
     Public Shared Function fetchFS30Int(ByRef FS40ArrayList As ArrayList, ByRef FS49ArrayList As ArrayList) As Boolean
         Dim HENSU_START As String = Nothing
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             HENSU_START = "select* from FS40 order by FS40010"
             rs = Db.OpenRecordset(HENSU_START)
 

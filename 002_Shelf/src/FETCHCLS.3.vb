@@ -27,7 +27,7 @@ Partial Public Class FETCHCLS
 
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
 
             toriArrayList.Clear()
             'FT10読込
@@ -162,7 +162,7 @@ Partial Public Class FETCHCLS
 
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
 
             rs = Db.OpenRecordset(strSQL)
             FZ50ArrayList.Clear()
@@ -239,7 +239,7 @@ Partial Public Class FETCHCLS
 
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
 
             rs = Db.OpenRecordset(strSQL)
             FZ50ArrayList.Clear()
@@ -304,7 +304,7 @@ Partial Public Class FETCHCLS
 
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount = 0 Then
                 fetchMeiDate = False
@@ -336,7 +336,7 @@ Partial Public Class FETCHCLS
 
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
 
             rs = Db.OpenRecordset(strSQL)
             FZ60ArrayList.Clear()
@@ -382,7 +382,7 @@ Partial Public Class FETCHCLS
 
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
 
             rs = Db.OpenRecordset(strSQL)
             FZ60GArrayList.Clear()
@@ -422,7 +422,7 @@ Partial Public Class FETCHCLS
 
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
 
             rs = Db.OpenRecordset(strSQL)
             npView.Clear()

@@ -10,7 +10,7 @@ Partial Public Class FETCHCLS
     Public Shared Function tranExist(ByVal strSQL As String) As Boolean
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = _
             Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
@@ -37,7 +37,7 @@ Partial Public Class FETCHCLS
         Try
 
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = _
             Db.OpenRecordset(strSQL)
             FZ50ArrayList.Clear()
@@ -98,7 +98,7 @@ Partial Public Class FETCHCLS
 #Region "汎用FETC"
 
     Public Shared Function tbExist(ByVal tbName As String) As Boolean
-        Dim tbDb As DAO.Database = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+        Dim tbDb As DAO.Database = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
         Dim tbDef As DAO.TableDef = New DAO.TableDef
         Try
             For Each tbDef In tbDb.TableDefs
@@ -116,7 +116,7 @@ Partial Public Class FETCHCLS
 
     Public Shared Function tbItems() As Int32
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             tbItems = Db.TableDefs("FT10").Fields.Count()
             Db.Close()
             UnSetClass(Db)
@@ -128,7 +128,7 @@ Partial Public Class FETCHCLS
 
     Public Shared Function tbCnt(ByVal strSQL As String) As Int64
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -149,7 +149,7 @@ Partial Public Class FETCHCLS
     End Function
     Public Shared Function tbDataCnt(ByVal strSQL As String) As Int64
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -177,7 +177,7 @@ Partial Public Class FETCHCLS
 
         Try
             Dim strSQL As String = "select LIMIT_Z from MDBLOCK"
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -201,7 +201,7 @@ Partial Public Class FETCHCLS
     Public Shared Function denNoGet(ByVal strSQL As String) As Int64
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -223,7 +223,7 @@ Partial Public Class FETCHCLS
     Public Shared Function GetTrDenNo(ByVal strSQL As String) As Int64
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -252,7 +252,7 @@ Partial Public Class FETCHCLS
                                         ByRef toriArrayList As ArrayList) As Boolean
         Dim sqlStr As String = Nothing
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             denHeaderArrayList.Clear()
             If rs.RecordCount <> 0 Then

@@ -12,7 +12,7 @@ Partial Public Class FETCHCLS
         Dim strSQL1 As String = vbNullString
         Try
             'データベースオープン
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
 
             ' An empty strSQL runs no statement but still begins and commits a transaction.
             DbEngine.BeginTrans()
@@ -243,7 +243,7 @@ Partial Public Class FETCHCLS
     Public Shared Function existCheck(ByVal strSQL As String) As Boolean
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
 
             rs = Db.OpenRecordset(strSQL, Type.Missing, Type.Missing, Type.Missing)
             ' True when the query returns at least one row. Unlike exeSQL, failures are rethrown
@@ -275,7 +275,7 @@ Partial Public Class FETCHCLS
         Dim strSQL As String = Nothing
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
 
             'FT10テーブル1
             strSQL = "select * from FT10 where FT10010 = '1'"
@@ -341,7 +341,7 @@ Partial Public Class FETCHCLS
         Try
 
 
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
 
 
             rs = Db.OpenRecordset(strSQL, Type.Missing, Type.Missing, Type.Missing)

@@ -205,7 +205,7 @@ Partial Public Class FETCHCLS
             Cursor.Current = Cursors.WaitCursor
 
             'DB及びテーブルを開く
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
 
             'ArrayList格納用
@@ -349,7 +349,7 @@ Partial Public Class FETCHCLS
                 strPath &= "newzk.mdb"
 
                 'compact実行
-                DbEngine.CompactDatabase(DBNAME(), strPath, , , ";pwd=YOUR_DB_PASSWORD")
+                DbEngine.CompactDatabase(DBNAME(), strPath, , , ";pwd=" & DBPASSWORD)
 
                 '元のデータベース削除
                 Kill(DBNAME())
@@ -381,7 +381,7 @@ Partial Public Class FETCHCLS
 
             selectSQL = "select * from FS30"
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             'assign data to Rs
             rs = Db.OpenRecordset(selectSQL)
             ' An empty FS30 leaves tgFlg True, so the check passes.

@@ -19,7 +19,7 @@ Partial Public Class FETCHCLS
             strTest = New String() {":", "\", "/", "?", "*", "[", "]"}
 
             strCommand = strQuery
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strCommand)
 
             If rs.RecordCount <> 0 Then
@@ -52,7 +52,7 @@ Partial Public Class FETCHCLS
         Dim lngRetValue As Long = 0
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -82,7 +82,7 @@ Partial Public Class FETCHCLS
         Dim blnRetValue As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FT10ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -137,7 +137,7 @@ Partial Public Class FETCHCLS
         Dim blnRetValue As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FT10ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -186,7 +186,7 @@ Partial Public Class FETCHCLS
         Dim blnRetValue As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FS30ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -225,7 +225,7 @@ Partial Public Class FETCHCLS
         Dim blnRetValue As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             FT10ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -268,7 +268,7 @@ Partial Public Class FETCHCLS
         intCnt = 0
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             DbEngine.BeginTrans()
             strWork = Split(strSQL, ";")
 
@@ -325,7 +325,7 @@ Partial Public Class FETCHCLS
             Cursor.Current = Cursors.WaitCursor
 
 
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strExistSQL)
             If rs.RecordCount = 0 Then
                 If suryou区分 = "0" Then

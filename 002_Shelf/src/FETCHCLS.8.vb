@@ -43,7 +43,7 @@ Partial Public Class FETCHCLS
         Dim res As Boolean
         Try
             res = True
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             ''条件指定
             NeSQL = "select * from FZ50 where FZ50010 = '" & denTypeArray(frmInpDen.DenTab.SelectedIndex) & "'"
             ' CLng throws on an empty or non-numeric slip number, and that exception reaches the

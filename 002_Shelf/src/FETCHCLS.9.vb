@@ -721,7 +721,7 @@ Partial Public Class FETCHCLS
         Dim cnt As Long = 0
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
 
             ' Comparing RecordCount with Nothing compares it with zero. A nonzero value only shows
@@ -751,7 +751,7 @@ Partial Public Class FETCHCLS
         Dim rtn As String = Nothing
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
 
             If rs.RecordCount <> Nothing Then

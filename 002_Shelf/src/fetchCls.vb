@@ -5,6 +5,8 @@ Imports DAO
 Partial Public Class FETCHCLS
 
     Dim Shared dbEng As New DBEngine
+    'データベースのパスワード（作成・接続共通）
+    Friend Const DBPASSWORD As String = "<DB_PASSWORD>"
     Dim Shared Db As Database
     Dim Shared rs As Recordset
     Public Shared FS50FirstDate As String = Nothing
@@ -97,7 +99,7 @@ Partial Public Class FETCHCLS
         Try
             ' The password in this connect string must match the one every OpenDatabase call below
             ' passes.
-            dbEng.CreateDatabase(DBNAME, ";LANGID=0x0411;CP=932;COUNTRY=0;pwd=" & "<DB_PASSWORD>")
+            dbEng.CreateDatabase(DBNAME, ";LANGID=0x0411;CP=932;COUNTRY=0;pwd=" & DBPASSWORD)
             UnSetClass(dbEng)
             ' Runs pending finalizers so the released COM objects are cleaned up before this
             ' returns.
@@ -117,7 +119,7 @@ Partial Public Class FETCHCLS
         Dim condition As String = Nothing
 
         Try
-            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & "<DB_PASSWORD>")
+            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
 
             condition = "select * from FC00 where FC00010 = '1'"
             rs = Db.OpenRecordset(condition)
@@ -178,7 +180,7 @@ Partial Public Class FETCHCLS
 
         Try
             condition = "select * from FC00 where FC00010 = '1'"
-            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & "<DB_PASSWORD>")
+            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(condition)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -237,7 +239,7 @@ Partial Public Class FETCHCLS
 
         Try
             condition = "select * from FC00 where FC00010 = '1'"
-            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & "<DB_PASSWORD>")
+            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(condition)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -290,7 +292,7 @@ Partial Public Class FETCHCLS
         Dim condition As String = Nothing
 
         Try
-            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & "<DB_PASSWORD>")
+            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             ' The caller's query is run unchanged, so it also decides the row order of
             ' FS30ArrayList.
             rs = Db.OpenRecordset(strSQL)
@@ -378,7 +380,7 @@ Partial Public Class FETCHCLS
             Else
                 strSQL = "select FD00040 as DenNo from FD00 where FD00010 = '1'"
             End If
-            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & "<DB_PASSWORD>")
+            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -409,7 +411,7 @@ Partial Public Class FETCHCLS
         Dim i As Integer = 0
 
         Try
-            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & "<DB_PASSWORD>")
+            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
             ' The transaction is on the engine, so it covers work on any database it has opened.
             dbEng.BeginTrans()
             'split()
@@ -454,7 +456,7 @@ Partial Public Class FETCHCLS
 
         Try
             condition = "select * from FD00 where FD00010 = '1'"
-            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & "<DB_PASSWORD>")
+            Db = dbEng.OpenDatabase(DBNAME, False, False, ";pwd=" & DBPASSWORD)
 
             rs = Db.OpenRecordset(condition)
             If rs.RecordCount <> 0 Then

@@ -62,14 +62,14 @@ Public Class frmDbOpt
         Try
             With toolStripItemUpd
                 .Text = "更新"
-                .Image = New Bitmap(fetchCls.GetAppPath & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(fetchCls.GetAppPath & "/icons/action_refresh_blue.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemUpd)
 
             With toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New Bitmap(fetchCls.GetAppPath & "\icons\action_stop.gif")
+                .Image = New Bitmap(fetchCls.GetAppPath & "/icons/action_stop.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemEnd)

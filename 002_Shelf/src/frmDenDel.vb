@@ -80,7 +80,7 @@ Public Class frmDenDel
                 Next
             ElseIf cmbMonth.Text = "02" Then
                 '閏年
-                If leapyear(cmbNen.Text) = -1 Then
+                If leapyear(cmbNen.Text) = 29 Then
                     ' Indexes 0 to 28 add 29 days, "01" to "29".
                     For index = 0 To 28
                         cmbDay.Items.Add(h1data(index))

@@ -575,20 +575,20 @@ Public Class frmImportFS30
                 .Text = "インポート(&I)"
                 ' A missing icon file throws here. The error is only logged, and the buttons after
                 ' this point and all three click handlers are then not set up.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
             With toolStripItemDel
                 .Text = "削除(&D)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table_delete.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table_delete.gif")
             End With
             toolStripName.Items.Add(toolStripItemDel)
             toolStripName.Items.Add(toolStripSep)
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

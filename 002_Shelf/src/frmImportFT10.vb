@@ -705,12 +705,12 @@ Public Class frmImportFT10
 
             With Me.toolStripItemUpd   'Addsメソッドのみの場合は省略可能
                 .Text = "インポート(&I)"   'ボタンの表示
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemUpd)        'ToolStripへの追加
             With Me.toolStripItemDel   'Addsメソッドのみの場合は省略可能
                 .Text = "削除(&D)"   'ボタンの表示
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "table_delete.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "table_delete.gif")
             End With
 
             toolStripName.Items.Add(Me.toolStripItemDel)
@@ -718,7 +718,7 @@ Public Class frmImportFT10
             toolStripName.Items.Add(Me.toolStripSep)            'ToolStripへの追加
             With Me.toolStripItemEnd   'Addsメソッドのみの場合は省略可能
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "action_stop.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemEnd)
 

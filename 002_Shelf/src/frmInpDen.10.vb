@@ -389,43 +389,43 @@ Partial Public Class frmInpDen
             ' under the path FETCHCLS.GetAppPath returns.
             With toolStripItemBackAll
                 .Text = "先頭(&P)"
-                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "action_back.gif"), Image)
+                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "action_back.gif"), Image)
             End With
             toolStripName.Items.Add(toolStripItemBackAll)
             '
             With toolStripItemBack
                 .Text = "前(&B)"
-                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "arrow_left.gif"), Image)
+                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "arrow_left.gif"), Image)
             End With
             toolStripName.Items.Add(toolStripItemBack)
             '
             With toolStripItemNext
                 .Text = "次(&N)"
-                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "arrow_right.gif"), Image)
+                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "arrow_right.gif"), Image)
             End With
             toolStripName.Items.Add(toolStripItemNext)
             '
             With toolStripItemNextAll
                 .Text = "最後(&L)"
-                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "action_forward.gif"), Image)
+                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "action_forward.gif"), Image)
             End With
             toolStripName.Items.Add(toolStripItemNextAll)
             '
             With toolStripItemSearch
                 .Text = "検索(&S)"
-                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "page_find.gif"), Image)
+                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "page_find.gif"), Image)
             End With
             toolStripName.Items.Add(toolStripItemSearch)
             '
             With toolStripItemDel
                 .Text = "削除(&D)"
-                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "page_delete.gif"), Image)
+                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "page_delete.gif"), Image)
             End With
             toolStripName.Items.Add(toolStripItemDel)
             '
             With toolStripItemWr
                 .Text = "保存(&W)"
-                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "action_save.gif"), Image)
+                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "action_save.gif"), Image)
             End With
             toolStripName.Items.Add(toolStripItemWr)
             '
@@ -433,7 +433,7 @@ Partial Public Class frmInpDen
             '
             With toolStripItemCal
                 .Text = "カレンダー(&C)"
-                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "calendar.gif"), Image)
+                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "calendar.gif"), Image)
             End With
             toolStripName.Items.Add(toolStripItemCal)
             '
@@ -441,7 +441,7 @@ Partial Public Class frmInpDen
             '
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "\icons\" & "action_stop.gif"), Image)
+                .Image = CType(New Bitmap(FETCHCLS.GetAppPath() & "/icons/" & "action_stop.gif"), Image)
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

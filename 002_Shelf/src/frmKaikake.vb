@@ -981,7 +981,7 @@ Public Class frmKaikake
         Try
             With toolStripItemSearch
                 .Text = "検索(&S)"
-                .Image = New Bitmap(GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
@@ -989,7 +989,7 @@ Public Class frmKaikake
             toolStripItemPrintPreView.Text = "プレビュー(&V)"
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_print.gif")
                 'メニュー構成
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
@@ -999,14 +999,14 @@ Public Class frmKaikake
 
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
             toolStripName.Items.Add(toolStripSep) '区分線
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

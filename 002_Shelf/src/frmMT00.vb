@@ -1009,13 +1009,13 @@ Public Class frmMT00
 
             With Me.toolStripItemUpd
                 .Text = "更新(&U)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
             With Me.toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

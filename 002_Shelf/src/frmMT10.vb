@@ -1578,7 +1578,7 @@ Public Class frmMT10
         Try
             With toolStripItemUpd
                 .Text = "更新(&U)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
@@ -1587,7 +1587,7 @@ Public Class frmMT10
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

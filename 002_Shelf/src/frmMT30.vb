@@ -1626,7 +1626,7 @@ Public Class frmMT30
                 .Text = "更新(&U)"
                 ' If an icon file is missing, the Bitmap constructor throws, and the remaining
                 ' items and their click handlers are not added.
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
@@ -1637,7 +1637,7 @@ Public Class frmMT30
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

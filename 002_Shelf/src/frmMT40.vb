@@ -629,7 +629,7 @@ outstep:
                 .Text = "更新(&U)"
                 ' A missing icon file throws here. The catch then skips the remaining buttons and
                 ' all the handler wiring below, so the toolbar is left without working buttons.
-                .Image = New System.Drawing.Bitmap(GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New System.Drawing.Bitmap(GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
@@ -639,7 +639,7 @@ outstep:
             '閉じる
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New System.Drawing.Bitmap(GetAppPath() & "\icons\action_stop.gif")
+                .Image = New System.Drawing.Bitmap(GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

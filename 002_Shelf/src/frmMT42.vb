@@ -490,13 +490,13 @@ Public Class frmMT42
                 .Text = "更新(&U)"
                 ' If an icon file is missing, the Bitmap constructor throws, and the remaining
                 ' buttons and handlers are not added.
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath & "\icons\action_refresh_blue.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath & "\icons\action_stop.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -964,7 +964,7 @@ Public Class frmMT48
                 ' テキストの指定
                 .Text = "更新(&U)"
                 ' 画像の指定
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             'toolStripMenuに追加
             toolStripName.Items.Add(toolStripItemUpd)
@@ -974,7 +974,7 @@ Public Class frmMT48
                 ' テキストの指定
                 .Text = "閉じる(&E)"
                 ' 画像の指定
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             'toolStripMenuに追加
             toolStripName.Items.Add(toolStripItemEnd)

@@ -497,13 +497,13 @@ Public Class frmMT49
                 ' Images are loaded from files under the application folder. If a file is missing,
                 ' the exception skips the remaining buttons and both AddHandler lines, leaving a
                 ' toolbar with no working buttons.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

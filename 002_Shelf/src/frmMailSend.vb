@@ -209,7 +209,7 @@ Public Class frmMailSend
             With toolStripItemSend
                 .Text = "送信(&S)"
                 ' A missing icon file throws here, and the menu is then left unbuilt.
-                .Image = New Bitmap(Shelf.FETCHCLS.GetAppPath + "\icons\" & "icon_mail.gif")
+                .Image = New Bitmap(Shelf.FETCHCLS.GetAppPath + "/icons/" & "icon_mail.gif")
             End With
 
             'メニュー追加
@@ -218,7 +218,7 @@ Public Class frmMailSend
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(Shelf.FETCHCLS.GetAppPath + "\icons\" & "action_stop.gif")
+                .Image = New Bitmap(Shelf.FETCHCLS.GetAppPath + "/icons/" & "action_stop.gif")
             End With
 
             'メニュー追加

@@ -522,7 +522,7 @@ Partial Public Class frmNpShiire
             'virtual ToolStripButton 検索(S) 設定
             With toolStripItemSearch
                 .Text = "検索(&S)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
                 ' TextImageRelation は ImageBeforeText がデフォルト
             End With
             ' Buttons appear in the order they are added: search, print, Excel, separator, close.
@@ -536,7 +536,7 @@ Partial Public Class frmNpShiire
             ' 印刷(P) ドロップダウンボタン設定 
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
                 ' TextImageRelation は ImageBeforeText がデフォルト
                 .DropDownItems.Add(toolStripItemPrint)
                 ' Print and preview sit as menu items under the print drop-down, not as separate
@@ -548,7 +548,7 @@ Partial Public Class frmNpShiire
             'virtual    ToolStripButton Excel(X) 設定
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
                 ' TextImageRelation は ImageBeforeText がデフォルト
             End With
             toolStripName.Items.Add(toolStripItemExcel)
@@ -559,7 +559,7 @@ Partial Public Class frmNpShiire
             'virtual    ToolStripButton 閉じる(E) 設定
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
                 ' TextImageRelation は ImageBeforeText がデフォルト
             End With
             toolStripName.Items.Add(toolStripItemEnd)

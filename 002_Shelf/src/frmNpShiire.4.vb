@@ -42,7 +42,7 @@ Partial Public Class frmNpShiire
 							If shiDenpNo <> -1 Then
 								'仕入先
 								shiLVItem.SubItems.Add(FT10ArrayList.Item(CInt(shiDenpNo)).FT10030R)
-								shiLVItem.SubItems.Add(Left(zeiName(FT10ArrayList.Item(CInt(shiDenpNo)).FT10130R, False), 1))
+								shiLVItem.SubItems.Add(Strings.Left(zeiName(FT10ArrayList.Item(CInt(shiDenpNo)).FT10130R, False), 1))
 							End If
 						Else
 							shiLVItem.Text = ""  '仕入日付
@@ -57,7 +57,7 @@ Partial Public Class frmNpShiire
 						shiLVItem.SubItems.Add(FZ50Edit.Item(shiN).FZ50160R)  '仕入単位
 						shiLVItem.SubItems.Add(Format(FZ50Edit.Item(shiN).FZ50190R, "#####0.00")) '仕入単価
 						shiLVItem.SubItems.Add(Format(cmpMark(FZ50Edit.Item(shiN).FZ50010R, FZ50Edit.Item(shiN).FZ50020R) * FZ50Edit.Item(shiN).FZ50200R, "#,##0"))  '仕入金額
-						shiLVItem.SubItems.Add(Left(SyzeiName(FZ50Edit.Item(shiN).FZ50170R), 1)) '消費税率
+						shiLVItem.SubItems.Add(Strings.Left(SyzeiName(FZ50Edit.Item(shiN).FZ50170R), 1)) '消費税率
 						shiLVItem.SubItems.Add(FZ50Edit.Item(shiN).FZ50250R)
 						
 						.Items.Add(shiLVItem)

@@ -833,7 +833,7 @@ Public Class frmPick
 
             With toolStripItemSearch
                 .Text = "検索(&S)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
@@ -843,7 +843,7 @@ Public Class frmPick
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
 
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
 
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
@@ -853,14 +853,14 @@ Public Class frmPick
 
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemExcel)
             toolStripName.Items.Add(toolStripSep)
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
 
 

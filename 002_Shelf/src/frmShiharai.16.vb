@@ -86,7 +86,7 @@ Partial Public Class frmShiharai
                 .Text = "検索(&S)"
                 ' A missing icon file makes New Bitmap throw; the catch then skips every later
                 ' button and all the Click handlers below.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
@@ -95,7 +95,7 @@ Partial Public Class frmShiharai
 
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -104,7 +104,7 @@ Partial Public Class frmShiharai
             '-----------------------------------------------------------------
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
             '-----------------------------------------------------------------
@@ -112,7 +112,7 @@ Partial Public Class frmShiharai
             '-----------------------------------------------------------------
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -543,7 +543,7 @@ Partial Public Class frmTana
         Try
             With toolStripItemSearch
                 .Text = "検索(&S)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemSearch)
@@ -553,7 +553,7 @@ Partial Public Class frmTana
 
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -562,7 +562,7 @@ Partial Public Class frmTana
 
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemExcel)
@@ -570,14 +570,14 @@ Partial Public Class frmTana
 
             With toolStripItemBack
                 .Text = "戻る(&B)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_left.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_left.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemBack)
 
             With toolStripItemNext
                 .Text = "進む(&N)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_right.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_right.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemNext)
@@ -585,7 +585,7 @@ Partial Public Class frmTana
 
             With toolStripItemUpd
                 .Text = "更新(&U)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemUpd)
@@ -593,7 +593,7 @@ Partial Public Class frmTana
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemEnd)

@@ -392,7 +392,7 @@ Partial Public Class frmTegPRT
             '[検索]の追加
             With toolStripItemSearch
                 .Text = "検索(&S)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() + "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() + "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
@@ -408,7 +408,7 @@ Partial Public Class frmTegPRT
 
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() + "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() + "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -417,7 +417,7 @@ Partial Public Class frmTegPRT
             '[Excel]の追加
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() + "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() + "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
 
@@ -426,7 +426,7 @@ Partial Public Class frmTegPRT
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() + "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() + "/icons/action_stop.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemEnd)

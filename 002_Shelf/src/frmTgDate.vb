@@ -42,7 +42,7 @@ Public Class frmTgDate
                 ElseIf cmbMonth.Text = "02" Then
                     ' CInt throws on an empty year, so the year list must be filled before a month
                     ' is chosen.
-                    If leapyear(CInt(cmbNen.Text)) = True Then
+                    If leapyear(CInt(cmbNen.Text)) = 29 Then
                         ' Indices 0 to 28 give 29 days; 0 to 27 give 28.
                         For i = 0 To 28
                             .Items.Add(sday(i))

@@ -1790,7 +1790,7 @@ Public Class frmZaiko
                 .Text = "検索(&S)"
                 ' A missing icon file throws here. The Catch logs it, and the items after it and
                 ' every Click handler are then not added, since AddHandler runs last.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemSearch)
 
@@ -1799,7 +1799,7 @@ Public Class frmZaiko
             Me.toolStripItemPrintPreView.Text = "プレビュー(&V)"
             With Me.toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(Me.toolStripItemPrint)
                 .DropDownItems.Add(Me.toolStripItemPrintPreView)
             End With
@@ -1808,7 +1808,7 @@ Public Class frmZaiko
             ' エクセル
             With Me.toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemExcel)
 
@@ -1819,7 +1819,7 @@ Public Class frmZaiko
             ' 終了（閉じる）
             With Me.toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemEnd)
 

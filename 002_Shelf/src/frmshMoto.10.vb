@@ -158,7 +158,7 @@ Partial Public Class frmshMoto
                 .Text = "検索(&S)"
                 ' Each icon must exist under the application path. A missing file throws here, and
                 ' no items or handlers after that point get added.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
@@ -167,7 +167,7 @@ Partial Public Class frmshMoto
 
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -175,14 +175,14 @@ Partial Public Class frmshMoto
 
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
             toolStripName.Items.Add(toolStripSep)
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

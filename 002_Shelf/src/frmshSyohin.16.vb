@@ -479,7 +479,7 @@ Partial Public Class frmshSyohin
                 .Text = "検索(&S)"
                 ' A missing icon file throws here and skips every later item and all of the
                 ' AddHandler calls, because they share one Try.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
@@ -488,7 +488,7 @@ Partial Public Class frmshSyohin
             toolStripItemPrintPreView.Text = "プレビュー(&V)"
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -497,7 +497,7 @@ Partial Public Class frmshSyohin
             'EXCEL出力部分のメニュー設定
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
 
@@ -505,7 +505,7 @@ Partial Public Class frmshSyohin
             toolStripName.Items.Add(toolStripSep)
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -22,7 +22,7 @@ Module UPDMDL
             cnn = New System.Data.OleDb.OleDbConnection
             strCnn = "Provider=""Microsoft.Jet.OLEDB.4.0"";"
             strCnn = strCnn & "Data Source=""" & strPath & """;"
-            strCnn = strCnn & "Jet OLEDB:Database Password=<database-password>"
+            strCnn = strCnn & "Jet OLEDB:Database Password=" & DBPASSWORD
             cnn.ConnectionString = strCnn
             cnn.Open()
 
