@@ -13,7 +13,11 @@ Public Class FirstStartTests
         Assert.Contains("PATH=" & Ui.AppPath, ini)
         Assert.Contains("NAVI=On", ini)
         Assert.True(File.Exists(Path.Combine(Ui.AppPath, "zk.mdb")))
+        ' The second start stamps the two-month trial and says so.
+        Dim limit = DateAdd("m", 2, Today)
+        Assert.Contains(limit & "まで試用できます。", Program.RestartMessages(0))
         Ui.Run(Sub()
+                   Assert.Equal(CStr(limit), Shelf.FETCHCLS.fetchMDB())
                    Dim fc00 As New Shelf.FETCHCLS.FC00TYPE
                    Assert.True(Shelf.FETCHCLS.fetchFC00(fc00))
                    Assert.Equal("1988", fc00.FC00050R)

@@ -4,6 +4,7 @@ Imports Shelf.My
 ''' <summary>Starts the program once per test run, the way a user starts it the first time.</summary>
 Public Module Program
     Public StartMessages As List(Of String)
+    Public RestartMessages As List(Of String)
 
     Public Sub FirstStart()
         If StartMessages IsNot Nothing Then Return
@@ -13,5 +14,9 @@ Public Module Program
         ' The folder dialog starts at the program's folder: OK, then Yes and OK to the two messages.
         Ui.Run(Sub() MyProject.Forms.frmMDBCr.btnPath.PerformClick(), "OK", "Yes", "OK")
         StartMessages = Ui.Last(3)
+        ' Start again: a new main form (the default instance) over the database just made.
+        Ui.Run(Sub() MyProject.Forms.ShelfNeo.Dispose())
+        Ui.Run(Sub() MyProject.Forms.ShelfNeo.Show(), "OK")
+        RestartMessages = Ui.Last(1)
     End Sub
 End Module
