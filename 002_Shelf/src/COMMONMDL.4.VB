@@ -148,4 +148,22 @@ Partial Module COMMONMDL
         End Try
     End Function
 
+    ''' <summary>
+    ''' 明細一覧の行から伝票を引くため、一覧に表示しない消費税行（zeicode）を除いた明細を返す
+    ''' </summary>
+    ''' <param name="FZ50ArrayList">一覧に表示した明細</param>
+    ''' <param name="outArray">消費税行を除いた明細（一覧の0行目は前月繰越なので、n行目はoutArray(n-1)）</param>
+    ''' <returns>True：明細あり　False：明細なし</returns>
+    Public Function 伝票明細再編成(ByVal FZ50ArrayList As ArrayList, ByRef outArray As ArrayList) As Boolean
+        Try
+            outArray.Clear()
+            For Each meisai As Object In FZ50ArrayList
+                If Not isZei(meisai.FZ50120R) Then outArray.Add(meisai)
+            Next
+            Return outArray.Count > 0
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+
 End Module

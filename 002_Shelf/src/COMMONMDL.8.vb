@@ -416,4 +416,24 @@ Partial Module COMMONMDL
 			Throw 
 		End Try
 	End Function
+	''' <summary>
+	'''　締月と約定コード（FT10120）から支払予定日を返す
+	''' </summary>
+	''' <param name="nen" >締の年（表示形式）</param>
+	''' <param name="month" >締の月</param>
+	''' <param name="yaku" >約定コード　先頭：0当月 1翌月 2翌々 3～4ケ月後、残り：日（31は末日）</param>
+	''' <returns>表示形式の年の yyyy/MM/dd、約定なしは空文字</returns>
+	Public Function dateNyu(ByVal nen As String, ByVal month As String, ByVal yaku As String) As String
+		Dim nyuDate As Date
+		Try
+			dateNyu = ""
+			If Len(yaku) < 2 OrElse Not IsNumeric(Left(yaku, 1)) OrElse Not IsNumeric(Mid(yaku, 2)) Then Exit Function
+			nyuDate = DateSerial(CInt(Split(cnvSeireki(nen & sMark & month), sMark)(0)), CInt(month), 1).AddMonths(CInt(Left(yaku, 1)))
+			' 約定日がその月にない日（31＝末日など）は月末日にする
+			nyuDate = nyuDate.AddDays(Math.Min(CInt(Mid(yaku, 2)), Date.DaysInMonth(nyuDate.Year, nyuDate.Month)) - 1)
+			dateNyu = cnvReki(Format(nyuDate, "yyyy/MM/dd"))
+		Catch
+			Throw
+		End Try
+	End Function
 End Module

@@ -267,6 +267,38 @@ Partial Public Class FETCHCLS
         End Try
     End Function
     ''' <summary>
+    ''' ?パラメータ付きSQL実行関数（値はSQL文に入れず、?の順に渡す）
+    ''' </summary>
+    ''' <param name="strSQL">SQLステートメント（1文）</param>
+    ''' <param name="values">?に渡す値</param>
+    ''' <returns>select：該当件数　それ以外：更新件数</returns>
+    Public Shared Function exeParamSQL(ByVal strSQL As String, ByVal ParamArray values() As Object) As Integer
+        Dim cnn As New System.Data.OleDb.OleDbConnection
+        Dim objCmd As System.Data.OleDb.OleDbCommand
+        Dim objReader As System.Data.OleDb.OleDbDataReader
+        Try
+            cnn.ConnectionString = "Provider=""Microsoft.Jet.OLEDB.4.0"";Data Source=""" & DBNAME() & """;Jet OLEDB:Database Password=" & DBPASSWORD
+            cnn.Open()
+            objCmd = cnn.CreateCommand
+            objCmd.CommandText = strSQL
+            For Each value As Object In values
+                objCmd.Parameters.AddWithValue("?", value)
+            Next
+            If LCase(Left(LTrim(strSQL), 6)) = "select" Then
+                exeParamSQL = 0
+                objReader = objCmd.ExecuteReader
+                While objReader.Read
+                    exeParamSQL += 1
+                End While
+            Else
+                exeParamSQL = objCmd.ExecuteNonQuery
+            End If
+            cnn.Close()
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+    ''' <summary>
     ''' 伝票入力データExistチェック
     ''' </summary>
     Public Shared Function 伝票入力データExist(ByRef tkExist() As Boolean, ByRef syExist As Boolean, ByRef bkExist As Boolean) As Boolean

@@ -58,10 +58,9 @@ Public Class frmBankSelect
             ' The form is disposed only after both the write and the focus step return True;
             ' otherwise it stays open after the error is reported.
             If bklist.SelectedIndex <> -1 Then
-                Tmp = Split(bklist.Text, " ")
-                ' Only the text after the last space is kept, so a name containing spaces yields
-                ' its last word only.
-                selBank = Tmp(UBound(Tmp))
+                Tmp = Split(bklist.Text, " ", 2)
+                ' The name is the text after the code and its padding, spaces in the name included.
+                selBank = LTrim(Tmp(UBound(Tmp)))
                 ' セット
                 If BankDataSet() Then
                     ' フォーカスセット
@@ -113,8 +112,8 @@ Public Class frmBankSelect
 
         Try
             If bklist.SelectedIndex <> -1 Then
-                Tmp = Split(bklist.Text, " ")
-                selBank = Tmp(UBound(Tmp))
+                Tmp = Split(bklist.Text, " ", 2)
+                selBank = LTrim(Tmp(UBound(Tmp)))
                 ' セット
                 If BankDataSet() Then
                     ' フォーカスセット
@@ -143,8 +142,8 @@ Public Class frmBankSelect
             ' Only Enter acts; other keys keep their normal list behaviour.
             If e.KeyCode = System.Windows.Forms.Keys.Enter Then
                 If bklist.SelectedIndex <> -1 Then
-                    Tmp = Split(bklist.Text, " ")
-                    selBank = Tmp(UBound(Tmp))
+                    Tmp = Split(bklist.Text, " ", 2)
+                    selBank = LTrim(Tmp(UBound(Tmp)))
                     ' セット
                     If BankDataSet() Then
                         ' フォーカスセット

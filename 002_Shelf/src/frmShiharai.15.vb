@@ -33,9 +33,9 @@ Partial Public Class frmShiharai
         Try
             '件数チェック
             For intFor = 0 To FT10ArrayList.Count - 1
-                ' Counts companies with data, whether checked or not. This count decides when the
-                ' final company has been printed.
-                If FT10ArrayList(intFor).kaiDataCnt <> 0 Then intKaiCount += 1
+                ' Counts the checked companies with data. This count decides when the final
+                ' company has been printed.
+                If har_header.Items(intFor).Checked And FT10ArrayList(intFor).kaiDataCnt <> 0 Then intKaiCount += 1
             Next
 
             ' intIndex advances past unchecked or empty companies. It stops on a printable one
@@ -210,6 +210,8 @@ Partial Public Class frmShiharai
 
             Cursor.Current = System.Windows.Forms.Cursors.Default
 
+            intIndex = 0
+            intPrtIndex = 0
             harMeisaiPrint = False
         Catch ex As Exception
             Throw

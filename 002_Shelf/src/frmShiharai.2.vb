@@ -186,9 +186,12 @@ Partial Public Class frmShiharai
     Private Sub toolstripExcel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim strMsg As String = Nothing
         Dim strPrint() As String = {"支払一覧表", "支払予定表", "支払台帳"}
+        Dim blnFlag As Boolean
         Try
             strMsg = MsgBox(strPrint(Me.shimePage.SelectedIndex) & "をエクセルに出力します", MsgBoxStyle.YesNo Or MsgBoxStyle.Information, "支払予定表")
             If strMsg = vbYes Then
+                ' 前回の検索は別のタブの場合があるため、表示中のタブのデータを取り直す
+                Call GetDispData(blnFlag)
                 '支払一覧表
                 If Me.shimePage.SelectedIndex = 0 Then
                     If Not shimeExcel(FT10ArrayList) Then
@@ -514,6 +517,54 @@ Partial Public Class frmShiharai
             End With
             ' True is returned even after a reported range or aggregation failure, so the caller
             ' continues with whatever FT10ArrayList holds.
+            Return True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' 支払一覧データ編集：残高・支払・仕入・消費税・明細のない仕入先を除く。支払予定表で
+    ''' 支払日毎並び替えのときは支払予定日順に並べ、支払日毎に小計（コードなし）を挟む。
+    ''' </summary>
+    Private Function shimeHarDataEdit(ByRef FT10ArrayList As ArrayList) As Boolean
+        Dim workAry As New ArrayList
+        Dim objKei As FETCHCLS.kaiData = Nothing
+        Dim strKey As String = Nothing
+        Dim i As Integer = 0
+        Try
+            For i = 0 To FT10ArrayList.Count - 1
+                If FT10ArrayList(i).kaizZan <> 0 Or FT10ArrayList(i).kaiNyu <> 0 Or FT10ArrayList(i).kaiUri <> 0 Or _
+                   FT10ArrayList(i).kaiZei <> 0 Or FT10ArrayList(i).kaiDataCnt <> 0 Then
+                    workAry.Add(FT10ArrayList(i))
+                End If
+            Next
+            FT10ArrayList.Clear()
+            FT10ArrayList.AddRange(workAry)
+
+            If Me.shimePage.SelectedIndex = 1 And Me.chkSort.Checked Then
+                If Not harSort(FT10ArrayList) Then Return False
+                workAry = New ArrayList
+                For i = 0 To FT10ArrayList.Count - 1
+                    strKey = COMMONMDL.dateNyu(Me.cmbNen.Text, Me.cmbMonth.Text, FT10ArrayList(i).kaiYaku)
+                    If objKei Is Nothing Then
+                        objKei = New FETCHCLS.kaiData
+                        objKei.kaiName = "【" & strKey & " 小計】"
+                    End If
+                    objKei.kaizZan += FT10ArrayList(i).kaizZan
+                    objKei.kaiNyu += FT10ArrayList(i).kaiNyu
+                    objKei.kaiUri += FT10ArrayList(i).kaiUri
+                    objKei.kaiZei += FT10ArrayList(i).kaiZei
+                    workAry.Add(FT10ArrayList(i))
+                    ' 支払予定日が変わる所で小計を入れる
+                    If i = FT10ArrayList.Count - 1 OrElse strKey <> COMMONMDL.dateNyu(Me.cmbNen.Text, Me.cmbMonth.Text, FT10ArrayList(i + 1).kaiYaku) Then
+                        workAry.Add(objKei)
+                        objKei = Nothing
+                    End If
+                Next
+                FT10ArrayList.Clear()
+                FT10ArrayList.AddRange(workAry)
+            End If
             Return True
         Catch ex As Exception
             Throw

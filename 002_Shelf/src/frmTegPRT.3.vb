@@ -209,7 +209,7 @@ Partial Public Class frmTegPRT
 									'UPGRADE_WARNING: オブジェクト gLine の既定のプロパティが新しいプロパティに解決されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。
 									midx = objHead.IndexOf(tegArray.Item(i).FZ50070R)
 									If midx <> -1 Then
-										xlSheet.Cells(gLine, 1).Value = objFTArray.Item(midx).FS10060R
+										xlSheet.Cells(gLine, 1).Value = objFTArray.Item(midx).FT10030R
 									End If
 									chkOKN = tegArray.Item(i).FZ50070R
 									'UPGRADE_WARNING: オブジェクト ssAmt4 の既定のプロパティが新しいプロパティに解決されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。

@@ -159,7 +159,7 @@ Partial Public Class frmTegPRT
                                 idx = prtArray.IndexOf(tegArray(rowIdx).FZ50070R)
 
                                 If idx <> -1 Then
-                                    prtProc(intCnt, 20, cvCharByte(fetchArray(idx).FS10060R, 1, 20))
+                                    prtProc(intCnt, 20, cvCharByte(fetchArray(idx).FT10030R, 1, 20))
                                 End If
 
 
@@ -170,7 +170,7 @@ Partial Public Class frmTegPRT
                         End If
                         prtProc(intCnt, 250, tegArray(rowIdx).FZ50240R)
                         prtProc(intCnt, 380, tegArray(rowIdx).FZ50040R)
-                        prtProc(intCnt, 480, String.Format("{0,9:########0}", tegArray(rowIdx).FZ50060R))
+                        prtProc(intCnt, 480, String.Format("{0,9:########0}", tegArray(rowIdx).FZ50050R))
                         prtProc(intCnt, 550, cvCharByte(tegArray(rowIdx).FZ50120R, 1, 10))
                         prtProc(intCnt, 670, String.Format("{0,11:###,###,##0}", tegArray(rowIdx).FZ50200R))
                         prtProc(intCnt, 780, cvCharByte(tegArray(rowIdx).FZ50140R, 1, 20))
