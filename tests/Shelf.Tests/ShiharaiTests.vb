@@ -72,9 +72,38 @@ Public Class ShiharaiTests
         Return view.Items.Cast(Of ListViewItem).Select(Function(r) String.Join("|", r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToList
     End Function
 
+    Private Shared Function Note(no As Long) As Shelf.FETCHCLS.FZ50TYPE
+        Dim list As New ArrayList
+        Ui.Run(Sub() Shelf.FETCHCLS.fetchMei("select * from FZ50 where FZ50010 = '4' and FZ50020 = '5' and FZ50060 = 1 and FZ50050 = " & no, list))
+        Return CType(list(0), Shelf.FETCHCLS.FZ50TYPE)
+    End Function
+
+    Private Shared Function Bank(code As String) As String
+        Dim list As New ArrayList
+        Ui.Run(Sub() Shelf.FETCHCLS.fetchBANK("select * from BANK where BANKCODE = '" & code & "'", list))
+        Return list.Cast(Of Shelf.FETCHCLS.BANKTYPE).Select(Function(b) b.BANKNAME_R).FirstOrDefault
+    End Function
+
+    ' Runs the form's print job into a preview and returns the number of pages it made.
+    Private Shared Function PrintPages(f As Object) As Integer
+        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        f.GetType.GetMethod("intPrint", flags).Invoke(f, Nothing)
+        Dim doc = CType(f.GetType.GetField("prtDoc", flags).GetValue(f), Drawing.Printing.PrintDocument)
+        Dim pc As New Drawing.Printing.PreviewPrintController
+        doc.PrintController = pc
+        doc.Print()
+        Return pc.GetPreviewPageInfo.Length
+    End Function
+
     Private Shared Function Sheet(name As String) As String
         Return File.ReadAllText(Path.Combine(Ui.AppPath, "excel", name & ".txt"))
     End Function
+
+    Private Shared Sub NoSheet(ParamArray names() As String)
+        For Each name In names
+            File.Delete(Path.Combine(Ui.AppPath, "excel", name & ".txt"))
+        Next
+    End Sub
 
     ' Opens 支払予定表 on closing 2026/04/24 with the given tab and searches.
     Private Shared Function Shiharai(tab As Integer) As Shelf.frmShiharai
@@ -100,10 +129,227 @@ Public Class ShiharaiTests
         ' コード|仕入先名|前月残|支払額|差引額|仕入額|消費税|当月残|約定|税
         Assert.Contains("4001|支払テスト商店|55,000|35,000|20,000|11,000|1,000|32,000|翌月末|伝", rows)
         Assert.DoesNotContain(rows, Function(r) r.StartsWith("4004|"))
+        NoSheet("Sheet1")
         Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
         Dim xl = Sheet("Sheet1")
         Assert.Contains("コード	仕入先名	前回請求額	支払額	繰越額	仕入額	消費税	今回請求額	約定", xl)
         Assert.Contains("4001	支払テスト商店	55,000	35,000	20,000	11,000	1,000	32,000	翌月末", xl)
+    End Sub
+
+    <Fact>
+    Public Sub ScheduleSortsByDueDateWithSubtotalsAndGoesToExcel()
+        Seed()
+        Dim f = Shiharai(1)
+        Ui.Run(Sub()
+                   f.chkSort.Checked = True
+                   Invoke(f, "chkSort_Click")
+               End Sub)
+        Dim rows = ViewRows(f.harView)
+        ' コード|仕入先名|約定|繰越額|仕入額|消費税|支払予定額|支払予定日|残高, sorted by 支払予定日
+        Dim r4002 = rows.IndexOf("4002|四〇〇二物産|当月25|-7,000|7,000|0|7,000|2026/04/25|0")
+        Dim kei0425 = rows.FindIndex(Function(r) r.StartsWith("|【2026/04/25 小計】|"))
+        Dim r4001 = rows.IndexOf("4001|支払テスト商店|翌月末|20,000|11,000|1,000|12,000|2026/05/31|32,000")
+        Dim r4003 = rows.IndexOf("4003|四〇〇三工業|翌月末|20,000|0|0|0|2026/05/31|20,000")
+        Dim kei0531 = rows.IndexOf("|【2026/05/31 小計】||40,000|11,000|1,000|12,000||52,000")
+        Assert.True(r4002 >= 0 AndAlso r4002 < kei0425 AndAlso kei0425 < Math.Min(r4001, r4003) AndAlso Math.Max(r4001, r4003) < kei0531, String.Join(vbLf, rows))
+        NoSheet("Sheet1")
+        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
+        Dim xl = Sheet("Sheet1")
+        Assert.Contains("コード	仕入先名	約定日	繰越額	仕入額	消費税額	支払予定額	支払予定日	残高", xl)
+        Assert.Contains("4002	四〇〇二物産	当月25	-7,000	7,000	0	7,000	2026/04/25	0", xl)
+        Assert.Contains("	【2026/05/31 小計】		40,000	11,000	1,000	12,000		52,000", xl)
+    End Sub
+
+    <Fact>
+    Public Sub LedgerShowsTheSupplierSlipsMapsRowsBackToSlipsAndGoesToExcel()
+        Seed()
+        Dim f = Shiharai(2)
+        Dim slips As New List(Of Long)
+        Ui.Run(Sub()
+                   Dim row = f.har_header.Items.Cast(Of ListViewItem).First(Function(r) r.Text = "4001")
+                   row.Checked = True
+                   row.Selected = True
+                   Invoke(f, "har_header_Click")
+                   ' The slip a double-click opens: row n of the list is entry n-1 without the tax lines.
+                   Dim meisai As New ArrayList
+                   Assert.True(Shelf.COMMONMDL.伝票明細再編成(f.GetType.GetField("FZ50ArrayList", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), meisai))
+                   For i = 1 To f.har_meisai.Items.Count - 2
+                       slips.Add(CType(meisai(i - 1), Shelf.FETCHCLS.FZ50TYPE).FZ50050R)
+                   Next
+               End Sub)
+        Dim rows = ViewRows(f.har_meisai)
+        ' 伝票日付|伝票No|取引|商品名など|数量|単位|単価|金額|税|支払額|差引額
+        Assert.Equal("|||【前月繰越】|||||||55,000", rows(0))
+        Assert.Equal("2026/04/10|4001001|仕入|商品A|10|個|1000.00|10,000|外||65,000", rows(1))
+        Assert.Equal("||仕入|商品B|2|個|500.00|1,000|外||66,000", rows(2))
+        Assert.Equal("2026/04/20|4001002|手形　|四月分|||T-4001|2026/07/31||30,000|36,000", rows(3))
+        Assert.StartsWith("|||伝票形式;", rows.Last)
+        Assert.Equal({4001001L, 4001001L, 4001002L, 4001003L}, slips)
+        NoSheet("支払テスト商店")
+        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
+        Dim xl = Sheet("支払テスト商店")
+        Assert.Contains("4001 支払テスト商店", xl)
+        Assert.Contains("					【繰越残高】								55,000", xl)
+        Assert.Contains("2026/04/10	4001001	1	仕入	S4001	商品A", xl)
+    End Sub
+
+    <Fact>
+    Public Sub LedgerPrintsOnlyTheTickedSupplierEveryTime()
+        Seed()
+        Dim f = Shiharai(2)
+        Dim pages As New List(Of Integer)
+        Ui.Run(Sub()
+                   For Each r As ListViewItem In f.har_header.Items
+                       r.Checked = (r.Text = "4002")
+                   Next
+                   pages.Add(PrintPages(f))
+                   pages.Add(PrintPages(f))
+               End Sub)
+        Assert.Equal({1, 1}, pages)
+    End Sub
+
+    <Fact>
+    Public Sub LedgerExcelAfterASearchOnAnotherTabExportsTheLedger()
+        Seed()
+        Dim f = Shiharai(2)
+        Shiharai(0)
+        Ui.Run(Sub()
+                   f.shimePage.SelectedIndex = 2
+                   Invoke(f, "shimePage_Click")
+                   f.har_header.Items.Cast(Of ListViewItem).First(Function(r) r.Text = "4002").Checked = True
+               End Sub)
+        NoSheet("四〇〇二物産")
+        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
+        Assert.Contains("4002 四〇〇二物産", Sheet("四〇〇二物産"))
+    End Sub
+
+    <Fact>
+    Public Sub NoteListBySupplierShowsDatedNotesAndGoesToExcel()
+        Seed()
+        Dim f As Shelf.frmTegPRT = Nothing
+        Ui.Run(Sub()
+                   Menu("仕入管理", "手形一覧表")
+                   f = MyProject.Forms.frmTegPRT
+                   f.tgTab.SelectedIndex = 0
+                   f.opTk.PerformClick()
+               End Sub)
+        Dim rows = ViewRows(f.mkView)
+        ' 取引先名|手形期日|振出日|伝票No|手形No|金額|銀行名|備考; a note without due date is not listed
+        Assert.Contains("支払テスト商店|2026/07/31|2026/04/20|4001002|T-4001|30,000|みずほ 銀行|四月分", rows)
+        Assert.Contains("四〇〇二物産|2026/06/30|2026/04/22|4002003|T-4003|7,000|四井銀行| ", rows)
+        NoSheet("Sheet1")
+        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
+        Dim xl = Sheet("Sheet1")
+        Assert.Contains("取引先別未決済手形一覧表", xl)
+        Assert.Contains("四〇〇二物産	2026/06/30	2026/04/22	4002003	T-4003	7,000	四井銀行", xl)
+    End Sub
+
+    <Fact>
+    Public Sub NoteDueDateInputSettlesTheNote()
+        Seed()
+        Dim f As Shelf.frmTegINP = Nothing
+        Ui.Run(Sub()
+                   Menu("仕入管理", "手形期日入力")
+                   f = MyProject.Forms.frmTegINP
+                   f.ToolStrip.Items(0).PerformClick()
+               End Sub, "OK")
+        Assert.Contains("手形を選択してください", Ui.Last(1)(0))
+        Ui.Run(Sub()
+                   f.tgView.Items.Cast(Of ListViewItem).First(Function(r) r.SubItems(4).Text = "T-4002").Selected = True
+                   Assert.Equal("4001003", f.lblDenNo.Text)
+                   f.txtTgDate.Text = "2026/02/30"
+                   f.ToolStrip.Items(0).PerformClick()
+               End Sub, "OK")
+        Assert.Contains("手形期日が正しくありません", Ui.Last(1)(0))
+        Assert.Equal(" ", Note(4001003).FZ50240R)
+        Ui.Run(Sub()
+                   f.txtTgDate.Text = "2026/8/31"
+                   f.chkKessai.Checked = True
+                   f.ToolStrip.Items(0).PerformClick()
+               End Sub)
+        Assert.Equal("2026/08/31", Note(4001003).FZ50240R)
+        Assert.Equal("1", Note(4001003).FZ50260R)
+        Assert.DoesNotContain(ViewRows(f.tgView), Function(r) r.Contains("T-4002"))
+        ' A settled note is on the settled side of 手形一覧表.
+        Dim p As Shelf.frmTegPRT = Nothing
+        Ui.Run(Sub()
+                   Menu("仕入管理", "手形一覧表")
+                   p = MyProject.Forms.frmTegPRT
+                   p.tgTab.SelectedIndex = 1
+                   p.ToolStrip.Items(0).PerformClick()
+               End Sub)
+        Assert.Contains(ViewRows(p.ksView), Function(r) r.Contains("|4001003|") AndAlso r.Contains("|T-4002|5,000|"))
+    End Sub
+
+    <Fact>
+    Public Sub BankMasterAddsChangesAndDeletesBanks()
+        Seed()
+        Dim f As Shelf.frmMTBANK = Nothing
+        Ui.Run(Sub()
+                   Menu("台帳管理", "銀行設定")
+                   f = MyProject.Forms.frmMTBANK
+                   f.bkname.Text = "四井 住友銀行"
+                   f.ToolStrip.Items(0).PerformClick()
+               End Sub, "OK")
+        Assert.Contains("銀行コードが未入力です", Ui.Last(1)(0))
+        Ui.Run(Sub()
+                   f.bkcode.Text = "401"
+                   f.ToolStrip.Items(0).PerformClick()
+                   f.bkcode.Text = "401"
+                   f.bkname.Text = "別の銀行"
+                   f.ToolStrip.Items(0).PerformClick()
+               End Sub, "OK")
+        Assert.Contains("コードが重複しています", Ui.Last(1)(0))
+        Assert.Equal("四井 住友銀行", Bank("401"))
+        Ui.Run(Sub()
+                   f.opsyu.PerformClick()
+                   f.bklist.SelectedIndex = f.bklist.FindString("401")
+                   Invoke(f, "bklist_Click")
+                   f.bkname.Text = "四井住友銀行"
+                   f.ToolStrip.Items(0).PerformClick()
+               End Sub)
+        Assert.Equal("四井住友銀行", Bank("401"))
+        Ui.Run(Sub()
+                   f.opdel.PerformClick()
+                   f.bklist.SelectedIndex = f.bklist.FindString("401")
+                   Invoke(f, "bklist_Click")
+                   f.ToolStrip.Items(0).PerformClick()
+               End Sub, "Yes")
+        Assert.Null(Bank("401"))
+    End Sub
+
+    <Fact>
+    Public Sub SlipPickersFillTheNoteDueDateAndBank()
+        Seed()
+        Dim days As Integer
+        Dim dueDate As String = Nothing
+        Dim bankName As String = Nothing
+        Dim year As String = Nothing
+        Ui.Run(Sub()
+                   Dim d = MyProject.Forms.frmTgDate
+                   d.Show()
+                   year = d.cmbNen.Items.Cast(Of String).First(Function(y) Date.IsLeapYear(CInt(y)))
+                   d.cmbNen.SelectedItem = year
+                   d.cmbMonth.SelectedItem = "01"
+                   d.cmbMonth.SelectedItem = "02"
+                   days = d.cmbDay.Items.Count
+                   d.cmbDay.SelectedItem = "29"
+                   d.btnOk.PerformClick()
+                   dueDate = MyProject.Forms.frmInpDen.harTgDate.Text
+               End Sub)
+        Assert.Equal(29, days)
+        Assert.Equal(year & "/02/29", dueDate)
+        Ui.Run(Sub()
+                   Dim b = MyProject.Forms.frmBankSelect
+                   b.Show()
+                   b.bklist.SelectedIndex = -1
+                   b.btnOk.PerformClick()
+                   b.bklist.SelectedIndex = b.bklist.FindString("402")
+                   b.btnOk.PerformClick()
+                   bankName = MyProject.Forms.frmInpDen.harTgBkName.Text
+               End Sub, "OK")
+        Assert.Contains("銀行を選択してください", Ui.Last(1)(0))
+        Assert.Equal("みずほ 銀行", bankName)
     End Sub
 
 End Class
