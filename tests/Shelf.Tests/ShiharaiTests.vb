@@ -95,6 +95,13 @@ Public Class ShiharaiTests
         Return pc.GetPreviewPageInfo.Length
     End Function
 
+    ' The toolstrip Excel button: Yes to start, OK to the completion message.
+    Private Shared Sub Excel(f As Form)
+        Ui.Run(Sub() CType(f.Controls("ToolStrip"), ToolStrip).Items(2).PerformClick(), "Yes", "OK")
+        Assert.Contains("データ出力が完了しました。", Ui.Last(1)(0))
+        Assert.DoesNotContain(Ui.Last(2), Function(m) m.StartsWith("UNEXPECTED"))
+    End Sub
+
     Private Shared Function Sheet(name As String) As String
         Return File.ReadAllText(Path.Combine(Ui.AppPath, "excel", name & ".txt"))
     End Function
@@ -130,7 +137,7 @@ Public Class ShiharaiTests
         Assert.Contains("4001|支払テスト商店|55,000|35,000|20,000|11,000|1,000|32,000|翌月末|伝", rows)
         Assert.DoesNotContain(rows, Function(r) r.StartsWith("4004|"))
         NoSheet("Sheet1")
-        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
+        Excel(f)
         Dim xl = Sheet("Sheet1")
         Assert.Contains("コード	仕入先名	前回請求額	支払額	繰越額	仕入額	消費税	今回請求額	約定", xl)
         Assert.Contains("4001	支払テスト商店	55,000	35,000	20,000	11,000	1,000	32,000	翌月末", xl)
@@ -153,7 +160,7 @@ Public Class ShiharaiTests
         Dim kei0531 = rows.IndexOf("|【2026/05/31 小計】||40,000|11,000|1,000|12,000||52,000")
         Assert.True(r4002 >= 0 AndAlso r4002 < kei0425 AndAlso kei0425 < Math.Min(r4001, r4003) AndAlso Math.Max(r4001, r4003) < kei0531, String.Join(vbLf, rows))
         NoSheet("Sheet1")
-        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
+        Excel(f)
         Dim xl = Sheet("Sheet1")
         Assert.Contains("コード	仕入先名	約定日	繰越額	仕入額	消費税額	支払予定額	支払予定日	残高", xl)
         Assert.Contains("4002	四〇〇二物産	当月25	-7,000	7,000	0	7,000	2026/04/25	0", xl)
@@ -186,7 +193,7 @@ Public Class ShiharaiTests
         Assert.StartsWith("|||伝票形式;", rows.Last)
         Assert.Equal({4001001L, 4001001L, 4001002L, 4001003L}, slips)
         NoSheet("支払テスト商店")
-        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
+        Excel(f)
         Dim xl = Sheet("支払テスト商店")
         Assert.Contains("4001 支払テスト商店", xl)
         Assert.Contains("					【繰越残高】								55,000", xl)
@@ -219,7 +226,7 @@ Public Class ShiharaiTests
                    f.har_header.Items.Cast(Of ListViewItem).First(Function(r) r.Text = "4002").Checked = True
                End Sub)
         NoSheet("四〇〇二物産")
-        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
+        Excel(f)
         Assert.Contains("4002 四〇〇二物産", Sheet("四〇〇二物産"))
     End Sub
 
@@ -238,7 +245,7 @@ Public Class ShiharaiTests
         Assert.Contains("支払テスト商店|2026/07/31|2026/04/20|4001002|T-4001|30,000|みずほ 銀行|四月分", rows)
         Assert.Contains("四〇〇二物産|2026/06/30|2026/04/22|4002003|T-4003|7,000|四井銀行| ", rows)
         NoSheet("Sheet1")
-        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes")
+        Excel(f)
         Dim xl = Sheet("Sheet1")
         Assert.Contains("取引先別未決済手形一覧表", xl)
         Assert.Contains("四〇〇二物産	2026/06/30	2026/04/22	4002003	T-4003	7,000	四井銀行", xl)
