@@ -106,10 +106,8 @@ Public Class ShiharaiTests
         Return File.ReadAllText(Path.Combine(Ui.AppPath, "excel", name & ".txt"))
     End Function
 
-    Private Shared Sub NoSheet(ParamArray names() As String)
-        For Each name In names
-            File.Delete(Path.Combine(Ui.AppPath, "excel", name & ".txt"))
-        Next
+    Private Shared Sub NoSheet(name As String)
+        File.Delete(Path.Combine(Ui.AppPath, "excel", name & ".txt"))
     End Sub
 
     ' Opens 支払予定表 on closing 2026/04/24 with the given tab and searches.
