@@ -102,12 +102,12 @@ Partial Module COMMONMDL
                                             .Controls("shiTana" & lngRow + 1).Text = cvCharByte(FZ50ArrayList(lngRow).FZ50110R, 1, 6)
 
                                             '退避処理
-                                            SaveSyCode(1, lngRow) = FZ50ArrayList(lngRow).FZ50120R
+                                            SaveSyCode(0, lngRow) = FZ50ArrayList(lngRow).FZ50120R
                                             ' Row positions here match the list index, including
                                             ' skipped rows.
-                                            SaveSu(1, lngRow) = FZ50ArrayList(lngRow).FZ50180R
-                                            SaveTanka(1, lngRow) = FZ50ArrayList(lngRow).FZ50190R
-                                            SaveKin(1, lngRow) = FZ50ArrayList(lngRow).FZ50200R
+                                            SaveSu(0, lngRow) = FZ50ArrayList(lngRow).FZ50180R
+                                            SaveTanka(0, lngRow) = FZ50ArrayList(lngRow).FZ50190R
+                                            SaveKin(0, lngRow) = FZ50ArrayList(lngRow).FZ50200R
                                         End If
                                     End With
                                 Next

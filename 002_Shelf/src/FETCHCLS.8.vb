@@ -83,9 +83,9 @@ Partial Public Class FETCHCLS
                 End If
             End If
 
-            ' The ledgers are loaded only when a customer code is entered. Without one, ary stays
-            ' empty and no product code can be matched in tabs 0 and 2.
-            If Not frmInpDen.txtTrCode.Text = Nothing Then '得意先コードが未入力でない場合
+            ' The ledgers are loaded when a customer code is entered, and always for the stock
+            ' issue tab (2), whose destination may be left empty.
+            If Not frmInpDen.txtTrCode.Text = Nothing Or frmInpDen.DenTab.SelectedIndex = 2 Then '得意先コードが未入力でない場合
                 strSQL = "select * from FS30 order by FS30010"
                 rs = Db.OpenRecordset(strSQL)
                 ary.Clear() '初期化

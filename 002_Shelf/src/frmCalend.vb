@@ -11,12 +11,12 @@ Public Class frmCalend
 
             Me.chkDateOn.Checked = True
 
-            ' The entry screen's year, month and day combo texts are joined with COMMONMDL.sMark
+            ' The entry screen's year (as 西暦), month and day combo texts are joined with COMMONMDL.sMark
             ' and parsed. If parsing fails, the catch reports it and the calendar keeps the date
             ' it already had.
             newDate = frmInpDen.cmbNen.Text & COMMONMDL.sMark & frmInpDen.cmbMonth.Text _
                       & COMMONMDL.sMark & frmInpDen.cmbDay.Text
-            Me.MonthCalend.SetDate(DateTime.Parse(newDate))
+            Me.MonthCalend.SetDate(DateTime.Parse(COMMONMDL.cnvSeireki(newDate)))
 
         Catch ex As Exception
             COMMONMDL.errProc("frmCalend-Load", ex.ToString)

@@ -166,7 +166,7 @@ Public Class frmDenDel
                 If h1Ans = vbYes Then
                     ' The count shown in the messages is h1Arr.Count from FZ50ArraySet, fetched
                     ' before this statement runs, not a count returned by the delete.
-                    h1sqlstr = "delete from FZ50 where FZ50020 = '" & denKub & "'"
+                    h1sqlstr = "delete from FZ50 where FZ50010 = '5' and FZ50020 = '" & denKub & "'"
                     h1sqlstr = h1sqlstr & " and FZ50040 between '" & startDate() & "'"
                     h1sqlstr = h1sqlstr & " and '" & endDate() & "'"
                     '削除実行
@@ -223,7 +223,7 @@ Public Class frmDenDel
         Dim sqlstr As String = Nothing
         Dim avField As Long = 0
         Try
-            sqlstr = "select * from FZ50 where FZ50020 = '" & strKub & "'"
+            sqlstr = "select * from FZ50 where FZ50010 = '5' and FZ50020 = '" & strKub & "'"
             sqlstr = sqlstr & " and FZ50040 between '" & startDate() & "'"
             sqlstr = sqlstr & " and '" & endDate() & "'"
             '上代伝票は抽出しない

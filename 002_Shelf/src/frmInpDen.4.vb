@@ -69,6 +69,8 @@ Partial Public Class frmInpDen
                         Dispose()
                         Exit Sub
                     End If
+                    'いいえは閉じない
+                    e.Cancel = True
                 Else
                     検索フォームDispose()
                     Dispose()
@@ -121,6 +123,62 @@ Partial Public Class frmInpDen
             errProc(cABTM, exx.ToString)
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' 初期設定：明細テキストに共通イベントを登録し、検索表示中でなければ新規伝票の画面にする
+    ''' </summary>
+    Private Function intSet() As Boolean
+        Dim buf As Object
+        Try
+            '明細テキスト　KeyDownとかの追加（行番号の付いた明細・備考・手形欄。合計欄と見出しは除く）
+            For Each pagein As Control In New Control() {shiPage, harPage, syuPage, harGp}
+                For Each buf In pagein.Controls
+                    If TypeOf (buf) Is TextBox AndAlso buf.Name <> "harTgBkName" AndAlso _
+                       ((IsNumeric(Strings.Right(buf.Name, 1)) And Not buf.Name Like "TextBox*") Or buf.Name = "shiBikoh" Or buf.Name Like "harTg*") Then
+                        AddHandler CType(buf, TextBox).KeyDown, AddressOf TextBox_KeyDown
+                        AddHandler CType(buf, TextBox).GotFocus, AddressOf TextBox_GotFocus
+                        AddHandler CType(buf, TextBox).PreviewKeyDown, AddressOf TextBox_PreviewKeyDown
+                        AddHandler CType(buf, TextBox).MouseDown, AddressOf TextBox_MouseDown
+                        If Not buf.Name Like "harTg*" Then AddHandler CType(buf, TextBox).DoubleClick, AddressOf TextBox_DoubleClick
+                    End If
+                Next buf
+            Next pagein
+            AddHandler harTgBkName.GotFocus, AddressOf TextBox_GotFocus
+
+            '伝票検索から表示した場合は画面をそのままにする
+            If blnSearchFlag Then
+                blnSearchFlag = False
+            Else
+                If Not (setNen(cmbNen, Nothing, False, False) AndAlso setMdate(cmbMonth, Nothing, False) AndAlso setDay(cmbDay, Nothing)) Then
+                    Return False
+                End If
+                clrProc(0, True)
+                opUri.Checked = True
+                kubGp.Enabled = True
+                chkAllClr.Enabled = True
+            End If
+            Return True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' 年・月の変更で日コンボをその月の日数にする（選択中の日は月末までに収める）
+    ''' </summary>
+    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbNen.SelectedIndexChanged, cmbMonth.SelectedIndexChanged
+        Dim strDate As String
+        Try
+            If cmbNen.Text = Nothing Or cmbMonth.Text = Nothing Or cmbDay.Text = Nothing Then Exit Sub
+            strDate = cnvSeireki(cmbNen.Text & sMark & cmbMonth.Text)
+            strDate &= sMark & Format(Math.Min(CInt(cmbDay.Text), Date.DaysInMonth(CInt(Split(strDate, sMark)(0)), CInt(cmbMonth.Text))), "00")
+            If Not setDay(cmbDay, strDate) Then
+                errProc("frmInpDen-cmbMonth_SelectedIndexChanged", "伝票日付設定に失敗しました。")
+            End If
+        Catch ex As Exception
+            errProc("frmInpDen-cmbMonth_SelectedIndexChanged", ex.ToString)
+        End Try
     End Sub
 
 End Class

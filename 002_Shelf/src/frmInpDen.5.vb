@@ -101,6 +101,110 @@ Partial Public Class frmInpDen
             errProc("frmInpDen-harTgBkName_KeyDown", ex.ToString)
         End Try
     End Sub
+
+    Private Sub harTgDate_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles harTgDate.DoubleClick
+        Try
+            '手形期日選択
+            With frmTgDate
+                .Owner = Me
+                .TopLevel = False
+                .Location = New Point(250, 150)
+                Me.Controls.Add(frmTgDate)
+                .Show()
+                .BringToFront()
+            End With
+        Catch ex As Exception
+            errProc("frmInpDen-harTgDate_DoubleClick", ex.ToString)
+        End Try
+    End Sub
+
+    '取引先コード：Enter・Tabで取引先マスタから名称・締日・税を表示、F1・↓・ダブルクリックで取引先検索
+    Private Sub txtTrCode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTrCode.KeyDown
+        Dim tInfo As trInfo = Nothing
+        Try
+            If e.KeyCode = Keys.Tab Or e.KeyCode = Keys.Enter Or (e.KeyCode = Keys.Right And Len(txtTrCode.Text) = txtTrCode.SelectionStart) Then
+                If Trim(txtTrCode.Text) = Nothing Then
+                    '出庫先は省略できる
+                    If DenTab.SelectedIndex = 2 Then syuPage.Controls("syuSyCode1").Select()
+                ElseIf fetchTkData(Trim(txtTrCode.Text), tInfo) Then
+                    tkDataSet(tInfo)
+                Else
+                    MsgBox("取引先が未登録です", MsgBoxStyle.Exclamation, "伝票入力")
+                    txtTrCode.SelectAll()
+                End If
+            ElseIf e.KeyCode = Keys.F1 Or e.KeyCode = Keys.Down Then
+                txtTrCode_DoubleClick(sender, e)
+            ElseIf e.KeyCode = Keys.F2 Then
+                txtTrCode.SelectionStart = Len(txtTrCode.Text)
+            End If
+        Catch ex As Exception
+            errProc("frmInpDen-txtTrCode_KeyDown", ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub txtTrCode_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTrCode.DoubleClick
+        Try
+            If tkDataExist(intExistIndex) Then
+                With frmTkSelect
+                    .Owner = Me
+                    .TopLevel = False
+                    If Not frmDenSearch.Visible Then
+                        .Location = New Point(250, 150)
+                    Else
+                        .Location = New Point(150, 150)
+                    End If
+                    Me.Controls.Add(frmTkSelect)
+                    .Show()
+                    .BringToFront()
+                End With
+            Else
+                MsgBox("取引先が未登録です", MsgBoxStyle.Exclamation, "伝票入力")
+            End If
+        Catch ex As Exception
+            errProc("frmInpDen-txtTrCode_DoubleClick", ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub txtTrCode_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles txtTrCode.PreviewKeyDown
+        'Tabキーも取引先の確定に使う
+        If e.KeyCode = Keys.Tab Then e.IsInputKey = True
+    End Sub
+
+    Private Sub txtTrCode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTrCode.GotFocus
+        Try
+            '明細行の反転を解除して全選択
+            gyoColorDefult()
+            txtTrCode.SelectAll()
+            ToolStripStatusLabelInfo.Text = "ダブルクリック又は「F1」「↓」キーで取引先検索フォームを表示します"
+        Catch ex As Exception
+            errProc("frmInpDen-txtTrCode_GotFocus", ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub txtTrCode_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTrCode.TextChanged
+        Try
+            'コードが変わったら前の取引先の名称・締日・税は消す（確定で表示し直す）
+            txtTrName.Text = Nothing
+            txtTrShime.Text = Nothing
+            txtTrYaku.Text = Nothing
+            txtTrZei.Text = Nothing
+        Catch ex As Exception
+            errProc("frmInpDen-txtTrCode_TextChanged", ex.ToString)
+        End Try
+    End Sub
+
+    '仕入・返品・値引の選択後は明細入力へ
+    Private Sub opUri_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles opUri.Click, opHen.Click, opNebiki.Click
+        Try
+            If txtTrCode.Text = Nothing Then
+                txtTrCode.Select()
+            Else
+                shiPage.Controls("shiSyCode1").Select()
+            End If
+        Catch ex As Exception
+            errProc("frmInpDen-opUri_Click", ex.ToString)
+        End Try
+    End Sub
     ''' <summary>
     ''' There is no Handles clause, so this runs only for text boxes it has been attached to.
     ''' </summary>
@@ -178,7 +282,7 @@ Partial Public Class frmInpDen
                             If DenTab.SelectedIndex = 0 Then
                                 shiPage.Controls("shiSyCode" & 1).Focus()
                             ElseIf DenTab.SelectedIndex = 2 Then
-                                shiPage.Controls("syuSyCode" & 1).Focus()
+                                syuPage.Controls("syuSyCode" & 1).Focus()
                             End If
                             Exit Sub
                         End If

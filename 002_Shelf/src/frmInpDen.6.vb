@@ -275,7 +275,7 @@ Partial Public Class frmInpDen
                                         ' such as 12345678.9 does not survive the round trip
                                         ' exactly.
                                         shiPage.Controls("shiTanka" & CStr(inpGyoNo)).Text = Format(CSng(shiPage.Controls("shiTanka" & CStr(inpGyoNo)).Text), "######0.00")
-                                        SaveTanka(1, inpGyoNo - 1) = CSng(shiPage.Controls("shiTanka" & CStr(inpGyoNo)).Text)
+                                        SaveTanka(0, inpGyoNo - 1) = CSng(shiPage.Controls("shiTanka" & CStr(inpGyoNo)).Text)
                                         '----------------------------------------------------------
                                         '合計計算
                                         If reCmp() = True Then          '帳票再計算
@@ -554,7 +554,7 @@ Partial Public Class frmInpDen
                                 If wkStat <> vbNullString Then
                                     Call MsgBox(wkStat, _
                                                 MsgBoxStyle.Information, "伝票入力")
-                                    shiPage.Controls("shiSyCode" & CStr(1)).Focus()
+                                    syuPage.Controls("syuSyCode" & CStr(1)).Focus()
                                     Exit Sub
                                 End If
                             End If

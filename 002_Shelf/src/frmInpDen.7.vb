@@ -376,13 +376,12 @@ Partial Public Class frmInpDen
         Try
             If e.KeyCode = Windows.Forms.Keys.F12 Or e.KeyCode = Windows.Forms.Keys.Left Then
                 If DenTab.SelectedIndex = 0 Then
-                    ' If no row is filled, the count is 0. No "shiKin0" control exists, so the
-                    ' lookup returns Nothing and the exception from Focus goes to errProc.
-                    shiPage.Controls("shiKin" & getLastInpGyoNo).Focus()
+                    ' With no row filled, the first row is focused.
+                    shiPage.Controls("shiKin" & Math.Max(getLastInpGyoNo, 1)).Focus()
                 ElseIf DenTab.SelectedIndex = 1 Then
                     harPage.Controls("harKin" & getLastInpGyoNo).Focus()
                 Else
-                    syuPage.Controls("syuSu" & getLastInpGyoNo).Focus()
+                    syuPage.Controls("syuSu" & Math.Max(getLastInpGyoNo, 1)).Focus()
                 End If
             End If
         Catch ex As Exception

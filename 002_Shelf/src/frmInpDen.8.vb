@@ -73,7 +73,8 @@ Partial Public Class frmInpDen
 
             ' The delete and a select on FD00 go out as one batch. The tab decides the column
             ' read: FD00020 for purchase, FD00030 for payment, FD00040 for stock issue. i starts
-            ' at 0, is passed to 伝票削除SQL, and is then handed to clrProc.
+            ' at 0, is passed to 伝票削除SQL, and the next number (the last one issued + 1, as
+            ' GetDenNo gives it) is handed to clrProc.
             If Me.DenTab.SelectedIndex = 0 Then
                 strSQL = strSQL & _
                     "select FD00020 as DenNo from FD00 where FD00010 = '1';"
@@ -88,7 +89,7 @@ Partial Public Class frmInpDen
             '  データを削除できたかを調べる
             If Not 伝票削除SQL(strSQL, i) Then
                 errProc("frmInpDen-btnDel_Click", "伝票削除に失敗しました。")
-            ElseIf Not clrProc(i, True) Then
+            ElseIf Not clrProc(i + 1, True) Then
                 ' 後処理に失敗したら
                 errProc("frmInpDen-btnDel_Click", "後処理に失敗しました。")
             End If
@@ -121,7 +122,7 @@ Partial Public Class frmInpDen
 
             ElseIf Me.DenTab.SelectedIndex <= 1 And Me.txtTrCode.Text = Nothing Then
                 strMsg = "取引先コードが入力されていません。"
-            ElseIf Not meiNumCheck() Then
+            ElseIf Not meiNumCheck() Or (Me.DenTab.SelectedIndex = 0 And Not meiAllCheck()) Then
                 strMsg = "取引明細テキストに未入力項目があります。"
             Else
                 strMsg = bikohCheck()
@@ -227,7 +228,7 @@ Partial Public Class frmInpDen
                     .shiPage.Controls("shiTana" & intGyoNo).Text = cvCharByte(sInfo.SyTana, 1, 6)
 
                     '  修正時に使うために商品コードを保存する
-                    SaveSyCode(1, intGyoNo - 1) = sInfo.SyCode
+                    SaveSyCode(0, intGyoNo - 1) = sInfo.SyCode
                     ' With rightKey, the quantity is restored from SaveSu and the selection goes
                     ' to the name field. Otherwise the quantity field is refilled and selected.
                     ' focusSw only suppresses the focus move; the text is still selected.

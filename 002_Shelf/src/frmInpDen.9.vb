@@ -213,7 +213,11 @@ Partial Public Class frmInpDen
                     End If
                 Next
             ElseIf Me.DenTab.SelectedIndex = 1 Then
-                ' The payment tab has eight rows. Any nonzero numeric amount is enough.
+                ' The payment tab has eight rows. Any nonzero numeric amount is enough, but a
+                ' blank amount box fails, since every box is saved as a number.
+                For gyoCnt = 1 To 8
+                    If Not IsNumeric(harPage.Controls("harKin" & CStr(gyoCnt)).Text) Then Return False
+                Next
                 For gyoCnt = 1 To 8
                     If IsNumeric(harPage.Controls("harKin" & CStr(gyoCnt)).Text) = True Then
                         If CLng(harPage.Controls("harKin" & CStr(gyoCnt)).Text) <> 0 Then

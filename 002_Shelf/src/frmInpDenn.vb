@@ -173,6 +173,7 @@ Partial Public Class frmInpDen
             If frmDenSearch.Visible = False And frmSySelect.Visible = False Then           '検索フォーム存在チェック
                 headerClr()                                                                'ヘッダーワーク初期化
                 If clrSaveData() = True Then                                               '残データ削除
+                    FETCHCLS.伝票入力データExist(tkDataExist, syDataExist, bkDataExist)       '備考は伝票区分ごと
                     ' chkTr and selTr are reset on every slip type change.
                     chkTr = False                                                          '選択モードOFF
                     selTr = 0

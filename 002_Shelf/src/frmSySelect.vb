@@ -77,10 +77,10 @@ Public Class frmSySelect
             ' here. For other tabs the combo handler may already have loaded it, and this loads it
             ' again.
             If syTab.SelectedIndex = 3 Then
-                strSQL += "select * from FS47 where FS47010 = '"
+                strSQL += "select * from FT47 where FT47010 = '"
                 ' Single quotes are doubled so the supplier code stays inside the SQL literal.
                 strSQL += Replace(Trim(frmInpDen.txtTrCode.Text), "'", "''") & "'"
-                strSQL += " order by FS47030,FS47020"
+                strSQL += " order by FT47030,FT47020"
 
                 blnRet = listSetLaf(strSQL)
             Else
@@ -195,10 +195,6 @@ Public Class frmSySelect
     End Function
 
     Private Function listSetLaf(ByVal strSQL As String) As Boolean
-        ' These locals hide the fields of the same names. The full master loaded here therefore
-        ' never replaces the list that existBunCode and selSyohin search.
-        Dim FS30ArrayList As New ArrayList  '商品マスターARR
-        Dim FS30IndexArray As New ArrayList 'FS30のインデックス用
         Dim index As Long = 0
         Dim wkSQL As String = Nothing
         Dim cnt As Integer = 0

@@ -263,7 +263,7 @@ Public Class frmTkSelect
                         strSQL = strSQL & " and FT10040 between "
                         strSQL = strSQL & "'" & Strings.Left(cmbKana.Text, 1) & "'"
                         strSQL = strSQL & " and '" & tkKana(cmbKana.SelectedIndex - 1) & "'"
-                        strSQL = strSQL & " and FT10040 <> '" & tkKana(cmbKana.SelectedIndex) & "'"
+                        strSQL = strSQL & " and FT10040 <> '" & tkKana(cmbKana.SelectedIndex - 1) & "'"
                         strSQL = strSQL & " order by FT10040"
                     End If
                 Else
@@ -277,7 +277,7 @@ Public Class frmTkSelect
                         strSQL = strSQL & " and FT10040 between "
                         strSQL = strSQL & "'" & Strings.Left(cmbKana.Text, 1) & "'"
                         strSQL = strSQL & " and '" & tkKana(cmbKana.SelectedIndex - 1) & "'"
-                        strSQL = strSQL & " and FT10040 <> '" & tkKana(cmbKana.SelectedIndex) & "'"
+                        strSQL = strSQL & " and FT10040 <> '" & tkKana(cmbKana.SelectedIndex - 1) & "'"
                         strSQL = strSQL & " order by FT10040"
                     End If
                 End If
