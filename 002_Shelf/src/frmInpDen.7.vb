@@ -357,11 +357,9 @@ Partial Public Class frmInpDen
             ' frmDenSearch is the form's default instance, so repeated clicks show the same form
             ' again.
             With frmDenSearch
-                ' A form must have TopLevel set to False before it can be added to another
-                ' control's Controls collection; adding a top-level form throws.
+                ' Shown as an MDI child of ShelfNeo; MdiParent places it in ShelfNeo's MDI area.
                 .TopLevel = False
                 .Location = New Point(500, 120)
-                ShelfNeo.Controls.Add(frmDenSearch)
                 .MdiParent = ShelfNeo
                 .Show()
                 .BringToFront()

@@ -95,13 +95,10 @@ Partial Public Class frmInpDen
                                     ByVal e As System.EventArgs)
         Try
             With frmDenSearch
-                ' TopLevel must be False before the form is added to ShelfNeo.Controls, because
-                ' Windows Forms throws when a top-level form is added as a child control.
+                ' Shown as an MDI child of ShelfNeo; MdiParent places it in ShelfNeo's MDI area,
+                ' and the position is measured from that area, not from the screen.
                 .TopLevel = False
-                ' As a child control, this position is measured from the client area of ShelfNeo,
-                ' not from the screen.
                 .Location = New System.Drawing.Point(500, 120)
-                ShelfNeo.Controls.Add(frmDenSearch)
                 .MdiParent = ShelfNeo
                 .Show()
                 .BringToFront()

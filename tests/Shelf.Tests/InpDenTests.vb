@@ -1,0 +1,238 @@
+Imports System.Reflection
+Imports Shelf.My
+
+''' <summary>Slip entry (伝票入力): purchase, payment and stock-issue slips on frmInpDen.</summary>
+Public Class InpDenTests
+    Private Shared dataDone As Boolean
+
+    Private Shared ReadOnly Property F As Shelf.frmInpDen
+        Get
+            Return MyProject.Forms.frmInpDen
+        End Get
+    End Property
+
+    ''' <summary>Starts the program, adds this area's masters once and opens 伝票入力 from the menu on the given tab.</summary>
+    Private Shared Sub Open(Optional ByVal tab As Integer = 0)
+        Program.FirstStart()
+        If Not dataDone Then
+            dataDone = True
+            Ui.Run(Sub() Shelf.FETCHCLS.exeSQL(
+                "insert into FT10 values('1','2001','二千一商店','ﾆｾﾝｲﾁ',' ',' ',' ',' ',' ',' ','31','131','1','1','1',0);" &
+                "insert into FT10 values('2','2002','二千二出庫先','ﾆｾﾝﾆ',' ',' ',' ',' ',' ',' ','31','131','1','1','1',0);" &
+                "insert into FS40 values('201','二分類');" &
+                "insert into FS30 values('20001','201','二号ねじ','ﾆｺﾞｳﾈｼﾞ','M2','本',0,100,0,'T2','1',' ',' ');" &
+                "insert into FS30 values('20002','201','二号ナット','ﾆｺﾞｳﾅｯﾄ','M2N','個',0,50,0,'T2','1',' ',' ');" &
+                "insert into FT47 values('2001','20001','201',120,'2026/01/05');" &
+                "insert into FS48 values('3','二備考');insert into BANK values('201','二銀行')"))
+        End If
+        Ui.Run(Sub()
+                   For Each item As ToolStripItem In MyProject.Forms.ShelfNeo.MenuStrip.Items
+                       If item.Text = "伝票入力(&I)" Then item.PerformClick()
+                   Next
+                   ' A click on the tab clears the page and shows the next number of that kind.
+                   F.DenTab.SelectedIndex = tab
+                   Raise(F.DenTab, "OnClick", EventArgs.Empty)
+                   F.cmbNen.SelectedItem = "2026"
+                   F.cmbMonth.SelectedItem = "02"
+                   F.cmbDay.SelectedItem = "10"
+               End Sub)
+    End Sub
+
+    ''' <summary>Raises a control's event as the user's mouse or keyboard does.</summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        c.GetType.GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType}, Nothing).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>Types a value into a box of the slip and presses a key there.</summary>
+    Private Shared Sub Key(ByVal name As String, ByVal text As String, Optional ByVal k As Keys = Keys.Enter)
+        Dim tb = F.Controls.Find(name, True)(0)
+        If text IsNot Nothing Then tb.Text = text
+        Raise(tb, "OnKeyDown", New KeyEventArgs(k))
+    End Sub
+
+    ''' <summary>Enters and saves a one-line purchase slip of supplier 2001 and returns its number.</summary>
+    Private Shared Function NewPurchase(ByVal code As String, ByVal qty As String) As Long
+        Dim denNo As Long
+        Ui.Run(Sub()
+                   Key("txtTrCode", "2001")
+                   Key("shiSyCode1", code)
+                   Key("shiSu1", qty)
+                   Key("shiTanka1", Nothing)
+                   denNo = CLng(F.txtDenNo.Text)
+                   F.btnSave.PerformClick()
+               End Sub, "Yes")
+        Return denNo
+    End Function
+
+    Private Shared Sub Pick(ByVal list As ListBox, ByVal text As String)
+        list.SelectedIndex = list.FindString(text)
+    End Sub
+
+    Private Shared Function Rows(ByVal kind As String, ByVal denNo As Long) As ArrayList
+        Dim list As New ArrayList
+        Shelf.FETCHCLS.fetchMei("select * from FZ50 where FZ50010 = '" & kind & "' and FZ50050 = " & denNo & " order by FZ50060", list)
+        Return list
+    End Function
+
+    <Fact>
+    Public Sub PurchaseSlipIsSavedWithTaxAndTotalRowsAndSupplierPrices()
+        Open()
+        Dim denNo As Long, zei As Long
+        Ui.Run(Sub()
+                   Key("txtTrCode", "2001")
+                   Assert.Equal("二千一商店", F.txtTrName.Text)
+                   Assert.Equal("伝票", F.txtTrZei.Text)
+                   Key("shiSyCode1", "20001")
+                   Assert.Equal("120.00", F.shiTanka1.Text)
+                   Key("shiSu1", "3")
+                   Key("shiTanka1", "130")
+                   Key("shiKin1", Nothing)
+                   Key("shiSyCode2", "20002")
+                   Key("shiSu2", "2")
+                   Key("shiTanka2", "55")
+                   Assert.Equal("500", F.shiSkei.Text)
+                   denNo = CLng(F.txtDenNo.Text)
+                   zei = CLng(F.shiZei.Text)
+                   F.btnSave.PerformClick()
+               End Sub, "Yes")
+        Assert.Contains("伝票書込みを実行します", Ui.Last(1)(0))
+        Dim r = Rows("3", denNo)
+        Assert.Equal(4, r.Count)
+        Assert.Equal({"20001", "20002", "zeicode", "合計"}, r.Cast(Of Object).Select(Function(x) CStr(x.FZ50120R)))
+        Assert.Equal({390L, 110L, zei, 500L + zei}, r.Cast(Of Object).Select(Function(x) CLng(x.FZ50200R)))
+        Assert.Equal("2026/02/10", r(0).FZ50040R)
+        Assert.Equal(99, r(3).FZ50060R)
+        Assert.Equal(denNo + 1, Shelf.FETCHCLS.GetDenNo(0))
+        Dim ft47 As New ArrayList
+        Shelf.FETCHCLS.fetchFT47("select * from FT47 where FT47010 = '2001' order by FT47020", ft47)
+        Assert.Equal({130.0F, 55.0F}, ft47.Cast(Of Object).Select(Function(x) CSng(x.FT47040R)))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentSlipIsSavedWithTheBillRowAndTotal()
+        Open(1)
+        Dim denNo As Long
+        Ui.Run(Sub()
+                   Key("txtTrCode", "2001")
+                   Key("harBikoh1", "二現金")
+                   Key("harKin1", "10000")
+                   Key("harKin5", "20000")
+                   Key("harTgDate", Nothing, Keys.F1)
+                   With MyProject.Forms.frmTgDate
+                       .cmbNen.SelectedItem = "2027" : .cmbMonth.SelectedItem = "03" : .cmbDay.SelectedItem = "31"
+                       .btnOk.PerformClick()
+                   End With
+                   Key("harTgNo", "T-2")
+                   Raise(F.harTgBkName, "OnDoubleClick", EventArgs.Empty)
+                   MyProject.Forms.frmBankSelect.btnOk.PerformClick()
+                   denNo = CLng(F.txtDenNo.Text)
+                   F.btnSave.PerformClick()
+               End Sub, "Yes")
+        Dim r = Rows("4", denNo)
+        Assert.Equal({"1", "5", "1"}, r.Cast(Of Object).Select(Function(x) CStr(x.FZ50020R)))
+        Assert.Equal({10000L, 20000L, 30000L}, r.Cast(Of Object).Select(Function(x) CLng(x.FZ50200R)))
+        Assert.Equal("二現金", r(0).FZ50230R)
+        Assert.Equal({"T-2", "二銀行", "2027/03/31"}, {r(1).FZ50120R, r(1).FZ50140R, r(1).FZ50240R})
+        Assert.Equal(99, r(2).FZ50060R)
+    End Sub
+
+    <Fact>
+    Public Sub StockIssueSlipWithoutDestinationTakesNamesFromTheProduct()
+        Open(2)
+        Dim denNo As Long
+        Ui.Run(Sub()
+                   Key("syuSyCode1", "20002")
+                   Assert.Equal("二号ナット", F.syuSyName1.Text)
+                   Key("syuSu1", "4")
+                   Key("syuBikoh1", "二出庫")
+                   denNo = CLng(F.txtDenNo.Text)
+                   F.btnSave.PerformClick()
+               End Sub, "Yes")
+        Dim r = Rows("5", denNo)
+        Assert.Equal(2, r.Count)
+        Assert.Equal({"20002", "二号ナット", "M2N", "個", "二出庫"}, {r(0).FZ50120R, r(0).FZ50140R, r(0).FZ50150R, r(0).FZ50160R, r(0).FZ50230R})
+        Assert.Equal(4.0F, r(0).FZ50180R)
+        Assert.Equal({99, 0}, {r(1).FZ50060R, CInt(r(1).FZ50200R)})
+        Assert.Equal("二出庫", r(1).FZ50140R)
+    End Sub
+
+    <Fact>
+    Public Sub FoundSlipIsShownAndSavingItReplacesItsRows()
+        Open()
+        Dim denNo = NewPurchase("20001", "1")
+        Dim nextNo = Shelf.FETCHCLS.GetDenNo(0)
+        Ui.Run(Sub()
+                   F.btnSearch.PerformClick()
+                   With MyProject.Forms.frmDenSearch
+                       Pick(.denlist, "2026/02/10  " & Format(denNo, "0000000000"))
+                       Assert.Contains("二千一商店", .denlist.Text)
+                       .btnOk.PerformClick()
+                       Assert.Equal(denNo, CLng(F.txtDenNo.Text))
+                       Assert.Equal({"2001", "20001", "1"}, {F.txtTrCode.Text, F.shiSyCode1.Text, F.shiSu1.Text})
+                       Key("shiSu1", "5")
+                       Key("shiTanka1", Nothing)
+                       F.btnSave.PerformClick()
+                       .btnCan.PerformClick()
+                   End With
+               End Sub, "Yes")
+        Assert.Contains("伝票上書きを実行します", Ui.Last(1)(0))
+        Dim r = Rows("3", denNo)
+        Assert.Equal(5.0F, r(0).FZ50180R)
+        Assert.Equal(3, r.Count)
+        Assert.Equal(nextNo, Shelf.FETCHCLS.GetDenNo(0))
+    End Sub
+
+    <Fact>
+    Public Sub SlipsAreBrowsedAndTheShownOneDeleted()
+        Open()
+        Dim a = NewPurchase("20001", "2")
+        Dim b = NewPurchase("20002", "3")
+        Ui.Run(Sub()
+                   F.btnBack.PerformClick()
+                   Assert.Equal(b, CLng(F.txtDenNo.Text))
+                   F.btnBack.PerformClick()
+                   Assert.Equal(a, CLng(F.txtDenNo.Text))
+                   Assert.Equal("20001", F.shiSyCode1.Text)
+                   F.btnNextAll.PerformClick()
+                   Assert.Equal(b, CLng(F.txtDenNo.Text))
+                   F.btnNext.PerformClick()
+                   F.btnDel.PerformClick()
+               End Sub, "OK", "Yes")
+        Assert.Contains("この方向にはデータがありません。", Ui.Last(2)(0))
+        Assert.Contains("仕入伝票を削除します、よろしいですか？", Ui.Last(1)(0))
+        Assert.Empty(Rows("3", b))
+        Assert.Equal(3, Rows("3", a).Count)
+        ' The next new slip gets a number of its own, not the one of a stored slip.
+        Ui.Run(Sub() Assert.Equal(Shelf.FETCHCLS.GetDenNo(0), CLng(F.txtDenNo.Text)))
+    End Sub
+
+    <Fact>
+    Public Sub IssueSlipsAreDeletedByDateRangeAndOtherKindsKept()
+        Open(2)
+        Ui.Run(Sub()
+                   Key("syuSyCode1", "20001")
+                   Key("syuSu1", "1")
+                   F.btnSave.PerformClick()
+               End Sub, "Yes")
+        Open()
+        Dim henpin As Long
+        Ui.Run(Sub()
+                   F.opHen.Checked = True
+                   henpin = NewPurchase("20002", "1")
+               End Sub)
+        Ui.Run(Sub()
+                   With MyProject.Forms.frmDenDel
+                       .Show()
+                       .cmbStartNen.SelectedItem = "2026" : .cmbStartMonth.SelectedItem = "02" : .cmbStartDay.SelectedItem = "01"
+                       .cmbEndNen.SelectedItem = "2026" : .cmbEndMonth.SelectedItem = "02" : .cmbEndDay.SelectedItem = "28"
+                       .RadioButton1.Checked = True
+                       .toolstripDel.PerformClick()
+                       .toolstripEnd.PerformClick()
+                   End With
+               End Sub, "Yes", "OK")
+        Assert.Contains("件の出庫伝票を削除します", Ui.Last(2)(0))
+        Dim left As New ArrayList
+        Assert.False(Shelf.FETCHCLS.fetchMei("select * from FZ50 where FZ50010 = '5' and FZ50040 like '2026/02/%'", left))
+        Assert.Equal("2", Rows("3", henpin)(0).FZ50020R)
+    End Sub
+End Class
