@@ -32,7 +32,9 @@ Public Class frmCalend
                 If COMMONMDL.setNen(frmInpDen.cmbNen, COMMONMDL.cnvReki(CType(e.Start, String)), False, False) Then
                     If COMMONMDL.setMdate(frmInpDen.cmbMonth, CType(e.Start, String), False) Then
                         If COMMONMDL.setDay(frmInpDen.cmbDay, CType(e.Start, String)) Then
-                            Me.Dispose()
+                            ' Close, not Dispose: it ends ShowDialog and gives the windows it
+                            ' disabled back.
+                            Me.Close()
                         Else
                             COMMONMDL.errProc("frmCalend-MonthCalend_DateSelected", "伝票日付設定に失敗しました。")
                         End If

@@ -187,8 +187,8 @@ Public Class frmDenDel
     '　「閉じる」ボタン
     Private Sub tolstripEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles toolstripEnd.Click
         Try
-            ' Disposing the form closes it.
-            Me.Dispose()                                                 '終了
+            ' Close, not Dispose: it ends ShowDialog and gives the windows it disabled back.
+            Me.Close()                                                   '終了
         Catch ex As Exception
             errProc("frmDenDel-toolstripEnd_Click", ex.ToString)
         End Try

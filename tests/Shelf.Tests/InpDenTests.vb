@@ -235,4 +235,89 @@ Public Class InpDenTests
         Assert.False(Shelf.FETCHCLS.fetchMei("select * from FZ50 where FZ50010 = '5' and FZ50040 like '2026/02/%'", left))
         Assert.Equal("2", Rows("3", henpin)(0).FZ50020R)
     End Sub
+
+    <Fact>
+    Public Sub PickersFillTheSlip()
+        Open()
+        Ui.Run(Sub()
+                   Raise(F.txtTrCode, "OnDoubleClick", EventArgs.Empty)
+                   With MyProject.Forms.frmTkSelect
+                       .tkTab.SelectedIndex = 1
+                       .cmbKana.SelectedIndex = 10
+                       .tkTab.SelectedIndex = 0
+                       Pick(.kenlist, "2001 ")
+                       .btnOk.PerformClick()
+                   End With
+                   Assert.Equal("二千一商店", F.txtTrName.Text)
+                   ' Products from each tab of the picker; the supplier tab is kept and reopened.
+                   For t As Integer = 0 To 4
+                       Key("shiSyCode" & (t + 1), Nothing, Keys.F1)
+                       With MyProject.Forms.frmSySelect
+                           If t < 4 Then .syTab.SelectedIndex = t
+                           If t >= 3 Then Raise(.chkTab, "OnClick", EventArgs.Empty)
+                           Pick(If(t = 1, .kanalist, If(t = 2, .bunlist, If(t >= 3, .tklist, .kenlist))), "20001 ")
+                           .btnOk.PerformClick()
+                       End With
+                       Assert.Equal("二号ねじ", F.Controls.Find("shiSyName" & (t + 1), True)(0).Text)
+                   Next
+                   Key("shiBikoh", Nothing, Keys.F1)
+                   With MyProject.Forms.frmBikoSelect
+                       .biklist.SelectedItem = "二備考"
+                       .btnOk.PerformClick()
+                   End With
+                   Assert.Equal("二備考", F.shiBikoh.Text)
+                   Raise(F, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+                   With MyProject.Forms.frmCalc
+                       For Each b In { .cmd1, .cmdAdd, .cmd2, .cmdEq}
+                           b.PerformClick()
+                       Next
+                       Assert.Equal("3", .txtAns.Text)
+                       .toolstripEnd.PerformClick()
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CalendarSetsTheSlipDate()
+        Open()
+        Ui.Run(Sub()
+                   Dim cal = MyProject.Forms.frmCalend
+                   Dim d As New Date(2026, 2, 20)
+                   ' The date is picked as soon as the modal calendar runs.
+                   AddHandler cal.Shown, Sub() cal.BeginInvoke(Sub() Raise(cal.MonthCalend, "OnDateSelected", New DateRangeEventArgs(d, d)))
+                   F.ToolStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "カレンダー(&C)").PerformClick()
+                   Assert.Equal({"2026", "02", "20"}, {F.cmbNen.Text, F.cmbMonth.Text, F.cmbDay.Text})
+                   Assert.True(MyProject.Forms.ShelfNeo.Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReenteredCodeKeepsTheTypedPriceAndAnIncompleteLineIsRefused()
+        Open()
+        Dim nextNo = Shelf.FETCHCLS.GetDenNo(0)
+        Ui.Run(Sub()
+                   Key("txtTrCode", "2001")
+                   Key("shiSyCode1", "20001")
+                   Key("shiSu1", "1")
+                   Key("shiTanka1", "99")
+                   Key("shiSyCode1", Nothing)
+                   Assert.Equal("99.00", F.shiTanka1.Text)
+                   Key("shiSyCode2", "20002")
+                   F.btnSave.PerformClick()
+               End Sub, "OK")
+        Assert.Contains("取引明細テキストに未入力項目があります。", Ui.Last(1)(0))
+        Assert.Equal(nextNo, Shelf.FETCHCLS.GetDenNo(0))
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAnUnsavedSlipCanBeRefused()
+        Open()
+        Ui.Run(Sub()
+                   Key("txtTrCode", "2001")
+                   Key("shiSyCode1", "20001")
+                   F.Close()
+                   Assert.True(F.Visible)
+               End Sub, "No")
+        Assert.Contains("入力途中の伝票があります", Ui.Last(1)(0))
+    End Sub
 End Class
