@@ -66,7 +66,7 @@ Partial Class frmBikoSelect
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmBikoSelect"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "備考選択"
         Me.ResumeLayout(False)
 

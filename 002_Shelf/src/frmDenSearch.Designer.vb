@@ -123,6 +123,7 @@ Partial Class frmDenSearch
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmDenSearch"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "伝票検索"
         Me.ResumeLayout(False)
         Me.PerformLayout()

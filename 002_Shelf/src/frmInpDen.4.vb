@@ -35,6 +35,7 @@ Partial Public Class frmInpDen
                     ' Windows Forms will not add a top-level form as a child control.
                     .TopLevel = False
                     ' The position is in this form's client coordinates.
+                    .StartPosition = FormStartPosition.Manual
                     .Location = New System.Drawing.Point(250, 150)
                     Me.Controls.Add(frmCalc)
                     .Show()

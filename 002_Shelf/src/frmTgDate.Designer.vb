@@ -126,7 +126,7 @@ Partial Class frmTgDate
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmTgDate"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "手形期日選択"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -143,7 +143,7 @@ Partial Class frmTkSelect
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmTkSelect"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.tkTab.ResumeLayout(False)
         Me.TabPage1.ResumeLayout(False)
         Me.TabPage2.ResumeLayout(False)
