@@ -199,7 +199,8 @@ Partial Module COMMONMDL
             ' Runs after the field filling whether or not the date or clear steps succeeded.
             With frmInpDen
                 'ウィンドウ処理
-                blnSearchFlag = True    'フラグ操作
+                ' Load (intSet) keeps the shown slip only when this Show first opens the form.
+                blnSearchFlag = Not .IsHandleCreated    'フラグ操作
                 ' The tab must be chosen before Show so the form opens on the page that was just
                 ' filled.
                 .DenTab.SelectedIndex = intdenSw - 2    'タブ選択

@@ -26,9 +26,7 @@ Public Class InpDenTests
                 "insert into FS48 values('3','二備考');insert into BANK values('201','二銀行')"))
         End If
         Ui.Run(Sub()
-                   For Each item As ToolStripItem In MyProject.Forms.ShelfNeo.MenuStrip.Items
-                       If item.Text = "伝票入力(&I)" Then item.PerformClick()
-                   Next
+                   MenuOpen()
                    ' A click on the tab clears the page and shows the next number of that kind.
                    F.DenTab.SelectedIndex = tab
                    Raise(F.DenTab, "OnClick", EventArgs.Empty)
@@ -36,6 +34,12 @@ Public Class InpDenTests
                    F.cmbMonth.SelectedItem = "02"
                    F.cmbDay.SelectedItem = "10"
                End Sub)
+    End Sub
+
+    Private Shared Sub MenuOpen()
+        For Each item As ToolStripItem In MyProject.Forms.ShelfNeo.MenuStrip.Items
+            If item.Text = "伝票入力(&I)" Then item.PerformClick()
+        Next
     End Sub
 
     ''' <summary>Raises a control's event as the user's mouse or keyboard does.</summary>
@@ -180,6 +184,12 @@ Public Class InpDenTests
         Assert.Equal(5.0F, r(0).FZ50180R)
         Assert.Equal(3, r.Count)
         Assert.Equal(nextNo, Shelf.FETCHCLS.GetDenNo(0))
+        ' Closed and opened again, the form starts a new slip.
+        Ui.Run(Sub()
+                   F.ToolStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "閉じる(&E)").PerformClick()
+                   MenuOpen()
+                   Assert.Equal(nextNo, CLng(F.txtDenNo.Text))
+               End Sub)
     End Sub
 
     <Fact>
