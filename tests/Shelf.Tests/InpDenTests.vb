@@ -18,7 +18,6 @@ Public Class InpDenTests
             dataDone = True
             Ui.Run(Sub() Shelf.FETCHCLS.exeSQL(
                 "insert into FT10 values('1','2001','二千一商店','ﾆｾﾝｲﾁ',' ',' ',' ',' ',' ',' ','31','131','1','1','1',0);" &
-                "insert into FT10 values('2','2002','二千二出庫先','ﾆｾﾝﾆ',' ',' ',' ',' ',' ',' ','31','131','1','1','1',0);" &
                 "insert into FS40 values('201','二分類');" &
                 "insert into FS30 values('20001','201','二号ねじ','ﾆｺﾞｳﾈｼﾞ','M2','本',0,100,0,'T2','1',' ',' ');" &
                 "insert into FS30 values('20002','201','二号ナット','ﾆｺﾞｳﾅｯﾄ','M2N','個',0,50,0,'T2','1',' ',' ');" &
@@ -225,11 +224,8 @@ Public Class InpDenTests
                    F.btnSave.PerformClick()
                End Sub, "Yes")
         Open()
-        Dim henpin As Long
-        Ui.Run(Sub()
-                   F.opHen.Checked = True
-                   henpin = NewPurchase("20002", "1")
-               End Sub)
+        Ui.Run(Sub() F.opHen.Checked = True)
+        Dim henpin = NewPurchase("20002", "1")
         Ui.Run(Sub()
                    With MyProject.Forms.frmDenDel
                        .Show()
