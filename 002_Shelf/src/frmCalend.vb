@@ -11,12 +11,12 @@ Public Class frmCalend
 
             Me.chkDateOn.Checked = True
 
-            ' The entry screen's year, month and day combo texts are joined with COMMONMDL.sMark
+            ' The entry screen's year (as 西暦), month and day combo texts are joined with COMMONMDL.sMark
             ' and parsed. If parsing fails, the catch reports it and the calendar keeps the date
             ' it already had.
             newDate = frmInpDen.cmbNen.Text & COMMONMDL.sMark & frmInpDen.cmbMonth.Text _
                       & COMMONMDL.sMark & frmInpDen.cmbDay.Text
-            Me.MonthCalend.SetDate(DateTime.Parse(newDate))
+            Me.MonthCalend.SetDate(DateTime.Parse(COMMONMDL.cnvSeireki(newDate)))
 
         Catch ex As Exception
             COMMONMDL.errProc("frmCalend-Load", ex.ToString)
@@ -32,7 +32,9 @@ Public Class frmCalend
                 If COMMONMDL.setNen(frmInpDen.cmbNen, COMMONMDL.cnvReki(CType(e.Start, String)), False, False) Then
                     If COMMONMDL.setMdate(frmInpDen.cmbMonth, CType(e.Start, String), False) Then
                         If COMMONMDL.setDay(frmInpDen.cmbDay, CType(e.Start, String)) Then
-                            Me.Dispose()
+                            ' Close, not Dispose: it ends ShowDialog and gives the windows it
+                            ' disabled back.
+                            Me.Close()
                         Else
                             COMMONMDL.errProc("frmCalend-MonthCalend_DateSelected", "伝票日付設定に失敗しました。")
                         End If

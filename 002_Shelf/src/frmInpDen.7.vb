@@ -357,11 +357,9 @@ Partial Public Class frmInpDen
             ' frmDenSearch is the form's default instance, so repeated clicks show the same form
             ' again.
             With frmDenSearch
-                ' A form must have TopLevel set to False before it can be added to another
-                ' control's Controls collection; adding a top-level form throws.
+                ' Shown as an MDI child of ShelfNeo; MdiParent places it in ShelfNeo's MDI area.
                 .TopLevel = False
                 .Location = New Point(500, 120)
-                ShelfNeo.Controls.Add(frmDenSearch)
                 .MdiParent = ShelfNeo
                 .Show()
                 .BringToFront()
@@ -376,13 +374,12 @@ Partial Public Class frmInpDen
         Try
             If e.KeyCode = Windows.Forms.Keys.F12 Or e.KeyCode = Windows.Forms.Keys.Left Then
                 If DenTab.SelectedIndex = 0 Then
-                    ' If no row is filled, the count is 0. No "shiKin0" control exists, so the
-                    ' lookup returns Nothing and the exception from Focus goes to errProc.
-                    shiPage.Controls("shiKin" & getLastInpGyoNo).Focus()
+                    ' With no row filled, the first row is focused.
+                    shiPage.Controls("shiKin" & Math.Max(getLastInpGyoNo, 1)).Focus()
                 ElseIf DenTab.SelectedIndex = 1 Then
                     harPage.Controls("harKin" & getLastInpGyoNo).Focus()
                 Else
-                    syuPage.Controls("syuSu" & getLastInpGyoNo).Focus()
+                    syuPage.Controls("syuSu" & Math.Max(getLastInpGyoNo, 1)).Focus()
                 End If
             End If
         Catch ex As Exception
