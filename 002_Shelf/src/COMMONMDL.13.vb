@@ -146,17 +146,17 @@ Partial Module COMMONMDL
 									'転送居残区分値は１
 									syaTasu = syaTasu + FZaikoR50Array(j).FZ50180R
 									'在庫金額に代入
-									Buy_Tasu = Buy_Tasu + 税抜金額計算(FZaikoR50Array(j).FS50040R, _
-									                  FZaikoR50Array(j).FS50170R, _
-									                  FZaikoR50Array(j).FS50200R)
+									Buy_Tasu = Buy_Tasu + 税抜金額計算(FZaikoR50Array(j).FZ50040R, _
+									                  FZaikoR50Array(j).FZ50170R, _
+									                  FZaikoR50Array(j).FZ50200R)
 								Else
 									'転送居残区分値は１以外
 									'＝減とする
 									syaTasu = syaTasu - FZaikoR50Array(j).FZ50180R
 									'在庫金額に代入
-									Buy_Tasu = Buy_Tasu - 税抜金額計算(FZaikoR50Array(j).FS50040R, _
-									                  FZaikoR50Array(j).FS50170R, _
-									                  FZaikoR50Array(j).FS50200R)
+									Buy_Tasu = Buy_Tasu - 税抜金額計算(FZaikoR50Array(j).FZ50040R, _
+									                  FZaikoR50Array(j).FZ50170R, _
+									                  FZaikoR50Array(j).FZ50200R)
 								End If
 							Else
 								売上原価 = cmp売上原価(Buy_Tasu, syokei, syaTasu, syokeiSuryo, True)
@@ -227,5 +227,94 @@ Partial Module COMMONMDL
 			' Rethrows with the original stack trace.
 			Throw
 		End Try
+	End Function
+	'***********************************************************************************
+	'*     処 理 名  : FZ50データ抽出
+	'*-----------------------------------------------------------------------------------
+	'*     備    考  : 在庫コードの明細を日付の範囲（両端を含む）で順に抜き出す。
+	'*                 日付は前後どちらで渡してもよい。endDate=Nothing は下限なし
+	'************************************************************************************
+	Public Function FZ50データ抽出(ByVal code As String, ByRef FZ50ArrayList As System.Collections.ArrayList, ByRef outArray As System.Collections.ArrayList, ByRef indexArray As System.Collections.ArrayList, ByVal startDate As String, ByVal endDate As String) As Boolean
+		Dim fromDate As String = ""
+		Dim toDate As String = startDate
+		Dim j As Long
+		Try
+			If endDate <> Nothing Then
+				If endDate < startDate Then
+					fromDate = endDate
+				Else
+					fromDate = startDate
+					toDate = endDate
+				End If
+			End If
+			outArray.Clear()
+			For j = 0 To FZ50ArrayList.Count - 1
+				If indexArray(j) = code AndAlso FZ50ArrayList(j).FZ50040R >= fromDate AndAlso FZ50ArrayList(j).FZ50040R <= toDate Then
+					outArray.Add(FZ50ArrayList(j))
+				End If
+			Next j
+			Return outArray.Count > 0
+		Catch ex As Exception
+			Throw
+		End Try
+	End Function
+
+	'***********************************************************************************
+	'*     処 理 名  : 入出庫明細売上原価添付
+	'*-----------------------------------------------------------------------------------
+	'*     備    考  : 当月の明細を移動平均で再計算し、出庫明細ごとの売上原価(FZ50190R)と
+	'*                 最後に次月繰越の評価単価を idoArrayList に入れる（在庫管理売上原価 Next と同じ計算）
+	'************************************************************************************
+	Public Function 入出庫明細売上原価添付(ByRef zaikoArrayList As System.Collections.ArrayList, ByVal strSQL As String, ByRef idoArrayList As System.Collections.ArrayList, ByVal i As Long) As Boolean
+		Dim meiArray As New System.Collections.ArrayList
+		Dim syaTasu, Buy_Tasu, syokei, syokeiSuryo As Single
+		Dim bPrUsed As Boolean
+		Dim kuri As New FETCHCLS.FZ50TYPE
+		Dim j As Long
+		Try
+			idoArrayList.Clear()
+			If FETCHCLS.fetchMei(strSQL, meiArray) = False Then Return False
+			'前月繰越（移動平均単価）
+			syaTasu = zaikoArrayList(i).zaiTasu + zaikoArrayList(i).zaiKuri
+			Buy_Tasu = cmpDec(CSng(syaTasu), CSng(zaikoArrayList(i).zaiIdoTanka))
+			For j = 0 To meiArray.Count - 1
+				If meiArray(j).FZ50010R = "3" Then
+					If meiArray(j).FZ50020R = "1" Then
+						syaTasu = syaTasu + meiArray(j).FZ50180R
+						Buy_Tasu = Buy_Tasu + 税抜金額計算(meiArray(j).FZ50040R, meiArray(j).FZ50170R, meiArray(j).FZ50200R)
+					Else
+						syaTasu = syaTasu - meiArray(j).FZ50180R
+						Buy_Tasu = Buy_Tasu - 税抜金額計算(meiArray(j).FZ50040R, meiArray(j).FZ50170R, meiArray(j).FZ50200R)
+					End If
+				Else
+					'出庫時点の売上原価
+					meiArray(j).FZ50190R = cmp売上原価(Buy_Tasu, syokei, syaTasu, syokeiSuryo, True)
+					syokeiSuryo = syokeiSuryo + meiArray(j).FZ50180R
+					syokei = syokei + CSng(cmpDec(CSng(meiArray(j).FZ50180R), meiArray(j).FZ50190R))
+					bPrUsed = True
+					idoArrayList.Add(meiArray(j))
+				End If
+			Next j
+			'次月繰越の評価単価
+			kuri.FZ50190R = System.Math.Abs(cmp売上原価(Buy_Tasu, syokei, syaTasu, syokeiSuryo, bPrUsed))
+			idoArrayList.Add(kuri)
+			Return True
+		Catch ex As Exception
+			Throw
+		End Try
+	End Function
+
+	'出庫明細（伝票区分・取引区分・伝票番号・行）の売上原価。無ければ0
+	Public Function 入出庫明細売上原価取得(ByVal idoArrayList As System.Collections.ArrayList, ByVal k1 As String, ByVal k2 As String, ByVal k3 As Long, ByVal k4 As Integer) As Single
+		For Each mei As FETCHCLS.FZ50TYPE In idoArrayList
+			If mei.FZ50010R = k1 And mei.FZ50020R = k2 And mei.FZ50050R = k3 And mei.FZ50060R = k4 Then Return mei.FZ50190R
+		Next
+		Return 0
+	End Function
+
+	'次月繰越の評価単価（入出庫明細売上原価添付の最後）
+	Public Function 最終売上原価取得(ByVal idoArrayList As System.Collections.ArrayList) As Single
+		If idoArrayList.Count = 0 Then Return 0
+		Return idoArrayList(idoArrayList.Count - 1).FZ50190R
 	End Function
 End Module

@@ -126,7 +126,7 @@ Partial Module COMMONMDL
                         sqlStmt &= "'" & Replace(tanaDate, "'", "''") & "',"
                         sqlStmt &= "'" & Replace(s30Data(ii).FS30010R & "", "'", "''") & "',"
                         sqlStmt &= "'" & Replace(s30Data(ii).FS30020R & "", "'", "''") & "',"
-                        sqlStmt &= "'" & Replace(s30Data(ii).FS30110R & "", "'", "''") & "',"
+                        sqlStmt &= "'" & Replace(s30Data(ii).FS30100R & "", "'", "''") & "',"
                         sqlStmt &= 0 & ","
                         sqlStmt &= zaiTanka & ","
                         sqlStmt &= 0 & ","

@@ -59,26 +59,26 @@ Partial Module COMMONMDL
                 inpDateArray = Split(inpDate, sMark)
                 If FETCHCLS.FZ60Set(cnvSeireki(inpDate), zaikoArrayList, ADDATE) = True Then
                     If FETCHCLS.zaikoSyu(cnvSeireki(inpDate), cnvSeireki(ADDATE)) = True Then
-                        ' FC00180Z equal to "31" gives a range ending on the month's last day;
-                        ' otherwise the range runs from the day after FC00180Z to FC00180Z one
+                        ' FC00280Z equal to "31" gives a range ending on the month's last day;
+                        ' otherwise the range runs from the day after FC00280Z to FC00280Z one
                         ' month on.
-                        If FC00180Z = lastDay Then
+                        If FC00280Z = lastDay Then
                             fromDate = DateAdd("m", 1, cnvSeireki(ADDATE))
                             ' Obuff maps month number minus one to that month's last day, the
                             ' month being the second part of inpDate split by sMark. February maps
                             ' to "29" in every year.
                             toDate = cnvSeireki(inpDate) & sMark & Obuff(CInt(inpDateArray(1)) - 1)
                         Else
-                            fromDate = DateAdd("d", 1, ADDATE & sMark & FC00180Z)
-                            toDate = DateAdd("m", 1, cnvSeireki(inpDate) & sMark & FC00180Z)
+                            fromDate = DateAdd("d", 1, ADDATE & sMark & FC00280Z)
+                            toDate = DateAdd("m", 1, cnvSeireki(inpDate) & sMark & FC00280Z)
                         End If
                     Else
-                        If FC00180Z = lastDay Then
+                        If FC00280Z = lastDay Then
                             fromDate = cnvSeireki(inpDate) & sMark & "01"
                             toDate = cnvSeireki(inpDate) & sMark & Obuff(CInt(inpDateArray(1)) - 1)
                         Else
-                            fromDate = DateAdd("d", 1, cnvSeireki(inpDate) & sMark & FC00180Z)
-                            toDate = DateAdd("m", 1, cnvSeireki(inpDate) & sMark & FC00180Z)
+                            fromDate = DateAdd("d", 1, cnvSeireki(inpDate) & sMark & FC00280Z)
+                            toDate = DateAdd("m", 1, cnvSeireki(inpDate) & sMark & FC00280Z)
                         End If
                     End If
                     SQLSTR = Nothing
@@ -96,7 +96,7 @@ Partial Module COMMONMDL
                     If FC00280Z = lastDay Then
                         SQLSTR = SQLSTR & cnvSeireki(inpDate) & sMark & Obuff(CInt(inpDateArray(1)) - 1) & "'"
                     Else
-                        lastDayW = cnvSeireki(inpDate) & sMark & FC00180Z
+                        lastDayW = cnvSeireki(inpDate) & sMark & FC00280Z
                         SQLSTR = SQLSTR & lastDayW & "'"
                     End If
                     SQLSTR = SQLSTR & " order by FZ50120,FZ50040,FZ50010 DESC,FZ50050,FZ50060"

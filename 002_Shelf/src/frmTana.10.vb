@@ -16,13 +16,12 @@ Partial Public Class frmTana
             prtDoc = New PrintDocument
 
             'PaperSizeオブジェクトの宣言と取得
-            Dim gSize As New PaperSize
+            Dim gSize As PaperSize = Nothing
 
             With prtDoc.PrinterSettings
 
                 ' ps is typed Object and read late bound, which needs Option Strict Off. The first
-                ' name containing B4 wins. If none matches, gSize stays the newly constructed
-                ' PaperSize.
+                ' name containing B4 wins. If none matches, the printer's default size is kept.
                 For Each ps As Object In .PaperSizes
                     If ps.PaperName Like "*B4*" Then 'B4というページサイズを探す）
                         gSize = ps
@@ -33,7 +32,7 @@ Partial Public Class frmTana
             End With
 
             'PaperSizeの設定
-            prtDoc.DefaultPageSettings.PaperSize = gSize
+            If gSize IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = gSize
 
             'Fontオブジェクト
             prtFont = New Font("ＭＳ 明朝", 12)

@@ -307,7 +307,7 @@ Partial Public Class frmTana
     '　　　　　（in）e         - イベント発生時の状況
     '　戻値：なし
     '************************************************************************************************
-    Private Sub chkAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAll.Click
         Try
             If chkAll.Checked = True Then
                 ' Setting index 0 throws if the shelf lists are empty. This is the case after a

@@ -142,7 +142,7 @@ exitFunc:
                     blnTanaExist = tanaDataExist() ' 前回棚卸データ存在チェック
 
                     ' 現在庫レコードを全件取り込み
-                    If cmpZaiko(selDate(), startCodeSet(), endCodeSet(), CStr(Me.tanaPage.SelectedIndex + 1), zaikoArrayList) Then
+                    If cmpZaiko(selDate(), startCodeSet(), endCodeSet(), IIf(opTana.Checked, "3", IIf(opBun.Checked, "2", "1")), zaikoArrayList) Then
 
                         ' This code list runs parallel to zaikoArrayList, so an IndexOf position
                         ' is also the position of the stock record; a duplicated code always

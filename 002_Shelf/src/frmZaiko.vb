@@ -661,9 +661,9 @@ Public Class frmZaiko
                                 tgDate = DateAdd("m", 1, (cnvSeireki(stTana)))
                                 endDate = selDate + sMark + monthArray(CInt(keiMonthArray(1)) - 1)
                             Else
-                                ' This goes one month back, then one day on. A closing date of 20
-                                ' May gives a tgDate of 21 April.
-                                tgDate = DateAdd("m", -1, (stTana + sMark + FC00280Z))
+                                ' The day after the closing day of the stTana month. A closing date
+                                ' of 20 May gives a tgDate of 21 May.
+                                tgDate = stTana + sMark + FC00280Z
                                 tgDate = DateAdd("d", 1, (tgDate))
                                 endDate = selDate + sMark + FC00280Z
                             End If
@@ -1784,44 +1784,7 @@ Public Class frmZaiko
     Private Sub toolStripMenuSet(ByVal toolStripName As ToolStrip)
 
         Try
-
-            ' 検索
-            With Me.toolStripItemSearch
-                .Text = "検索(&S)"
-                ' A missing icon file throws here. The Catch logs it, and the items after it and
-                ' every Click handler are then not added, since AddHandler runs last.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
-            End With
-            toolStripName.Items.Add(Me.toolStripItemSearch)
-
-            ' 印刷
-            Me.toolStripItemPrint.Text = "印刷(&I)"
-            Me.toolStripItemPrintPreView.Text = "プレビュー(&V)"
-            With Me.toolStripDropDownPrint
-                .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
-                .DropDownItems.Add(Me.toolStripItemPrint)
-                .DropDownItems.Add(Me.toolStripItemPrintPreView)
-            End With
-            toolStripName.Items.Add(Me.toolStripDropDownPrint)
-
-            ' エクセル
-            With Me.toolStripItemExcel
-                .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
-            End With
-            toolStripName.Items.Add(Me.toolStripItemExcel)
-
-
-            ' セパレーター
-            toolStripName.Items.Add(Me.toolStripSep)
-
-            ' 終了（閉じる）
-            With Me.toolStripItemEnd
-                .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
-            End With
-            toolStripName.Items.Add(Me.toolStripItemEnd)
+            toolStripItemsSet(toolStripName, Me.toolStripItemSearch, Me.toolStripDropDownPrint, Me.toolStripItemPrint, Me.toolStripItemPrintPreView, Me.toolStripItemExcel, Me.toolStripSep, Me.toolStripItemEnd)
 
             ' クリックイベントを紐づける
             AddHandler Me.toolStripItemSearch.Click, AddressOf toolstripSearch_Click
@@ -1835,6 +1798,51 @@ Public Class frmZaiko
             Call errProc("frmNpShiire-toolStripMenuSet", ex.ToString)
 
         End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' 在庫管理表・入出庫台帳の共通ツールバー（検索・印刷・エクセル・閉じる）を並べる
+    ''' </summary>
+    Friend Shared Sub toolStripItemsSet(ByVal toolStripName As ToolStrip, ByVal toolStripItemSearch As ToolStripButton, ByVal toolStripDropDownPrint As ToolStripDropDownButton, ByVal toolStripItemPrint As ToolStripMenuItem, ByVal toolStripItemPrintPreView As ToolStripMenuItem, ByVal toolStripItemExcel As ToolStripButton, ByVal toolStripSep As ToolStripSeparator, ByVal toolStripItemEnd As ToolStripButton)
+
+            ' 検索
+            With toolStripItemSearch
+                .Text = "検索(&S)"
+                ' A missing icon file throws here. The Catch logs it, and the items after it and
+                ' every Click handler are then not added, since AddHandler runs last.
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
+            End With
+            toolStripName.Items.Add(toolStripItemSearch)
+
+            ' 印刷
+            toolStripItemPrint.Text = "印刷(&I)"
+            toolStripItemPrintPreView.Text = "プレビュー(&V)"
+            With toolStripDropDownPrint
+                .Text = "印刷(&P)"
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
+                .DropDownItems.Add(toolStripItemPrint)
+                .DropDownItems.Add(toolStripItemPrintPreView)
+            End With
+            toolStripName.Items.Add(toolStripDropDownPrint)
+
+            ' エクセル
+            With toolStripItemExcel
+                .Text = "エクセル(&X)"
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
+            End With
+            toolStripName.Items.Add(toolStripItemExcel)
+
+
+            ' セパレーター
+            toolStripName.Items.Add(toolStripSep)
+
+            ' 終了（閉じる）
+            With toolStripItemEnd
+                .Text = "閉じる(&E)"
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
+            End With
+            toolStripName.Items.Add(toolStripItemEnd)
 
     End Sub
 End Class

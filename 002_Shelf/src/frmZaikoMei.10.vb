@@ -68,7 +68,7 @@ Partial Public Class frmZaikoMei
                 .Cells(3, 1).Value = "伝票日付"
                 .Cells(3, 2).Value = "伝票No"
                 .Cells(3, 3).Value = "区分"
-                .Cells(3, 4).Value = "備考"
+                .Cells(3, 4).Value = "取引先"
                 .Cells(3, 5).Value = "入庫数"
                 .Cells(3, 6).Value = "単価"
                 .Cells(3, 7).Value = "金額"
@@ -76,7 +76,7 @@ Partial Public Class frmZaikoMei
                 .Cells(3, 9).Value = "原単価"
                 .Cells(3, 10).Value = "原価金額"
                 .Cells(3, 11).Value = "差引数"
-                .Cells(3, 12).Value = "取引先;在庫金額"
+                .Cells(3, 12).Value = "備考;在庫金額"
                 .Cells(4, 4).Value = "【前月繰越】(評価単価:" & Format(zaikoArrayList(i).zaiIdoTanka, "#####0.00") & ")"
                 .Cells(4, 11).Value = Format(zanSu, "###,##0")
                 ' The carry-over amount comes from the carried-over quantity and the item's

@@ -260,6 +260,21 @@ Partial Public Class frmZaikoMei
         End Try
     End Sub
 
+    Private Sub toolStripMenuSet(ByVal toolStripName As ToolStrip)
+        Try
+            ' 在庫管理表と同じツールバー
+            frmZaiko.toolStripItemsSet(toolStripName, toolStripItemSearch, toolStripDropDownPrint, toolStripItemPrint, toolStripItemPrintPreView, toolStripItemExcel, toolStripSep, toolStripItemEnd)
+
+            AddHandler toolStripItemSearch.Click, AddressOf toolstripSearch_Click
+            AddHandler toolStripItemPrint.Click, AddressOf toolstripPrintPut_Click
+            AddHandler toolStripItemPrintPreView.Click, AddressOf toolstripPrintPreVeiw_Click
+            AddHandler toolStripItemExcel.Click, AddressOf toolstripExcel_Click
+            AddHandler toolStripItemEnd.Click, AddressOf toolstripEnd_Click
+        Catch ex As Exception
+            Call errProc("frmZaikoMei-toolStripMenuSet", ex.ToString)
+        End Try
+    End Sub
+
     Private Sub zaiView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles zaiView.Click
         Dim selItem As New ListViewItem
         Try
@@ -304,7 +319,7 @@ Partial Public Class frmZaikoMei
     Private Function daiPrint(ByRef zaiData As ArrayList, ByVal i As Integer) As Boolean
         Try
             If zaiView.CheckedItems.Count = 0 Then
-                If chkAll.Checked = True Then
+                If chkAll.Checked = True Or opCode.Checked = False Then
                     If zaiData(i).zaiNyu <> 0 Or zaiData(i).zaiSyu <> 0 Then
                         Return True
                     Else

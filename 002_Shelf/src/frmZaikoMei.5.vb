@@ -72,7 +72,7 @@ Partial Public Class frmZaikoMei
                 tempChar += " and '" & syrec.endDay & "'"
                 ' Rows with FZ50060 = 99 are excluded here and again in the per-item query.
                 tempChar += " and FZ50060 <> " & 99
-                If Not chkAll.Checked Then   '全選択？（全選択の場合、ALL分類含め表示。それ以外は全分類ソート条件に含めない）
+                If Not chkAll.Checked And opCode.Checked Then   '全選択？（全選択の場合、ALL分類含め表示。それ以外は全分類ソート条件に含めない）
                     ' Only the first 13 characters of the combo text are the code; single
                     ' quotes are doubled so they cannot end the SQL literal.
                     tempChar += " and FZ50120 between '" & Replace(Trim(Strings.Left(cmbStart.Text, 13)), "'", "''") & "'"
@@ -195,7 +195,7 @@ Partial Public Class frmZaikoMei
                                                 bunruiName = Nothing
                                                 ' Kind "5" looks up the syukei table; every other
                                                 ' kind uses bunrui.
-                                                If XlsapmaxData(recData).FZ50020R = "5" Then
+                                                If XlsapmaxData(recData).FZ50010R = "5" Then
                                                     syukeiIdx = syukeiCode.IndexOf(XlsapmaxData(recData).FZ50070R)
                                                     If syukeiIdx <> -1 Then
                                                         bunruiName = syukei(syukeiIdx).FT10030R

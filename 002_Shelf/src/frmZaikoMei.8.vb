@@ -61,7 +61,7 @@ Partial Public Class frmZaikoMei
             ' Rows with FZ50060 = 99 are left out here and in both per-item queries, so the
             ' existence check matches what is later exported.
             strSQL = strSQL + " and FZ50060 <> " & 99
-            If chkAll.Checked = False Then
+            If chkAll.Checked = False And opCode.Checked Then
                 ' Only the first 13 characters of each combo box are used, trimmed, with quotes
                 ' doubled for the SQL literal.
                 strSQL = strSQL + " and FZ50120 between '" & Trim(VB.Left(cmbStart.Text, 13)).Replace("'", "''") & "'"
