@@ -100,8 +100,10 @@ Public Class ZaikoTests
         Return If(list.Count = 0, Nothing, list(0))
     End Function
 
-    Private Shared Sub ClearExcel()
-        If Directory.Exists(Path.Combine(Ui.AppPath, "excel")) Then Directory.Delete(Path.Combine(Ui.AppPath, "excel"), True)
+    Private Shared Sub ClearExcel(ParamArray sheets() As String)
+        For Each sheet In sheets
+            File.Delete(Path.Combine(Ui.AppPath, "excel", sheet & ".txt"))
+        Next
     End Sub
 
     <Fact>
@@ -121,7 +123,7 @@ Public Class ZaikoTests
                    doc.Print()
                    Assert.Equal(2, pages.GetPreviewPageInfo.Length)
                End Sub)
-        ClearExcel()
+        ClearExcel("Sheet1")
         Ui.Run(Sub() Tool(f, "エクセル(&X)").PerformClick(), "Yes", "OK")
         Assert.Contains(vbLf & "60001" & vbTab & "在庫テスト１" & vbTab & "601" & vbTab & "6A" & vbTab & "6" & vbTab, Excel("Sheet1"))
     End Sub
@@ -157,7 +159,7 @@ Public Class ZaikoTests
         Dim r = Row(f.tanaPrintView, "60002").Split("|"c)
         Assert.Equal({"8", "7", "-1", "200.00"}, r.Skip(4).Take(4).ToArray)
         Assert.Equal("-200", r(10))
-        ClearExcel()
+        ClearExcel("Sheet1")
         Ui.Run(Sub() Tool(f, "エクセル(&X)").PerformClick(), "Yes", "OK")
         Assert.Contains(vbLf & "60002" & vbTab & "在庫テスト２" & vbTab & "601" & vbTab & "6B" & vbTab & "8" & vbTab & "7" & vbTab & "-1" & vbTab & "200.00", Excel("Sheet1"))
     End Sub
@@ -192,7 +194,7 @@ Public Class ZaikoTests
                    Tool(f, "プレビュー(&V)").PerformClick()
                End Sub, "Yes")
         Assert.Contains("[0]" & vbTab & "コード=60001" & vbTab & "商品名=在庫テスト１" & vbTab & "繰越数=0" & vbTab & "繰越金額=0" & vbTab & "入庫数=10" & vbTab & "出庫数=4" & vbTab & "在庫数=6" & vbTab & "評価単価=100.00" & vbTab & "在庫金額=600", ReadOut("ZAIKO.txt"))
-        ClearExcel()
+        ClearExcel("Sheet1")
         Ui.Run(Sub() Tool(f, "エクセル(&X)").PerformClick(), "Yes", "OK")
         Assert.Contains(vbLf & String.Join(vbTab, "60001", "在庫テスト１", "0", "0", "10", "4", "6", "100.00", "600"), Excel("Sheet1"))
         Ui.Run(Sub() Tool(f, "閉じる(&E)").PerformClick())
@@ -229,7 +231,7 @@ Public Class ZaikoTests
         Dim report = ReadOut("ZAIKOMEI.txt")
         Assert.Contains("[2]" & vbTab & "伝票日付=2026/06/10" & vbTab & "伝票番号=600003" & vbTab & "取引=出庫" & vbTab & "出庫数量=4" & vbTab & "差引数量=6", report)
         Assert.Contains("商品名=(60002        ) 在庫テスト２", report)
-        ClearExcel()
+        ClearExcel("在庫テスト１", "在庫テスト２")
         Ui.Run(Sub() Tool(f, "エクセル(&X)").PerformClick(), "Yes", "OK")
         Assert.Contains(vbLf & String.Join(vbTab, "2026/06/10", "600003", "出庫", "", "", "4", "6"), Excel("在庫テスト１"))
         Assert.Contains("【次月繰越】(評価単価:200.00)" & vbTab & vbTab & vbTab & "8", Excel("在庫テスト２"))
@@ -250,7 +252,7 @@ Public Class ZaikoTests
             Dim report = ReadOut("ZAIKOMEI_IDO.txt")
             Assert.Contains("取引=出庫" & vbTab & "出庫数量=2" & vbTab & "出庫単価=200.00" & vbTab & "出庫金額=400", report)
             Assert.Contains("取引先名=【次月繰越】(評価単価:    237.50)" & vbTab & "差引数量=8" & vbTab & "備考=(在庫金額1,900)", report)
-            ClearExcel()
+            ClearExcel("在庫テスト２")
             Ui.Run(Sub() Tool(f, "エクセル(&X)").PerformClick(), "Yes", "OK")
             Dim sheet = Excel("在庫テスト２")
             Assert.Contains(vbTab & "2" & vbTab & "200.00" & vbTab & "400" & vbTab & "3" & vbTab, sheet)
