@@ -58,7 +58,7 @@ Partial Public Class frmNpShiire
         Try
             '仕入先取得
             sql = "select * from FT10 where FT10010 = '1'"
-            sql = sql & " order by FS10010"
+            sql = sql & " order by FT10020"
             If FETCHCLS.fetchFT10(sql, FT10ArrayList) = True Then
 
                 For i = 0 To FT10ArrayList.Count - 1

@@ -39,7 +39,7 @@ Partial Public Class frmNpShiire
 
         Try
             strSql = "select * from FT10 where FT10010 = '1'"
-            strSql = strSql & " order by FS10010"
+            strSql = strSql & " order by FT10020"
 
             If FETCHCLS.fetchFT10(strSql, fCache) = True Then
                 For i = 0 To fCache.Count - 1
@@ -110,7 +110,7 @@ Partial Public Class frmNpShiire
                         ' category name stays blank.
                         titleDai = titleCache.IndexOf(npView.Item(i).viewCode)
                         If titleDai <> -1 Then
-                            xlsht.Cells(goukeiCol, 2).Value = fCache(titleDai).FS10030R
+                            xlsht.Cells(goukeiCol, 2).Value = fCache(titleDai).FT10030R
                         End If
                         xlsht.Cells(goukeiCol, 3).Value = Format(npView.Item(i).viewdKin, "###,##0")
                         xlsht.Cells(goukeiCol, 4).Value = Format(npView.Item(i).viewmKin, "###,##0")
