@@ -43,6 +43,9 @@ Partial Public Class frmNpShiire
 								'仕入先
 								shiLVItem.SubItems.Add(FT10ArrayList.Item(CInt(shiDenpNo)).FT10030R)
 								shiLVItem.SubItems.Add(Strings.Left(zeiName(FT10ArrayList.Item(CInt(shiDenpNo)).FT10130R, False), 1))
+							Else
+								shiLVItem.SubItems.Add("") '仕入先
+								shiLVItem.SubItems.Add("")
 							End If
 						Else
 							shiLVItem.Text = ""  '仕入日付

@@ -84,6 +84,8 @@ Partial Public Class frmNpShiire
                                 j = FT10IndexArray.IndexOf(FZ50Edit(i).FZ50070R)
                                 If j <> -1 Then
                                     lsi.SubItems.Add(FT10ArrayList(CInt(j)).FT10030R)
+                                Else
+                                    lsi.SubItems.Add("")
                                 End If
                             Else
                                 lsi.Text = ""
