@@ -165,7 +165,7 @@ Partial Public Class frmNpShiire
                             xlWS.Cells(lngRow, 10).Value = Format(cmpMark(CStr(FZ50ArrayList(I).FZ50010R), CStr(FZ50ArrayList(I).FZ50020R)) * FZ50ArrayList.Item(I).FZ50180R, editSu(0))
                             xlWS.Cells(lngRow, 11).Value = FZ50ArrayList.Item(I).FZ50160R
                             xlWS.Cells(lngRow, 12).Value = Format(FZ50ArrayList.Item(I).FZ50190R, "#####0.00")     '売上率
-                            If FZ50ArrayList.Item(I).FZ50010R = "1" And (FZ50ArrayList.Item(I).FZ50020R = "2" Or FZ50ArrayList.Item(I).FZ50020R = "3") Then
+                            If FZ50ArrayList.Item(I).FZ50010R = "3" And (FZ50ArrayList.Item(I).FZ50020R = "2" Or FZ50ArrayList.Item(I).FZ50020R = "3") Then
                                 'セルのフォントを変える（*値引'=3　*返品'=2）
                                 xlWS.Range(xlWS.Cells(lngRow, 13), xlWS.Cells(lngRow, 13)).Font.ColorIndex = 3
                             Else
