@@ -266,10 +266,12 @@ Partial Public Class frmNpShiire
         Dim strMsg As String = Nothing
         Dim bln As Boolean = True
         ' For the monitor tabs the FZ50 rows are fetched again for the current date range, so the
-        ' export follows the current combo values rather than the last display. This call is
-        ' outside the Try, so an exception from it is not handled here.
+        ' export follows the current combo values rather than the last display, and the list the
+        ' double-click reads is rebuilt from them. These calls are outside the Try, so an exception
+        ' from them is not handled here.
         If NpPage.SelectedIndex >= 1 And NpPage.SelectedIndex <= 3 Then
             bln = GetDispData()
+            intFunc(False)
         End If
         Try
             strMsg = MsgBox(winMsg(NpPage.SelectedIndex) _
