@@ -200,11 +200,9 @@ Partial Public Class frmNpShiire
                 '日報/月報（商品別）
                 '************************
             Else
-                If NpPage.SelectedIndex = 3 Then    '仕入先別
+                If NpPage.SelectedIndex = 4 Then    '仕入先別
                     e.HasMorePages = NpShiprintMei(npViewSh)
                 Else                                '商品別
-                    ' Any tab index not matched above prints the per-product list held in
-                    ' npViewSy.
                     e.HasMorePages = NpSyShiprintMei(npViewSy)
                 End If
             End If
@@ -218,10 +216,10 @@ Partial Public Class frmNpShiire
     Private Function intPrint() As Boolean
         Try
             prtDoc = New System.Drawing.Printing.PrintDocument
-            Dim prtSize As New System.Drawing.Printing.PaperSize
+            Dim prtSize As System.Drawing.Printing.PaperSize = Nothing
             With prtDoc.PrinterSettings
-                ' The first paper whose name contains B4 is used. When none matches, the PaperSize
-                ' created above is assigned unchanged.
+                ' The first paper whose name contains B4 is used. When none matches, the printer's
+                ' default paper stays.
                 For Each item In .PaperSizes
                     If item.PaperName Like "*B4*" Then
                         prtSize = item
@@ -229,7 +227,7 @@ Partial Public Class frmNpShiire
                     End If
                 Next
             End With
-            prtDoc.DefaultPageSettings.PaperSize = prtSize
+            If prtSize IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = prtSize
             prtFont = New Font("ＭＳ 明朝", 12)
             ' The landscape setting applies to every page, including those shown in the preview.
             prtDoc.DefaultPageSettings.Landscape = True
