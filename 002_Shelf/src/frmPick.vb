@@ -75,13 +75,13 @@ Public Class frmPick
 
             '得意先マスタデータを取得する
             strSQL = "select * from FT10 where FT10010 = '2'"
-            strSQL = strSQL & " order by FT10010"
+            strSQL = strSQL & " order by FT10020"
             If FETCHCLS.fetchFT10(strSQL, al) = False Then
                 Exit Function
             Else
                 For i = 0 To al.Count - 1
-                    cmbStart.Items.Add(al(i).FT10010R.PadRight(13) & VB.Left(al(i).FT10030R, 10))
-                    cmbEnd.Items.Add(al(i).FT10010R.PadRight(13) & VB.Left(al(i).FT10030R, 10))
+                    cmbStart.Items.Add(al(i).FT10020R.PadRight(13) & VB.Left(al(i).FT10030R, 10))
+                    cmbEnd.Items.Add(al(i).FT10020R.PadRight(13) & VB.Left(al(i).FT10030R, 10))
 
                 Next i
                 cmbStart.SelectedIndex = 0
@@ -651,7 +651,7 @@ Public Class frmPick
         Dim prtPaper As System.Drawing.Printing.PaperSize
         Try
             prtDoc = New System.Drawing.Printing.PrintDocument ' プリントドキュメントオブジェクトを生成
-            prtPaper = New System.Drawing.Printing.PaperSize
+            prtPaper = Nothing
             '*** B4サイズを取得 ***
             '定義済み用紙サイズの取得
             With prtDoc.PrinterSettings
@@ -665,7 +665,7 @@ Public Class frmPick
                     End If
                 Next
             End With
-            prtDoc.DefaultPageSettings.PaperSize = prtPaper
+            If prtPaper IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = prtPaper
 
             prtFont = New System.Drawing.Font("ＭＳ 明朝", 12)   ' プリントフォント
             prtDoc.DefaultPageSettings.Landscape = True     ' true:横 false:縦
