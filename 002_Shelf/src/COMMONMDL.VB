@@ -619,6 +619,44 @@ Pass1:
 
     End Function
     ''' <summary>
+    '''　元帳の期間指定：開始年月の開始日から終了年月の終了日までを返す
+    ''' </summary>
+    ''' <param name="nen" >開始年（コンボの表示）</param>
+    ''' <param name="toNen" >終了年（コンボの表示）</param>
+    ''' <param name="ftoDay" >開始日、終了日を返す</param>
+    Public Function 元帳startEnd(ByVal nen As String, ByVal month As String, ByVal toNen As String, ByVal toMonth As String, ByRef ftoDay As fromToDate) As Boolean
+        Dim wkDate As New fromToDate
+        Try
+            If fromToSet(cnvSeireki(nen & sMark & month), wkDate) = False Then Return False
+            ftoDay.startDay = wkDate.startDay
+            If fromToSet(cnvSeireki(toNen & sMark & toMonth), wkDate) = False Then Return False
+            ftoDay.endDay = wkDate.endDay
+            元帳startEnd = True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+    ''' <summary>
+    '''　期首月の開始日から指定月の終了日までを返す（累計用）
+    ''' </summary>
+    ''' <param name="inpDate" >西暦の年月（yyyy/mm）</param>
+    ''' <param name="ftoDay" >開始日、終了日を返す</param>
+    ''' <param name="sw" >呼出し元はすべてFalse</param>
+    Public Function fromToEnd(ByVal inpDate As String, ByRef ftoDay As fromToDate, ByVal sw As Boolean) As Boolean
+        Dim buf1() As String = VB.Split(inpDate, sMark, -1)
+        Dim wkDate As New fromToDate
+        Try
+            '期首月（決算月の翌月）
+            If fromToSet(Format(DateAdd("m", 1 - CInt(keiM(buf1(1))), buf1(0) & sMark & buf1(1) & sMark & "01"), "yyyy/MM"), wkDate) = False Then Return False
+            ftoDay.startDay = wkDate.startDay
+            If fromToSet(inpDate, wkDate) = False Then Return False
+            ftoDay.endDay = wkDate.endDay
+            fromToEnd = True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+    ''' <summary>
     '''　２月の日数を返す（閏年：29、平年：28）
     ''' </summary>
     ''' <param name="inpNen" >年（西暦または元号付きの表示年）</param>

@@ -109,8 +109,7 @@ Partial Public Class frmshMoto
                                                 FZ50ArrayList.Item(j).FZ50200R,
                                                 FZ50ArrayList.Item(j).FZ50170R,
                                                 zeiAreaR, False, 0, zeiAreaR.Count - 1, True) = False Then
-                                    mZeiCmp = False
-                                    Exit For
+                                    Return False
                                 End If
                             End If
                         Else
@@ -197,9 +196,7 @@ Partial Public Class frmshMoto
                                                 FZ50ArrayList.Item(j).FZ50200R,
                                                 FZ50ArrayList.Item(j).FZ50170R,
                                                 zeiAreaR, False, 0, zeiAreaR.Count - 1, True) = False Then
-                                    mZeiCmp = False
-                                    Exit For
-
+                                    Return False
                                 End If
                             End If
                         Else
@@ -232,6 +229,62 @@ Partial Public Class frmshMoto
             Throw
         End Try
 
+    End Function
+
+    '----<<FZ50Edit>>-----------------------------------------------
+
+    '===<概要>========================================================
+    '  機能：期間指定時、mZeiCmpと同じ区切り（月毎／税区間毎）で
+    '        各区間の最後の明細の後に消費税行(98)を挿入する
+    '========================================================<<FZ50Edit>>
+
+    Private Function FZ50Edit(ByVal zeiAreaR As ArrayList, ByVal zeiKub As String, ByRef lngZei() As Long) As Boolean
+        Dim editList As New ArrayList
+        Dim preZhCode As String = Nothing
+        Dim blnShi As Boolean = False   '区間に仕入明細あり
+        Dim j As Integer
+        Dim k As Integer = 0
+
+        Try
+            For j = 0 To FZ50ArrayList.Count - 1
+                If COMMONMDL.FC00280Z = "31" Then
+                    If preZhCode <> Nothing AndAlso preZhCode <> Split(FZ50ArrayList.Item(j).FZ50040R, COMMONMDL.sMark)(1) Then
+                        If blnShi Then editList.Add(zeiRow(editList.Item(editList.Count - 1).FZ50040R, zeiKub, lngZei(k)))
+                        k = k + 1
+                        blnShi = False
+                    End If
+                    preZhCode = Split(FZ50ArrayList.Item(j).FZ50040R, COMMONMDL.sMark)(1)
+                ElseIf preZhCode = Nothing Then
+                    preZhCode = zeiAreaR.Item(0).zeiEnd
+                ElseIf preZhCode < FZ50ArrayList.Item(j).FZ50040R Then
+                    If blnShi Then editList.Add(zeiRow(editList.Item(editList.Count - 1).FZ50040R, zeiKub, lngZei(k)))
+                    k = k + 1
+                    blnShi = False
+                    preZhCode = zeiAreaR.Item(k).zeiEnd
+                End If
+                If FZ50ArrayList.Item(j).FZ50010R = "3" Then blnShi = True
+                editList.Add(FZ50ArrayList.Item(j))
+            Next
+            If blnShi Then editList.Add(zeiRow(editList.Item(editList.Count - 1).FZ50040R, zeiKub, lngZei(k)))
+
+            FZ50ArrayList = editList
+            FZ50Edit = True
+
+        Catch ex As Exception
+            Throw
+        End Try
+
+    End Function
+
+    '消費税行（単月の【消費税】行と同じ形）
+    Private Function zeiRow(ByVal denDate As String, ByVal zeiKub As String, ByVal lngZei As Long) As FETCHCLS.FZ50TYPE
+        zeiRow = New FETCHCLS.FZ50TYPE
+        zeiRow.FZ50010R = "3"
+        zeiRow.FZ50020R = "1"
+        zeiRow.FZ50060R = 98
+        zeiRow.FZ50120R = "【消費税】"
+        zeiRow.FZ50140R = COMMONMDL.zeiName(zeiKub, False) & "形式" & ";" & COMMONMDL.syouhiZei(denDate, False) * 100 & "%"
+        zeiRow.FZ50200R = lngZei
     End Function
 
 End Class

@@ -23,6 +23,28 @@ Partial Public Class frmshSyohin
         End Try
     End Function
     ''' <summary>
+    ''' 台帳シート（仕入先別・商品別）の列幅 A–I
+    ''' </summary>
+    Private Function xyLafFormat(ByVal wsName As Object) As Boolean
+        Try
+
+            wsName.Columns("A").ColumnWidth = 14
+            wsName.Columns("B").ColumnWidth = 32
+            wsName.Columns("C").ColumnWidth = 10
+            wsName.Columns("D").ColumnWidth = 10
+            wsName.Columns("E").ColumnWidth = 10
+            wsName.Columns("F").ColumnWidth = 10
+            wsName.Columns("G").ColumnWidth = 10
+            wsName.Columns("H").ColumnWidth = 11
+            wsName.Columns("I").ColumnWidth = 11
+            wsName = Nothing
+
+            Return True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+    ''' <summary>
     ''' Late binding on Object needs Option Strict Off. Returns True or rethrows, never False.
     ''' </summary>
     Private Function syHeader(ByVal wsName As Object) As Boolean

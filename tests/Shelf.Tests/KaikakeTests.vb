@@ -1,0 +1,116 @@
+Imports System.IO
+Imports System.Reflection
+Imports Shelf.My
+
+''' <summary>Payables (買掛管理表), purchase ledgers (仕入先元帳) and 商品管理, from the 仕入管理 menu.</summary>
+Public Class KaikakeTests
+    Private Shared seeded As Boolean
+
+    ' Suppliers 5001 (伝票 tax) and 5002 (請求 tax), products 50001/50002 in category 501,
+    ' slips in 2026/04 and 2026/05, one payment.
+    Private Shared Sub Seed()
+        Program.FirstStart()
+        If seeded Then Return
+        seeded = True
+        Dim sql = Ft10("5001", "仕入先5001", "1", 10000) & Ft10("5002", "仕入先5002", "2", 5000) &
+            "insert into FS40 values('501','分類501');" &
+            Fs30("50001", "商品50001") & Fs30("50002", "商品50002") &
+            "insert into FT47 values('5001','50001','501',1000,' ');insert into FT47 values('5002','50002','501',500,' ');" &
+            Fz50("3", "1", "2026/04/15", 5000001, 1, "5001", "50001", "商品50001", "1", 1, 1000, 1000) &
+            Fz50("3", "1", "2026/04/15", 5000001, 2, "5001", "zeicode", "消費税", "1", 0, 0, 100) &
+            Fz50("3", "1", "2026/04/15", 5000001, 99, "5001", "合計", " ", "1", 0, 0, 1100) &
+            Fz50("3", "1", "2026/05/10", 5000002, 1, "5001", "50001", "商品50001", "1", 2, 1000, 2000) &
+            Fz50("3", "1", "2026/05/10", 5000002, 2, "5001", "zeicode", "消費税", "1", 0, 0, 200) &
+            Fz50("3", "1", "2026/05/10", 5000002, 99, "5001", "合計", " ", "1", 0, 0, 2200) &
+            Fz50("3", "1", "2026/05/12", 5000003, 1, "5002", "50002", "商品50002", "1", 3, 500, 1500) &
+            Fz50("3", "1", "2026/05/12", 5000003, 99, "5002", "合計", " ", "0", 0, 0, 1500) &
+            Fz50("4", "1", "2026/05/20", 5000004, 1, "5001", " ", " ", "0", 0, 0, 3000) &
+            Fz50("4", "1", "2026/05/20", 5000004, 99, "5001", "合計", " ", "0", 0, 0, 3000)
+        ' The settings a later start loads (ShelfNeo.vb:62); the first start leaves them unread.
+        Ui.Run(Sub() Assert.True(Shelf.FETCHCLS.exeSQL(sql) And Shelf.FETCHCLS.initDataSet()))
+    End Sub
+
+    Private Shared Function Ft10(code As String, name As String, zei As String, zan As Long) As String
+        Return "insert into FT10 values('1','" & code & "','" & name & "',' ',' ',' ',' ',' ',' ',' ',' ','131','" & zei & "',' ','31'," & zan & ");"
+    End Function
+
+    Private Shared Function Fs30(code As String, name As String) As String
+        Return "insert into FS30 values('" & code & "','501','" & name & "',' ',' ','個',0,0,0,' ',' ',' ',' ');"
+    End Function
+
+    Private Shared Function Fz50(kind As String, tr As String, d As String, no As Long, line As Integer, code As String,
+                                 syCode As String, name As String, zei As String, su As Long, tanka As Long, kin As Long) As String
+        Return "insert into FZ50 values('" & kind & "','" & tr & "','" & d & "','" & d & "'," & no & "," & line & ",'" & code &
+            "','000','000','000','000','" & syCode & "','501','" & name & "',' ','個','" & zei & "'," & su & "," & tanka & "," & kin &
+            ",0,0,' ',' ','31','0','2026/05/31');"
+    End Function
+
+    ' Opens a form from 仕入管理 and returns it.
+    Private Shared Sub Open(item As String)
+        Dim menu = MyProject.Forms.ShelfNeo.MenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(m) m.Text.StartsWith("仕入管理"))
+        menu.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(m) m.Text.StartsWith(item)).PerformClick()
+    End Sub
+
+    Private Shared Sub SetYm(nen As ComboBox, month As ComboBox, ym As String)
+        nen.SelectedIndex = nen.Items.IndexOf(Split(Shelf.COMMONMDL.cnvReki(ym & "/01"), "/")(0))
+        month.SelectedIndex = month.Items.IndexOf(Split(ym, "/")(1))
+    End Sub
+
+    ' The supplier range 5001 … to (the code combos hold the code padded to 13 then the name).
+    Private Shared Sub SetRange(all As CheckBox, s As ComboBox, e As ComboBox, fromCode As String, toCode As String)
+        all.Checked = False
+        s.SelectedIndex = s.FindString(fromCode.PadRight(13))
+        e.SelectedIndex = e.FindString(toCode.PadRight(13))
+    End Sub
+
+    Private Shared Sub Invoke(target As Object, name As String, ParamArray args() As Object)
+        target.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
+    End Sub
+
+    ' Default form instances belong to the UI thread: read them only inside Ui.Run.
+    Private Shared Function f() As frmKaikake
+        Return MyProject.Forms.frmKaikake
+    End Function
+
+    Private Shared Function Row(view As ListView, i As Integer) As String
+        Return String.Join("|", view.Items(i).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+    End Function
+
+    Private Shared Function Out(name As String) As String
+        Return File.ReadAllText(Path.Combine(Ui.AppPath, name))
+    End Function
+
+    <Fact>
+    Public Sub KaikakeSearchPrintAndExcel()
+        Seed()
+        Ui.Run(Sub()
+                   Open("買掛管理表")
+                   SetYm(f.cmbNen, f.cmbMonth, "2026/05")
+                   SetRange(f.chkAll, f.cmbScode, f.cmbEcode, "5001", "5002")
+                   f.ToolStrip.Items(0).PerformClick()
+                   Assert.Equal(3, f.kaiView.Items.Count)
+                   ' 前月残 10,000 + April 1,100; paid 3,000; May 2,000 + tax 200.
+                   Assert.Equal("5001|仕入先5001|11,100|3,000|8,100|2,000|200|10,300|翌月末|伝", Row(f.kaiView, 0))
+                   Assert.StartsWith("5002|仕入先5002|5,000|0|5,000|1,500|", Row(f.kaiView, 1))
+                   Assert.StartsWith("|◆◇　合計　◇◆|16,100|3,000|13,100|3,500|", Row(f.kaiView, 2))
+               End Sub)
+        Ui.Run(Sub() DirectCast(f.ToolStrip.Items(1), ToolStripDropDownButton).DropDownItems(1).PerformClick(), "Yes")
+        Dim rep = Out("KAIKAKE.txt")
+        Assert.Contains("作成年=2026", rep)
+        Assert.Contains("[0]" & vbTab & "コード=5001" & vbTab & "仕入先名=仕入先5001" & vbTab & "前月繰越額=11,100", rep)
+        Assert.Contains("[2]" & vbTab & "コード=" & vbTab & "仕入先名=◆◇　合計　◇◆", rep)
+        Ui.Run(Sub() Assert.Contains(MyProject.Forms.frmKanriPrint, MyProject.Forms.ShelfNeo.Controls.Cast(Of Control)))
+        Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes", "OK")
+        Assert.Contains("データ出力が完了しました。", Ui.Last(1)(0))
+        Dim xl = Out("excel/Sheet1.txt")
+        Assert.Contains("仕入先5001", xl)
+        Assert.Contains("◆◇　合計　◇◆", xl)
+        ' A reversed code range is refused.
+        Ui.Run(Sub()
+                   SetRange(f.chkAll, f.cmbScode, f.cmbEcode, "5002", "5001")
+                   f.ToolStrip.Items(0).PerformClick()
+               End Sub, "OK")
+        Assert.Contains("開始・終了コード選択に誤りがあります", Ui.Last(1)(0))
+        Ui.Run(Sub() f.ToolStrip.Items(4).PerformClick())
+    End Sub
+End Class
