@@ -88,9 +88,8 @@ Partial Public Class frmshMoto
                                             fncRtn = FKAIMOTO.setFieldLines(posLine + 1, "金額", String.Format("{0,11:###,###,##0}", kin))
                                             fncRtn = FKAIMOTO.setFieldLines(posLine + 1, "税", Microsoft.VisualBasic.Left(SyzeiName(FZ50ArrayList.Item(l).FZ50170R), 1))
                                             If FZ50ArrayList.Item(l).FZ50170R = "1" Then
-                                                ' kazeikin is zeroed only where it is declared, so
-                                                ' the subtotal covers every taxable row printed so
-                                                ' far in this run.
+                                                ' kazeikin is zeroed at each slip's tax row, so the
+                                                ' subtotal covers the taxable rows of that slip.
                                                 kazeikin = kazeikin + (cmpMark(FZ50ArrayList.Item(l).FZ50010R, FZ50ArrayList.Item(l).FZ50020R) * FZ50ArrayList.Item(l).FZ50200R)
                                             End If
                                         Else
@@ -129,14 +128,15 @@ Partial Public Class frmshMoto
                                         ' The subtotal line is written only when chkDenZei is
                                         ' checked; otherwise this row takes no line.
                                         If chkDenZei.Checked Then
-                                            posLine = posLine + 1
                                             If FZ50ArrayList.Item(l).FZ50200R <> 0 Then
                                                 Dim kstr As String = "(課税対象" & Format(kazeikin, "#,##0") & ")" & "*"
                                                 fncRtn = FKAIMOTO.setFieldLines(posLine + 1, "商品名", kstr)
                                                 fncRtn = FKAIMOTO.setFieldLines(posLine + 1, "金額", String.Format("{0,11:###,###,##0}", cmpMark(FZ50ArrayList.Item(l).FZ50010R, FZ50ArrayList.Item(l).FZ50020R) * FZ50ArrayList.Item(l).FZ50200R))
                                             End If
+                                            posLine = posLine + 1
 
                                         End If
+                                        kazeikin = 0
                                     End If
                                 Else
                                     ' A type 98 row with a zero amount prints nothing and leaves

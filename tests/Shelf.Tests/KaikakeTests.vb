@@ -72,6 +72,14 @@ Public Class KaikakeTests
         Return MyProject.Forms.frmKaikake
     End Function
 
+    Private Shared Function m() As frmshMoto
+        Return MyProject.Forms.frmshMoto
+    End Function
+
+    Private Shared Function Rows(view As ListView) As List(Of String)
+        Return Enumerable.Range(0, view.Items.Count).Select(Function(i) Row(view, i)).ToList
+    End Function
+
     Private Shared Function Row(view As ListView, i As Integer) As String
         Return String.Join("|", view.Items(i).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
     End Function
@@ -112,5 +120,73 @@ Public Class KaikakeTests
                End Sub, "OK")
         Assert.Contains("開始・終了コード選択に誤りがあります", Ui.Last(1)(0))
         Ui.Run(Sub() f.ToolStrip.Items(4).PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub ShMotoLedgerForAMonthAndForAPeriod()
+        Seed()
+        Ui.Run(Sub()
+                   Open("仕入先元帳")
+                   SetYm(m.cmbNen, m.cmbMonth, "2026/05")
+                   SetRange(m.chkAll, m.cmbScode, m.cmbEcode, "5001", "5001")
+                   m.ToolStrip.Items(0).PerformClick()
+                   Assert.Equal(1, m.shi_header.Items.Count)
+                   Assert.StartsWith("5001|仕入先5001|11,100|3,000|8,100|2,000|200|10,300", Row(m.shi_header, 0))
+                   m.shi_header.Items(0).Selected = True
+                   Invoke(m, "shi_header_Click", m.shi_header, EventArgs.Empty)
+                   Dim r = Rows(m.shi_meisai)
+                   Assert.Equal(4, r.Count)
+                   Assert.Equal("|||【前月繰越】|||||||11,100", r(0))
+                   Assert.StartsWith("2026/05/10|5000002|", r(1))
+                   Assert.EndsWith("|2,000|外||13,100", r(1))
+                   Assert.EndsWith("|3,000|10,100", r(2))
+                   Assert.StartsWith("|||伝票形式;", r(3))
+                   Assert.EndsWith("|200|||10,300", r(3))
+                   ' A period: one tax row (98) closes each month.
+                   m.chkKikan.Checked = True
+                   SetYm(m.cmbtoNen, m.cmbtoMonth, "2026/05")
+                   SetYm(m.cmbNen, m.cmbMonth, "2026/04")
+                   m.ToolStrip.Items(0).PerformClick()
+                   Assert.StartsWith("5001|仕入先5001|10,000|3,000|7,000|3,000|300|10,300", Row(m.shi_header, 0))
+                   m.shi_header.Items(0).Selected = True
+                   Invoke(m, "shi_header_Click", m.shi_header, EventArgs.Empty)
+                   r = Rows(m.shi_meisai)
+                   Assert.Equal(6, r.Count)
+                   Assert.EndsWith("|1,000|外||11,000", r(1))
+                   Assert.EndsWith("|100|||11,100", r(2))
+                   Assert.EndsWith("|200|||10,300", r(5))
+                   ' A reversed period is refused.
+                   SetYm(m.cmbtoNen, m.cmbtoMonth, "2026/03")
+               End Sub)
+        Ui.Run(Sub() m.ToolStrip.Items(0).PerformClick(), "OK")
+        Assert.Contains("日付範囲指定に誤りがあります", Ui.Last(1)(0))
+        Ui.Run(Sub() m.ToolStrip.Items(4).PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub ShMotoPrintAndExcelPerSupplier()
+        Seed()
+        Ui.Run(Sub()
+                   Open("仕入先元帳")
+                   SetYm(m.cmbNen, m.cmbMonth, "2026/05")
+                   SetRange(m.chkAll, m.cmbScode, m.cmbEcode, "5001", "5002")
+                   m.ToolStrip.Items(0).PerformClick()
+                   Assert.Equal(2, m.shi_header.Items.Count)
+                   m.chkDenZei.Checked = True
+               End Sub)
+        Ui.Run(Sub() DirectCast(m.ToolStrip.Items(1), ToolStripDropDownButton).DropDownItems(0).PerformClick(), "Yes")
+        Dim rep = Out("KAIMOTO.txt")
+        Assert.Contains("Pages=2", rep)
+        Assert.Contains("仕入先名=(5001         ) 仕入先5001", rep)
+        Assert.Contains("[0]" & vbTab & "商品名=【前月繰越】" & vbTab & "差引金額=     11,100", rep)
+        Assert.Contains("[1]" & vbTab & "伝票日付=2026/05/10" & vbTab & "伝票番号=5000002", rep)
+        ' chkDenZei: the slip's tax row gets its own line with the slip's taxable amount.
+        Assert.Contains("[2]" & vbTab & "商品名=(課税対象2,000)*" & vbTab & "金額=        200" & vbCrLf.Substring(1), rep)
+        Assert.Contains("[3]" & vbTab & "伝票日付=2026/05/20", rep)
+        Ui.Run(Sub() m.ToolStrip.Items(2).PerformClick(), "Yes", "OK")
+        Assert.Contains("データ出力が完了しました。", Ui.Last(1)(0))
+        Assert.Contains("【繰越残高】", Out("excel/仕入先5001.txt"))
+        Assert.Contains("商品50002", Out("excel/仕入先5002.txt"))
+        Ui.Run(Sub() m.ToolStrip.Items(4).PerformClick())
     End Sub
 End Class
