@@ -122,7 +122,7 @@ Partial Public Class frmshSyohin
                                 End If
                                 objSheet.Cells(wRow, 4).Value = Format(FT47ArrayList(ix).xyMuri, "#,##0")
                                 If (FT47ArrayList.Count - 1) <> ix Then
-                                    objSheet.Cells(wRow, 5).Value = Format(FT47ArrayList(ix).xyMsu, editSu(0))
+                                    objSheet.Cells(wRow, 5).Value = Format(FT47ArrayList(ix).xyRsu, editSu(0))
                                 End If
                                 objSheet.Cells(wRow, 6).Value = Format(FT47ArrayList(ix).xyRuri, "#,##0")
                                 ' A zero total or zero sales gives 0% instead of dividing by zero.

@@ -143,7 +143,7 @@ Partial Public Class frmshSyohin
                                         ' empty.
                                         If xyCpyCnt <> -1 Then
                                             .Cells(dblRow, 2).Value = _
-                                            xyFT10Arr(xyCpyCnt).FS10060R
+                                            xyFT10Arr(xyCpyCnt).FT10030R
 
                                         End If
 
@@ -165,7 +165,7 @@ Partial Public Class frmshSyohin
                                     If FT47ArrayList.Count - 1 <> xyRow Then
                                         '発注数
                                         .Cells(dblRow, 5).Value = _
-                                    Format(FT47ArrayList(xyRow).xyMsu, editSu(0))
+                                    Format(FT47ArrayList(xyRow).xyRsu, editSu(0))
 
                                     End If
 

@@ -66,11 +66,12 @@ Partial Public Class frmshSyohin
                 '2009
                 .Cells(3, 1).Value = "コード"
 
-                ' Page index 1 lists suppliers, and any other page lists products.
+                ' Page index 1 makes one sheet per supplier listing products; any other page lists
+                ' suppliers.
                 If shSyPage.SelectedIndex = 1 Then
-                    .Cells(3, 2).Value = "仕入先名"
-                Else
                     .Cells(3, 2).Value = "商品名"
+                Else
+                    .Cells(3, 2).Value = "仕入先名"
                 End If
 
                 .Range(.Cells(3, 3), .Cells(3, 9)).HorizontalAlignment = XlHAlign.xlHAlignCenter
@@ -79,8 +80,8 @@ Partial Public Class frmshSyohin
                 .Cells(3, 4).Value = "仕入金額"
                 .Cells(3, 5).Value = "数量"
                 .Cells(3, 6).Value = "仕入金額"
-                .Cells(3, 7).Value = "平均単価"
-                .Cells(3, 8).Value = "仕入構成比"
+                .Cells(3, 7).Value = "仕入構成比"
+                .Cells(3, 8).Value = "平均単価"
                 .Cells(3, 9).Value = "最終単価"
 
             End With

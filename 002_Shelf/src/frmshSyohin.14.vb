@@ -52,12 +52,12 @@ Partial Public Class frmshSyohin
                 .Range(.Cells(3, 1), .Cells(3, 9)).Borders(9).LineStyle = 1
 
                 .Cells(3, 1).Value = "コード"
-                ' Column 2 is captioned as supplier name on page 1 of shSyPage, otherwise as item
-                ' name.
+                ' Column 2 is captioned as item name on page 1 of shSyPage (rows are products),
+                ' otherwise as supplier name.
                 If shSyPage.SelectedIndex = 1 Then
-                    .Cells(3, 2).Value = "仕入先名"
-                Else
                     .Cells(3, 2).Value = "商品名"
+                Else
+                    .Cells(3, 2).Value = "仕入先名"
                 End If
 
                 .Range(.Cells(3, 3), .Cells(3, 9)).HorizontalAlignment = excel.Constants.xlHAlignCenter
@@ -66,8 +66,8 @@ Partial Public Class frmshSyohin
                 .Cells(3, 4).Value = "仕入金額"
                 .Cells(3, 5).Value = "数量"
                 .Cells(3, 6).Value = "仕入金額"
-                .Cells(3, 7).Value = "平均単価"
-                .Cells(3, 8).Value = "仕入構成"
+                .Cells(3, 7).Value = "仕入構成"
+                .Cells(3, 8).Value = "平均単価"
                 .Cells(3, 9).Value = "最終単価"
             End With
 

@@ -84,19 +84,19 @@ Partial Public Class frmshSyohin
 
         Try
             '★商品分類コードの抽出
-            strSQL = "select * from FS10 where FT10010 = '1'"
-            strSQL = strSQL & " order by FS10010"
+            strSQL = "select * from FT10 where FT10010 = '1'"
+            strSQL = strSQL & " order by FT10020"
             ' If the fetch fails, A_ArrayList stays empty and every product name prints blank.
             If FETCHCLS.fetchFT10(strSQL, FT10_ArrayList) = True Then
                 For lngRow = 0 To FT10_ArrayList.Count - 1
-                    A_ArrayList.Add(FT10_ArrayList.Item(lngRow).FS10010R)
+                    A_ArrayList.Add(FT10_ArrayList.Item(lngRow).FT10020R)
                 Next
             End If
 
             ' Pages span several calls through the Static locals: intHeader, lngStartCount,
             ' intPageNo and intHeaderCount keep their values between calls, so each call resumes
             ' where the last page stopped. They go back to 0 only after the final header is done.
-            While intHeader <= FS30ArrayList.Count
+            While intHeader < FS30ArrayList.Count
                 If xyLafSyPrt(FS30ArrayList, intHeader) = True Then
                     If xyLafSet(intHeader) = True Then
                         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -130,7 +130,7 @@ Partial Public Class frmshSyohin
                                 ' the same type as well as equal.
                                 shCode = A_ArrayList.IndexOf(FT47ArrayList.Item(lngCount).xyCode)
                                 If shCode <> -1 Then
-                                    Call prtProc(lngNextRow, 160, cvCharByte(FT10_ArrayList.Item(shCode).FS10060R, 1, 40))
+                                    Call prtProc(lngNextRow, 160, cvCharByte(FT10_ArrayList.Item(shCode).FT10030R, 1, 40))
                                 End If
                             Else
                                 Call prtProc(lngNextRow, 160, cvCharByte("◆◇　合計　◇◆", 1, 40))
@@ -176,9 +176,6 @@ Partial Public Class frmshSyohin
                             End If
 
                             lngNextRow = lngNextRow + 1
-                            ' DoEvents lets window messages run between rows, so other handlers
-                            ' can run while a page is being drawn.
-                            System.Windows.Forms.Application.DoEvents()
                         Next
                         lngNextRow = lngNextRow + 1
                         lngStartCount = Nothing
@@ -190,8 +187,8 @@ Partial Public Class frmshSyohin
                         '仕入先コードが未チェックの時は'１件ずつ出力
                         intHeaderCount = intHeaderCount + 1
                         ' The selection decides when printing stops. With nothing checked in
-                        ' sy_header, chkAll prints every header, otherwise headers print up to
-                        ' cmbEcode.SelectedIndex. With items checked, printing stops once as many
+                        ' sy_header, every header in the list prints (the code range already
+                        ' limits the list). With items checked, printing stops once as many
                         ' headers have finished as there are checked items.
                         If Me.sy_header.CheckedItems.Count = 0 Then
                             If Me.chkAll.Checked = True Then
@@ -202,7 +199,7 @@ Partial Public Class frmshSyohin
                                 intHeaderCount = Nothing
                                 Return False
                             Else
-                                If intHeader <= (Me.cmbEcode.SelectedIndex) Then
+                                If intHeader < FS30ArrayList.Count Then
                                     Return True
                                 End If
                                 intHeader = Nothing
@@ -403,18 +400,16 @@ Partial Public Class frmshSyohin
     Private Function intPrint() As Boolean
         Try
             prtDoc = New PrintDocument()
-            Dim intPaper As New PaperSize
             With prtDoc.PrinterSettings
                 For Each MyPaper As Object In .PaperSizes()
                     ' The first paper whose name contains "B4" is taken. If none matches, the
-                    ' newly constructed PaperSize is what gets assigned.
+                    ' printer's default paper stays.
                     If MyPaper.PaperName Like "*B4*" Then
-                        intPaper = MyPaper
+                        prtDoc.DefaultPageSettings.PaperSize = MyPaper
                         Exit For
                     End If
                 Next
             End With
-            prtDoc.DefaultPageSettings.PaperSize = intPaper
             prtFont = New Font("ＭＳ 明朝", 12)
             '印刷方向：横に設定 
             prtDoc.DefaultPageSettings.Landscape = True

@@ -253,9 +253,7 @@ Partial Public Class frmshSyohin
                 .Items.Clear()
                 For j = 0 To FT47ArrayList.Count - 1
                     Dim objListItem As New System.Windows.Forms.ListViewItem
-                    objListItem.Text = FT47ArrayList.Item(j).xySyCode 'シェルフコード
-                    ' Matching is by product code, but the first column still shows the shelf
-                    ' code.
+                    objListItem.Text = FT47ArrayList.Item(j).xyCode '仕入先コード
                     xycode_find = FT10_Find.IndexOf(FT47ArrayList.Item(j).xyCode)
                     If xycode_find <> -1 Then
                         objListItem.SubItems.Add(z_ArrayList.Item(xycode_find).FT10030R) '商品名

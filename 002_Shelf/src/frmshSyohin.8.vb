@@ -140,9 +140,10 @@ Partial Public Class frmshSyohin
         Try
             If chkAll.Checked = False Then
                 ' The comparison is on text, not numbers, so it agrees with the list order only
-                ' while codes have equal width.
-                If Trim(Microsoft.VisualBasic.Left(cmbScode.Text, 3)) > _
-                   Trim(Microsoft.VisualBasic.Left(cmbEcode.Text, 3)) Then
+                ' while codes have equal width. Tab 0 holds 3-character category codes, the
+                ' other tabs 13-character codes.
+                If Trim(Microsoft.VisualBasic.Left(cmbScode.Text, If(shSyPage.SelectedIndex = 0, 3, 13))) > _
+                   Trim(Microsoft.VisualBasic.Left(cmbEcode.Text, If(shSyPage.SelectedIndex = 0, 3, 13))) Then
                     ErrMsg = "開始・終了コード選択に誤りがあります"
                 End If
             End If

@@ -386,10 +386,10 @@ Partial Public Class frmshSyohin
     End Sub
 
     ''' <summary>
-    ''' TabControl.Click fires when a tab header is clicked with the mouse. Switching tabs by
-    ''' keyboard does not raise it.
+    ''' Runs on every tab change, by mouse or keyboard, so the code combos always match the
+    ''' selected tab.
     ''' </summary>
-    Private Sub uriSyPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles shSyPage.Click
+    Private Sub uriSyPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles shSyPage.SelectedIndexChanged
 
         Try
             ' menuEnabled runs before the range reload, so it still runs when StartEndSet fails.

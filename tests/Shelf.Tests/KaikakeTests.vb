@@ -13,7 +13,7 @@ Public Class KaikakeTests
         If seeded Then Return
         seeded = True
         Dim sql = Ft10("5001", "仕入先5001", "1", 10000) & Ft10("5002", "仕入先5002", "2", 5000) &
-            "insert into FS40 values('501','分類501');" &
+            "insert into FS40 values('501','分類501');insert into FS40 values('502','分類502');" &
             Fs30("50001", "商品50001") & Fs30("50002", "商品50002") &
             "insert into FT47 values('5001','50001','501',1000,' ');insert into FT47 values('5002','50002','501',500,' ');" &
             Fz50("3", "1", "2026/04/15", 5000001, 1, "5001", "50001", "商品50001", "1", 1, 1000, 1000) &
@@ -51,6 +51,11 @@ Public Class KaikakeTests
         menu.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(m) m.Text.StartsWith(item)).PerformClick()
     End Sub
 
+    ' 閉じる
+    Private Shared Sub Close(toolStrip As Func(Of ToolStrip))
+        Ui.Run(Sub() toolStrip().Items(4).PerformClick())
+    End Sub
+
     Private Shared Sub SetYm(nen As ComboBox, month As ComboBox, ym As String)
         nen.SelectedIndex = nen.Items.IndexOf(Split(Shelf.COMMONMDL.cnvReki(ym & "/01"), "/")(0))
         month.SelectedIndex = month.Items.IndexOf(Split(ym, "/")(1))
@@ -74,6 +79,25 @@ Public Class KaikakeTests
 
     Private Shared Function m() As frmshMoto
         Return MyProject.Forms.frmshMoto
+    End Function
+
+    Private Shared Function sy() As frmshSyohin
+        Return MyProject.Forms.frmshSyohin
+    End Function
+
+    ' 印刷 ▸ プレビュー: the pages the preview dialog (an MDI child) makes from the form's
+    ' PrintDocument, drawn at once within the same UI call; then the dialog is closed.
+    Private Shared Function PreviewPages() As Integer
+        Dim pages As Array = Nothing
+        Ui.Run(Sub()
+                   DirectCast(sy.ToolStrip.Items(1), ToolStripDropDownButton).DropDownItems(1).PerformClick()
+                   Dim view = DirectCast(sy.GetType.GetField("prtView", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(sy), PrintPreviewDialog)
+                   Assert.Same(MyProject.Forms.ShelfNeo, view.MdiParent)
+                   view.PrintPreviewControl.Refresh()
+                   pages = DirectCast(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(view.PrintPreviewControl), Array)
+                   view.Close()
+               End Sub, "Yes")
+        Return pages.Length
     End Function
 
     Private Shared Function Rows(view As ListView) As List(Of String)
@@ -119,7 +143,7 @@ Public Class KaikakeTests
                    f.ToolStrip.Items(0).PerformClick()
                End Sub, "OK")
         Assert.Contains("開始・終了コード選択に誤りがあります", Ui.Last(1)(0))
-        Ui.Run(Sub() f.ToolStrip.Items(4).PerformClick())
+        Close(Function() f.ToolStrip)
     End Sub
 
     <Fact>
@@ -160,7 +184,7 @@ Public Class KaikakeTests
                End Sub)
         Ui.Run(Sub() m.ToolStrip.Items(0).PerformClick(), "OK")
         Assert.Contains("日付範囲指定に誤りがあります", Ui.Last(1)(0))
-        Ui.Run(Sub() m.ToolStrip.Items(4).PerformClick())
+        Close(Function() m.ToolStrip)
     End Sub
 
     <Fact>
@@ -187,6 +211,88 @@ Public Class KaikakeTests
         Assert.Contains("データ出力が完了しました。", Ui.Last(1)(0))
         Assert.Contains("【繰越残高】", Out("excel/仕入先5001.txt"))
         Assert.Contains("商品50002", Out("excel/仕入先5002.txt"))
-        Ui.Run(Sub() m.ToolStrip.Items(4).PerformClick())
+        Close(Function() m.ToolStrip)
+    End Sub
+
+    <Fact>
+    Public Sub SyohinPurchasesByCategoryMonthAndYearToDate()
+        Seed()
+        Ui.Run(Sub()
+                   Open("商品管理")
+                   sy.shSyPage.SelectedIndex = 0
+                   SetYm(sy.cmbNen, sy.cmbMonth, "2026/05")
+                   SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "501", "502")
+                   sy.cmbScode.SelectedIndex = sy.cmbScode.FindString("501")
+                   sy.cmbEcode.SelectedIndex = sy.cmbEcode.FindString("502")
+                   sy.ToolStrip.Items(0).PerformClick()
+                   Dim r = Rows(sy.syView)
+                   Assert.Equal(4, r.Count)
+                   ' May, then the fiscal year from April (決算月 3).
+                   Assert.StartsWith("50001|商品50001|2|2,000|3|3,000|", r(0))
+                   Assert.StartsWith("50002|商品50002|3|1,500|3|1,500|", r(1))
+                   Assert.StartsWith("|(501分類501)||3,500||4,500|", r(2))
+                   Assert.StartsWith("|◆◇　合計　◇◆||3,500||4,500|", r(3))
+               End Sub)
+        Ui.Run(Sub() sy.ToolStrip.Items(2).PerformClick(), "Yes", "OK")
+        Assert.Contains("データ出力が完了しました。", Ui.Last(1)(0))
+        Dim xl = Out("excel/Sheet1.txt")
+        Assert.Contains("50001" & vbTab & "商品50001" & vbTab & "2" & vbTab & "2,000" & vbTab & "3" & vbTab & "3,000", xl)
+        Assert.Equal(1, PreviewPages())
+        ' A reversed category range is refused.
+        Ui.Run(Sub()
+                   sy.cmbScode.SelectedIndex = sy.cmbScode.FindString("502")
+                   sy.cmbEcode.SelectedIndex = sy.cmbEcode.FindString("501")
+                   sy.ToolStrip.Items(0).PerformClick()
+               End Sub, "OK")
+        Assert.Contains("開始・終了コード選択に誤りがあります", Ui.Last(1)(0))
+        Close(Function() sy.ToolStrip)
+    End Sub
+
+    <Fact>
+    Public Sub SyohinLedgerPerSupplier()
+        Seed()
+        Ui.Run(Sub()
+                   Open("商品管理")
+                   SetYm(sy.cmbNen, sy.cmbMonth, "2026/05")
+                   sy.shSyPage.SelectedIndex = 1
+                   SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "5001", "5002")
+                   sy.ToolStrip.Items(0).PerformClick()
+                   Assert.Equal(2, sy.tk_header.Items.Count)
+                   Assert.StartsWith("5001|仕入先5001|2|2,000|3|3,000|", Row(sy.tk_header, 0))
+                   sy.tk_header.Items(0).Selected = True
+                   Invoke(sy, "tk_header_Click", sy.tk_header, EventArgs.Empty)
+                   Assert.StartsWith("50001|商品50001|2|2,000|3|3,000|", Row(sy.tk_meisai, 0))
+               End Sub)
+        Ui.Run(Sub() sy.ToolStrip.Items(2).PerformClick(), "Yes", "OK")
+        Assert.Contains("データ出力が完了しました。", Ui.Last(1)(0))
+        Dim xl = Out("excel/5001.txt")
+        Assert.Contains("コード" & vbTab & "商品名" & vbTab & "数量" & vbTab & "仕入金額" & vbTab & "数量" & vbTab & "仕入金額" & vbTab & "仕入構成比" & vbTab & "平均単価", xl)
+        Assert.Contains("50001" & vbTab & "商品50001" & vbTab & "2" & vbTab & "2,000" & vbTab & "3" & vbTab & "3,000", xl)
+        Assert.Contains("50002" & vbTab & "商品50002", Out("excel/5002.txt"))
+        Assert.Equal(2, PreviewPages())
+        Close(Function() sy.ToolStrip)
+    End Sub
+
+    <Fact>
+    Public Sub SyohinLedgerPerProduct()
+        Seed()
+        Ui.Run(Sub()
+                   Open("商品管理")
+                   SetYm(sy.cmbNen, sy.cmbMonth, "2026/05")
+                   sy.shSyPage.SelectedIndex = 2
+                   SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "50001", "50002")
+                   sy.ToolStrip.Items(0).PerformClick()
+                   Assert.Equal(2, sy.sy_header.Items.Count)
+                   sy.sy_header.Items(0).Selected = True
+                   Invoke(sy, "sy_header_Click", sy.sy_header, EventArgs.Empty)
+                   Assert.StartsWith("5001|仕入先5001|2|2,000|3|3,000|", Row(sy.sy_meisai, 0))
+               End Sub)
+        Ui.Run(Sub() sy.ToolStrip.Items(2).PerformClick(), "Yes", "OK")
+        Assert.Contains("データ出力が完了しました。", Ui.Last(1)(0))
+        Dim xl = Out("excel/50001.txt")
+        Assert.Contains("コード" & vbTab & "仕入先名", xl)
+        Assert.Contains("5001" & vbTab & "仕入先5001" & vbTab & "2" & vbTab & "2,000" & vbTab & "3" & vbTab & "3,000", xl)
+        Assert.Equal(2, PreviewPages())
+        Close(Function() sy.ToolStrip)
     End Sub
 End Class
