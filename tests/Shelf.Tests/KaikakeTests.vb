@@ -270,6 +270,12 @@ Public Class KaikakeTests
         Assert.Contains("50001" & vbTab & "商品50001" & vbTab & "2" & vbTab & "2,000" & vbTab & "3" & vbTab & "3,000", xl)
         Assert.Contains("50002" & vbTab & "商品50002", Out("excel/5002.txt"))
         Assert.Equal(2, PreviewPages())
+        ' Supplier codes are compared in full (13 characters), not by their first 3.
+        Ui.Run(Sub()
+                   SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "5002", "5001")
+                   sy.ToolStrip.Items(0).PerformClick()
+               End Sub, "OK")
+        Assert.Contains("開始・終了コード選択に誤りがあります", Ui.Last(1)(0))
         Close(Function() sy.ToolStrip)
     End Sub
 
