@@ -365,7 +365,7 @@ ExitLine:
 									GoTo ExitLine
 								End If
 							Else
-								If shShCnt <= cmbEcode.SelectedIndex Then
+								If shShCnt < FT10ArrayList.Count Then
 									xyLafTkPrint = True
 									GoTo ExitLine
 								Else

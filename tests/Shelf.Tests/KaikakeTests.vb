@@ -7,12 +7,12 @@ Public Class KaikakeTests
     Private Shared seeded As Boolean
 
     ' Suppliers 5001 (伝票 tax) and 5002 (請求 tax), products 50001/50002 in category 501,
-    ' slips in 2026/04 and 2026/05, one payment.
+    ' slips in 2026/04 and 2026/05, one payment. Supplier 5000 has no slips.
     Private Shared Sub Seed()
         Program.FirstStart()
         If seeded Then Return
         seeded = True
-        Dim sql = Ft10("5001", "仕入先5001", "1", 10000) & Ft10("5002", "仕入先5002", "2", 5000) &
+        Dim sql = Ft10("5000", "仕入先5000", "1", 0) & Ft10("5001", "仕入先5001", "1", 10000) & Ft10("5002", "仕入先5002", "2", 5000) &
             "insert into FS40 values('501','分類501');insert into FS40 values('502','分類502');" &
             Fs30("50001", "商品50001") & Fs30("50002", "商品50002") &
             "insert into FT47 values('5001','50001','501',1000,' ');insert into FT47 values('5002','50002','501',500,' ');" &
