@@ -166,6 +166,13 @@ Public Class KaikakeTests
                    Assert.EndsWith("|3,000|10,100", r(2))
                    Assert.StartsWith("|||伝票形式;", r(3))
                    Assert.EndsWith("|200|||10,300", r(3))
+                   ' A double-click opens the row's slip (row n is the n-th FZ50 row that is no tax row).
+                   If MyProject.Forms.frmInpDen.Visible Then MyProject.Forms.frmInpDen.Dispose()
+                   m.shi_meisai.Items(2).Selected = True
+                   Invoke(m, "shi_meisai_DoubleClick", m.shi_meisai, EventArgs.Empty)
+                   Dim d = MyProject.Forms.frmInpDen
+                   Assert.Equal("0005000004 5001 True", d.txtDenNo.Text & " " & d.txtTrCode.Text & " " & d.Visible)
+                   d.Dispose()
                    ' A period: one tax row (98) closes each month.
                    m.chkKikan.Checked = True
                    SetYm(m.cmbtoNen, m.cmbtoMonth, "2026/05")
