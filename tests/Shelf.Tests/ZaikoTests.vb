@@ -122,6 +122,7 @@ Public Class ZaikoTests
                    doc.PrintController = pages
                    doc.Print()
                    Assert.Equal(2, pages.GetPreviewPageInfo.Length)
+                   MyProject.Forms.ShelfNeo.MdiChildren.OfType(Of PrintPreviewDialog).ToList.ForEach(Sub(p) p.Close())
                End Sub)
         ClearExcel("Sheet1")
         Ui.Run(Sub() Tool(f, "エクセル(&X)").PerformClick(), "Yes", "OK")
