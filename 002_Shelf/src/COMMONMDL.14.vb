@@ -292,7 +292,7 @@ Partial Module COMMONMDL
       sortKeySetMT10 = Nothing
       ''取引先コードでソート
       If frmMT10.cmbJyo.Text = "コード" Then
-        sortKeySetMT10 = "FT10010"
+        sortKeySetMT10 = "FT10020"
         Exit Function
 
       ElseIf frmMT10.cmbJyo.Text = "フリガナ" Then

@@ -124,6 +124,17 @@ Public Class ShelfNeo
         End Try
     End Sub
 
+    Private Sub menuDenImp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            With frmimportData
+                .MdiParent = Me
+                .Show()
+            End With
+        Catch ex As Exception
+            errProc("Shelf-frmDenImp_Click", ex.ToString)
+        End Try
+    End Sub
+
     Private Sub menuBackUp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             With frmDbBack
@@ -739,6 +750,12 @@ Public Class ShelfNeo
                 .ShortcutKeys = Keys.Control + Keys.T
             End With
             menuFileImp.DropDownItems.Add(menuFileImpTK)
+
+            Dim menuFileImpDEN As New ToolStripMenuItem
+            With menuFileImpDEN
+                .Text = "伝票データインポート(&D)"
+            End With
+            menuFileImp.DropDownItems.Add(menuFileImpDEN)
             menuFile.DropDownItems.Add(menuFileImp)
 
             Dim menuFileBack As New ToolStripMenuItem
@@ -1155,6 +1172,7 @@ Public Class ShelfNeo
             ' action.
             AddHandler menuFileImpTK.Click, AddressOf Me.menuTkImp_Click
             AddHandler menuFileImpSY.Click, AddressOf Me.menuSyImp_Click
+            AddHandler menuFileImpDEN.Click, AddressOf Me.menuDenImp_Click
             AddHandler menuFileBack.Click, AddressOf Me.menuBackUp_Click
             AddHandler menuFileMdbOpt.Click, AddressOf Me.menuMdbOpt_Click
             AddHandler menuFileEnd.Click, AddressOf Me.menuEnd_Click

@@ -206,7 +206,7 @@ Public Class frmImportFS30
         Try
             With openFd
                 .InitialDirectory = [Environment].GetFolderPath(Environment.SpecialFolder.Personal)
-                .Filter = "CSVファイル(*.CSV;*.csv)|"
+                .Filter = "CSVファイル(*.CSV;*.csv)|*.CSV;*.csv"
                 .Title = "商品インポートファイルを選択して下さい"
                 .RestoreDirectory = True
                 .CheckFileExists = True

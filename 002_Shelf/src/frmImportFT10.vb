@@ -632,7 +632,7 @@ Public Class frmImportFT10
 
             With ofd
                 .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
-                .Filter = "CSVファイル(*.CSV;*.csv)|"
+                .Filter = "CSVファイル(*.CSV;*.csv)|*.CSV;*.csv"
 
                 .Title = tkStr & "インポートファイルを選択して下さい"
 

@@ -258,9 +258,9 @@ Public Class frmMT00
                 FC00upd &= "FC00260 = " & CSng(nextzei.Text) & ","
                 FC00upd &= "FC00270 = '" & CStr(CSng(nextzei_k.Text)) & "',"
                 FC00upd &= "FC00280 = '" & cmbkeday.Text & "',"
-                ' The amount and stock rounding codes come from hasuKub. An unmatched name gives
-                ' Nothing, which concatenates as an empty string.
-                FC00upd &= "FC00290 = '" & hasuKub(cmbkHasu.Text) & "',"
+                ' The amount rounding code comes from kHasuKub and the stock one from hasuKub. An
+                ' unmatched name gives Nothing, which concatenates as an empty string.
+                FC00upd &= "FC00290 = '" & kHasuKub(cmbkHasu.Text) & "',"
                 FC00upd &= "FC00300 = '" & hasuKub(cmbHasu.Text) & "',"
                 FC00upd &= "FC00310 = '" & zaikoKub() & "',"
                 FC00upd &= "FC00320 = '" & suryoKub() & "'"
@@ -392,12 +392,12 @@ Public Class frmMT00
                 .Items.Clear()
                 ' The stored choice goes first so that SelectedIndex 0 shows it. An unknown code
                 ' lists the names in default order and selects 四捨五入.
-                If FC00data.FC00200R = "1" Or FC00data.FC00200R = "2" Or FC00data.FC00200R = "3" Then
+                If FC00data.FC00300R = "1" Or FC00data.FC00300R = "2" Or FC00data.FC00300R = "3" Then
                     ' Code n maps to Hasu_Ary(n - 1), which matches hasuKub. For example, "2" puts
                     ' 切上げ first, then 四捨五入, then 切捨て.
-                    .Items.Add(Hasu_ran(CInt(FC00data.FC00200R) - 1))
+                    .Items.Add(Hasu_ran(CInt(FC00data.FC00300R) - 1))
                     For cnt = LBound(Hasu_ran) To UBound(Hasu_ran)
-                        If Not CInt(FC00data.FC00200R) = cnt + 1 Then
+                        If Not CInt(FC00data.FC00300R) = cnt + 1 Then
                             .Items.Add(Hasu_ran(cnt))
                         End If
                     Next
@@ -410,7 +410,7 @@ Public Class frmMT00
             End With
 
             With cmbkHasu
-                Hasu_Ary = New String() {"四捨五入", "切上げ", "切捨て"}
+                Hasu_Ary = New String() {"四捨五入", "切捨て", "切上げ"}
                 Hasu_ran = Hasu_Ary
                 .Items.Clear()
                 If FC00data.FC00290R = "1" Or FC00data.FC00290R = "2" Or FC00data.FC00290R = "3" Then
@@ -542,8 +542,8 @@ Public Class frmMT00
                     Call COMMONMDL.errProc("frmMT00-initDataDisp", "税率変更日付表示に失敗しました。")
                 End If
                 '次回税率適用日付
-                If IsDate(FC00data.FC00240R) Then
-                    If Not setDate(FC00data.FC00060R, FC00data.FC00050R, FC00data.FC00240R, 2) Then
+                If IsDate(FC00data.FC00250R) Then
+                    If Not setDate(FC00data.FC00060R, FC00data.FC00050R, FC00data.FC00250R, 2) Then
                         Call COMMONMDL.errProc("frmMT00-initDataDisp", "税率変更日付表示に失敗しました。")
                     End If
                 Else
@@ -863,6 +863,16 @@ Public Class frmMT00
         Catch ex As Exception
             Throw
         End Try
+    End Function
+
+    ''' <summary>
+    ''' FC00290 is read with the partners' coding (hSet in frmMT10, kingakuCmp): 2 is 切捨て and 3
+    ''' is 切上げ.
+    ''' </summary>
+    Private Function kHasuKub(ByVal str As String) As String
+        If str = "切捨て" Then Return "2"
+        If str = "切上げ" Then Return "3"
+        Return hasuKub(str)
     End Function
 
 #End Region

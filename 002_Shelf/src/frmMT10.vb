@@ -611,12 +611,12 @@ Public Class frmMT10
             ' Both lists are fetched together when the supplier cache is empty or a refresh is
             ' forced. Otherwise the cached arrays are shown as they are.
             If nyuArray.Count = 0 Or bool更新 Then
-                SQL = "select * from FT10 where FT10010 = '1' order by FT10010"
+                SQL = "select * from FT10 where FT10010 = '1' order by " & sortKeySetMT10()
                 '全取得
                 fetchResult = FETCHCLS.fetchFT10(SQL, nyuArray)
                 SQL = Nothing
 
-                SQL = "select * from FT10 where FT10010 = '2' order by FT10010"
+                SQL = "select * from FT10 where FT10010 = '2' order by " & sortKeySetMT10()
                 '全取得
                 fetchResult = FETCHCLS.fetchFT10(SQL, syuArray)
             End If
@@ -1437,6 +1437,24 @@ Public Class frmMT10
         End Try
     End Function
 
+    Private Function sightName(ByVal sData As String) As String
+        Dim itmArray() As String = {}
+
+        Try
+            ' The inverse of ySet: the stored digit "0" to "4" gives the sight name. Any other
+            ' value, such as a space, gives an empty string.
+            itmArray = {"当月", "翌月", "翌々", "3ケ月", "4ケ月"}
+            Select Case sData
+                Case "0", "1", "2", "3", "4"
+                    Return itmArray(CInt(sData))
+            End Select
+            Return ""
+
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+
     Private Function zSet(ByVal zData As String) As String
         Dim itmArray() As String = {}
         Dim colIndex As Integer = 0
@@ -1473,6 +1491,24 @@ Public Class frmMT10
                 End If
             Next
             Return "000"
+
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+
+    Private Function hData(ByVal hCode As String) As String
+        Dim itmArray() As String = {}
+
+        Try
+            ' The inverse of hSet: "1" to "3" give the rounding name. "000", a space or any other
+            ' value gives an empty string, which matches no item of the list.
+            itmArray = {"四捨五入", "切捨て", "切上げ"}
+            Select Case hCode
+                Case "1", "2", "3"
+                    Return itmArray(CInt(hCode) - 1)
+            End Select
+            Return ""
 
         Catch ex As Exception
             Throw

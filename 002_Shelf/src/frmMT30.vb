@@ -27,6 +27,7 @@ Public Class frmMT30
             bool存在チェック = FETCHCLS.fetchFS30Int(FS40ArrayList, FS49ArrayList)
 
             ' 分類設定
+            FS40IndexArray.Clear()
             For cnt = 0 To FS40ArrayList.Count - 1
                 FS40IndexArray.Add(FS40ArrayList(CInt(cnt)).FS40010R)
             Next

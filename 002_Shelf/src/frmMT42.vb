@@ -200,7 +200,7 @@ Public Class frmMT42
         Try
 
             ' The day is taken from the list text, for example "15日" gives "15".
-            getData = "select * from FS42 where FS42010 = '" & sqlEsc(Trim(Strings.Left(listData, 2))) & "'"
+            getData = "select * from FS42 where FS42010 = '" & sqlEsc(Trim(Replace(listData, "日", ""))) & "'"
             ' A failed fetch is reported here and does not change the True returned below.
             If Not FETCHCLS.fetchFS42(getData, shimedata) Then
                 Call errProc("frmMT42-DataDisp", "表示ﾃﾞｰﾀ取得に失敗しました。")

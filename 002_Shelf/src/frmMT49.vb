@@ -104,6 +104,19 @@ Public Class frmMT49
     End Sub
 
     '*****************************************************************
+    '印刷ボタン処理（棚番一覧Excel出力）
+    '*****************************************************************
+    Private Sub toolstripExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            If sheetPrint() = False Then
+                errProc("frmMT49-toolstripExcel_Click", "一覧表のExcel出力に失敗しました。")
+            End If
+        Catch exp As Exception
+            errProc("frmMT49-toolstripExcel_Click", exp.ToString)
+        End Try
+    End Sub
+
+    '*****************************************************************
     '終了ボタン処理
     '*****************************************************************
     Private Sub toolstripEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -501,6 +514,9 @@ Public Class frmMT49
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
+            toolStripItemPrint.Text = "印刷(&X)"
+            toolStripName.Items.Add(toolStripItemPrint)
+
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
                 .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
@@ -509,6 +525,7 @@ Public Class frmMT49
 
             'イベントハンドル
             AddHandler toolStripItemUpd.Click, AddressOf toolstripUpd_Click
+            AddHandler toolStripItemPrint.Click, AddressOf toolstripExcel_Click
             AddHandler toolStripItemEnd.Click, AddressOf toolstripEnd_Click
 
         Catch exp As Exception

@@ -275,7 +275,7 @@ Public Class frmimportData
                                     Cursor.Current = Cursors.WaitCursor
                                 Next
                                 sqlStr = insSQL(tKey, lngCnt, csvArray, lngDenNo, FS30ArrayList1, intIndexKEY, True, strSaveBikoh, strSaveTkCode)
-                                If FETCHCLS.exeSQL(sqlStr, Nothing, Nothing) = True Then
+                                If strDenpyoDate = Nothing OrElse FETCHCLS.exeSQL(sqlStr, Nothing, Nothing) = True Then
                                     Cursor.Current = Cursors.Default
                                     ShelfNeo.ToolStripStatusLabelInfo.Text = Nothing
                                 Else
@@ -353,7 +353,7 @@ Public Class frmimportData
         Try
             With fle
                 .InitialDirectory = FETCHCLS.GetAppPath()
-                .Filter = "CSVファイル(*.CSV;*.csv)|"
+                .Filter = "CSVファイル(*.CSV;*.csv)|*.CSV;*.csv"
                 .Title = "伝票データインポートファイルを選択して下さい"
                 .RestoreDirectory = True
                 .CheckFileExists = True
