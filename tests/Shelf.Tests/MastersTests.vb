@@ -23,6 +23,11 @@ Public Class MastersTests
         item.PerformClick()
     End Sub
 
+    ''' <summary>Selects the first list item that starts with the text.</summary>
+    Private Shared Sub Choose(ByVal list As ListBox, ByVal start As String)
+        list.SelectedIndex = list.Items.Cast(Of String).ToList.FindIndex(Function(i) i.StartsWith(start))
+    End Sub
+
     ''' <summary>Runs a form's private event handler (list and tab clicks).</summary>
     Private Shared Sub Raise(ByVal form As Object, ByVal handler As String)
         form.GetType.GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
@@ -216,7 +221,7 @@ Public Class MastersTests
         Ui.Run(Sub()
                    With MyProject.Forms.frmMT10
                        .opdel.PerformClick()
-                       .tklist.SelectedIndex = .tklist.Items.Cast(Of String).ToList.FindIndex(Function(i) i.StartsWith("7002 "))
+                       Choose(.tklist, "7002 ")
                        .ToolStrip.Items(0).PerformClick()
                        .ToolStrip.Items(2).PerformClick()
                    End With
@@ -258,7 +263,7 @@ Public Class MastersTests
                        Raise(MyProject.Forms.frmMT30, "selTab_Click")
                        Pick(.cmbbun, .cmbbun.Items.Cast(Of String).First(Function(i) i.StartsWith("73")))
                        Assert.Equal({"70002"}, mine(.bunlist))
-                       .bunlist.SelectedIndex = .bunlist.Items.Cast(Of String).ToList.FindIndex(Function(i) i.StartsWith("70002"))
+                       Choose(.bunlist, "70002")
                        Assert.Equal("73 七三分類", .cmbbuncode.Text)
                        .syname.Text = "七商品改"
                        .ToolStrip.Items(0).PerformClick()
@@ -275,7 +280,7 @@ Public Class MastersTests
                        .tabPage.SelectedIndex = 0
                        Raise(MyProject.Forms.frmMT30, "tabPage_Click")
                        .opdel.PerformClick()
-                       .kenlist.SelectedIndex = .kenlist.Items.Cast(Of String).ToList.FindIndex(Function(i) i.StartsWith("70002"))
+                       Choose(.kenlist, "70002")
                        .ToolStrip.Items(0).PerformClick()
                        .ToolStrip.Items(2).PerformClick()
                    End With
@@ -376,6 +381,109 @@ Public Class MastersTests
         Assert.Equal(3, rows.Cast(Of FZ50TYPE).First(Function(r) r.FZ50120R = "70022").FZ50180R)
     End Sub
 
+    <Fact>
+    Public Sub MastersInUseAreNotDeleted()
+        Ui.Run(Sub() exeSQL("insert into FS40 values ('79','七九分類');insert into FS49 values ('7-Z');insert into FS42 values ('27');" &
+                            "insert into FS30 values ('70009','79','七使用品',' ',' ',' ',0,0,0,'7-Z','1','1',' ');" &
+                            "insert into FT10 values ('1','7008','七締先','ナ',' ',' ',' ',' ',' ',' ','27',' ',' ','000','000',0);" &
+                            "insert into FT10 values ('2','7009','七使用先','ナ',' ',' ',' ',' ',' ',' ',' ',' ',' ',' ',' ',0);" &
+                            "insert into FZ50 values ('5','2','2026/01/07','2026/01/07',97001,1,'7009','000','000','000','7-Z','70009','79','七使用品',' ',' ',' ',1,0,0,0,0,' ',' ',' ','0','2026/01/07')"))
+        Ui.Run(Sub()
+                   Menu("台帳管理", "取引先設定")
+                   With MyProject.Forms.frmMT10
+                       .selTab.SelectedIndex = 1
+                       .opdel.PerformClick()
+                       Choose(.tklist, "7009 ")
+                       .ToolStrip.Items(0).PerformClick()
+                       .ToolStrip.Items(2).PerformClick()
+                   End With
+                   Menu("台帳管理", "商品設定")
+                   With MyProject.Forms.frmMT30
+                       .opdel.PerformClick()
+                       Choose(.kenlist, "70009 ")
+                       .ToolStrip.Items(0).PerformClick()
+                       .ToolStrip.Items(2).PerformClick()
+                   End With
+                   Menu("台帳管理", "分類設定")
+                   With MyProject.Forms.frmMT40
+                       .opdel.PerformClick()
+                       Choose(.kenlist, "79 ")
+                       Raise(MyProject.Forms.frmMT40, "kenlist_Click")
+                       .ToolStrip.Items(0).PerformClick()
+                       .Close()
+                   End With
+                   Menu("台帳管理", "締日設定")
+                   With MyProject.Forms.frmMT42
+                       .opdel.PerformClick()
+                       Choose(.kenlist, "27日")
+                       Raise(MyProject.Forms.frmMT42, "kenlist_Click")
+                       .ToolStrip.Items(0).PerformClick()
+                       .Close()
+                   End With
+                   Menu("台帳管理", "棚番設定")
+                   With MyProject.Forms.frmMT49
+                       .opdel.PerformClick()
+                       Choose(.kenlist, "7-Z")
+                       Raise(MyProject.Forms.frmMT49, "kenlist_Click")
+                       .ToolStrip.Items(0).PerformClick()
+                       .Close()
+                   End With
+               End Sub, "OK", "OK", "OK", "OK", "OK")
+        Assert.Contains("出庫ﾃﾞｰﾀに登録済みの為、削除不可です。", Ui.Last(5)(0))
+        Assert.Contains("伝票が入力済みの為、削除できません", Ui.Last(5)(1))
+        Assert.Contains("商品に登録済の為削除不可です", Ui.Last(5)(2))
+        Assert.Contains("取引先に登録済の為削除不可です", Ui.Last(5)(3))
+        Assert.Contains("商品に登録済の為削除不可です", Ui.Last(5)(4))
+        Assert.NotNull(FT10("2", "7009"))
+        Assert.NotNull(FS30("70009"))
+        ' The imports offer no delete-all while slips exist.
+        Ui.Run(Sub()
+                   Menu("ファイル", "インポート", "商品インポート")
+                   Assert.False(MyProject.Forms.frmImportFS30.ToolStrip.Items(1).Enabled)
+                   MyProject.Forms.frmImportFS30.Close()
+                   Menu("ファイル", "インポート", "取引先インポート")
+                   MyProject.Forms.frmImportFT10.opTokui.PerformClick()
+                   Assert.False(MyProject.Forms.frmImportFT10.ToolStrip.Items(1).Enabled)
+                   MyProject.Forms.frmImportFT10.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductScreenFollowsCategoriesAddedWhileItIsOpen()
+        Ui.Run(Sub() exeSQL("insert into FS40 values ('77','七七分類');insert into FS30 values ('70007','77','七七品','ナ',' ',' ',0,0,0,' ','1','1',' ')"))
+        Ui.Run(Sub()
+                   Menu("台帳管理", "商品設定")
+                   exeSQL("insert into FS40 values ('76','七六分類')")
+                   Raise(MyProject.Forms.frmMT30, "frmMT30_Activated")
+                   With MyProject.Forms.frmMT30
+                       .opsyu.PerformClick()
+                       Choose(.kenlist, "70007 ")
+                       Assert.Equal("77 七七分類", .cmbbuncode.Text)
+                       .ToolStrip.Items(2).PerformClick()
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SlipCsvWithoutKnownProductsWritesNoSlip()
+        Dim path = Csv("den_7x.csv", "日付,商品,数量", "2026/1/8,79998,1")
+        Dim no0 = 0L, no1 = 0L
+        Ui.Run(Sub() no0 = GetDenNo(0))
+        Ui.Run(Sub()
+                   Menu("ファイル", "インポート", "伝票データインポート")
+                   With MyProject.Forms.frmimportData
+                       ChooseFile(path)
+                       .cmdImp.PerformClick()
+                       .cmbSyCode.SelectedIndex = 1 : .cmbSu.SelectedIndex = 2
+                       .cmdOk.PerformClick()
+                       .cmdEnd.PerformClick()
+                   End With
+               End Sub, "Open", "Yes", "OK")
+        Ui.Run(Sub() no1 = GetDenNo(0))
+        Assert.Equal(no0, no1)
+        Assert.False(Exists("select * from FZ50 where FZ50010 = '5' and FZ50040 = '2026/01/08'"))
+    End Sub
+
     ' ---- 分類・締日・棚番・備考 ----
 
     <Fact>
@@ -386,7 +494,7 @@ Public Class MastersTests
                        .buncode.Text = "71" : .bunname.Text = "テスト分類"
                        .ToolStrip.Items(0).PerformClick()
                        .opsyu.PerformClick()
-                       .kenlist.SelectedIndex = .kenlist.Items.Cast(Of String).ToList.FindIndex(Function(s) s.StartsWith("71 "))
+                       Choose(.kenlist, "71 ")
                        Raise(MyProject.Forms.frmMT40, "kenlist_Click")
                        Assert.Equal("71", .buncode.Text)
                        .bunname.Text = "変更分類"
@@ -399,7 +507,7 @@ Public Class MastersTests
         Ui.Run(Sub()
                    With MyProject.Forms.frmMT40
                        .opdel.PerformClick()
-                       .kenlist.SelectedIndex = .kenlist.Items.Cast(Of String).ToList.FindIndex(Function(s) s.StartsWith("71 "))
+                       Choose(.kenlist, "71 ")
                        Raise(MyProject.Forms.frmMT40, "kenlist_Click")
                        .ToolStrip.Items(0).PerformClick()
                        .ToolStrip.Items(2).PerformClick()
