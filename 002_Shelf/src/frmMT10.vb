@@ -77,7 +77,7 @@ Public Class frmMT10
     ''' Forces a database refetch when the search condition changes. In register mode it does
     ''' nothing, because the list stays empty there.
     ''' </summary>
-    Private Sub cmbJyo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbJyo.TextChanged
+    Private Sub cmbJyo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbJyo.SelectedIndexChanged
         Try
             '登録時は処理を行わない
             If opent.Checked = False Then
@@ -101,7 +101,7 @@ Public Class frmMT10
     ''' Runs whenever the tax notice changes. If slips exist for this supplier and the new value
     ''' differs from the stored one, the stored value is put back.
     ''' </summary>
-    Private Sub cmbtkZei_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbtkZei.TextChanged
+    Private Sub cmbtkZei_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbtkZei.SelectedIndexChanged
         Dim i As Long
         Dim shiArray As New ArrayList
         Dim cmbSelIndex As Long = 0
@@ -466,15 +466,15 @@ Public Class frmMT10
 
             '検索条件表示
             With cmbJyo
-                ' Clearing and selecting items raises TextChanged, which would refetch both lists
-                ' from the database. The handler is detached for the rebuild and attached again
+                ' Clearing and selecting items raises SelectedIndexChanged, which would refetch both
+                ' lists from the database. The handler is detached for the rebuild and attached again
                 ' afterwards.
-                RemoveHandler cmbJyo.TextChanged, AddressOf cmbJyo_TextChanged
+                RemoveHandler cmbJyo.SelectedIndexChanged, AddressOf cmbJyo_TextChanged
                 .Items.Clear()
                 .Items.Add("コード")
                 .Items.Add("フリガナ")
                 .SelectedIndex = 0
-                AddHandler cmbJyo.TextChanged, AddressOf cmbJyo_TextChanged
+                AddHandler cmbJyo.SelectedIndexChanged, AddressOf cmbJyo_TextChanged
             End With
 
 
@@ -532,7 +532,7 @@ Public Class frmMT10
                 ItmArray = {"伝票", "請求", "非課税"}
                 ' Detaching the handler stops the slip check from running while the combo is
                 ' cleared and reset to "--".
-                RemoveHandler cmbtkZei.TextChanged, AddressOf cmbtkZei_TextChanged
+                RemoveHandler cmbtkZei.SelectedIndexChanged, AddressOf cmbtkZei_TextChanged
                 ' The order matches zSet: "伝票" is code 1, "請求" is 2 and "非課税" is 3.
                 With cmbtkZei
                     .Items.Clear()
@@ -542,7 +542,7 @@ Public Class frmMT10
                     Next
                     .SelectedIndex = 0
                 End With
-                AddHandler cmbtkZei.TextChanged, AddressOf cmbtkZei_TextChanged
+                AddHandler cmbtkZei.SelectedIndexChanged, AddressOf cmbtkZei_TextChanged
 
                 '期首残高
                 txttkZan.Text = 0
@@ -1524,7 +1524,7 @@ Public Class frmMT10
             ItmArray = {"伝票", "請求", "非課税"}
             ' Detaches cmbtkZei's handler whichever combo is passed in, so filling the list cannot
             ' trigger zeiInpCheck.
-            RemoveHandler cmbtkZei.TextChanged, AddressOf cmbtkZei_TextChanged
+            RemoveHandler cmbtkZei.SelectedIndexChanged, AddressOf cmbtkZei_TextChanged
 
             With cmbName
                 .Items.Clear()
@@ -1546,7 +1546,7 @@ Public Class frmMT10
 
                 .SelectedIndex = 0
             End With
-            AddHandler cmbtkZei.TextChanged, AddressOf cmbtkZei_TextChanged
+            AddHandler cmbtkZei.SelectedIndexChanged, AddressOf cmbtkZei_TextChanged
 
         Catch ex As Exception
             zeiDataSet = False

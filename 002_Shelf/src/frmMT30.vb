@@ -229,13 +229,13 @@ Public Class frmMT30
 #End Region
 
 #Region "コンボボックス押下時処理"
-    Private Sub cmbkana_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbkana.TextChanged
+    Private Sub cmbkana_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbkana.SelectedIndexChanged
         Try
             ' In register mode the filter lists are not used, so combo changes are ignored.
             If opent.Checked = True Then Exit Sub
 
-            ' TextChanged can fire with no item selected. Only a real selection triggers a forced
-            ' query.
+            ' SelectedIndexChanged can fire with no item selected. Only a real selection triggers a
+            ' forced query.
             If cmbkana.SelectedIndex <> -1 Then
                 If kanalistDisp(True) = False Then
                     errProc("frmMT30-cmbkana_TextChanged", "カナ順表示に失敗しました。")
@@ -248,7 +248,7 @@ Public Class frmMT30
         End Try
     End Sub
 
-    Private Sub cmbbun_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbbun.TextChanged
+    Private Sub cmbbun_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbbun.SelectedIndexChanged
 
         Try
             If opent.Checked = True Then Exit Sub
@@ -455,10 +455,10 @@ Public Class frmMT30
                 cmbbuncode.Items.Clear()
             Else
                 ' フリガナ設定
-                RemoveHandler cmbkana.TextChanged, AddressOf cmbkana_TextChanged
+                RemoveHandler cmbkana.SelectedIndexChanged, AddressOf cmbkana_TextChanged
 
                 ' 分類名設定
-                RemoveHandler cmbbun.TextChanged, AddressOf cmbbun_TextChanged
+                RemoveHandler cmbbun.SelectedIndexChanged, AddressOf cmbbun_TextChanged
                 With cmbbuncode
                     .Items.Clear()
                     For i = 0 To FS40ArrayList.Count - 1
@@ -471,10 +471,10 @@ Public Class frmMT30
                 End With
 
                 ' フリガナ設定
-                AddHandler cmbkana.TextChanged, AddressOf cmbkana_TextChanged
+                AddHandler cmbkana.SelectedIndexChanged, AddressOf cmbkana_TextChanged
 
                 ' 分類名設定
-                AddHandler cmbbun.TextChanged, AddressOf cmbbun_TextChanged
+                AddHandler cmbbun.SelectedIndexChanged, AddressOf cmbbun_TextChanged
             End If
 
             ' 商品名クリア
@@ -1501,7 +1501,7 @@ Public Class frmMT30
 
             ' フリガナセット処理
             ' 条件セット側のComboBox
-            RemoveHandler cmbkana.TextChanged, AddressOf cmbkana_TextChanged
+            RemoveHandler cmbkana.SelectedIndexChanged, AddressOf cmbkana_TextChanged
             With cmbkana
                 .Items.Clear()
 
@@ -1512,7 +1512,7 @@ Public Class frmMT30
                 .SelectedIndex = 0
                 .Enabled = True
             End With
-            AddHandler cmbkana.TextChanged, AddressOf cmbkana_TextChanged
+            AddHandler cmbkana.SelectedIndexChanged, AddressOf cmbkana_TextChanged
         Catch ex As Exception
             Throw
         End Try
@@ -1531,7 +1531,7 @@ Public Class frmMT30
             End If
 
             ' 分類セット処理
-            RemoveHandler cmbbun.TextChanged, AddressOf cmbbun_TextChanged
+            RemoveHandler cmbbun.SelectedIndexChanged, AddressOf cmbbun_TextChanged
             With cmbbun
                 .Items.Clear()
 
@@ -1545,7 +1545,7 @@ Public Class frmMT30
                 .SelectedIndex = 0
                 .Enabled = True
             End With
-            AddHandler cmbbun.TextChanged, AddressOf cmbbun_TextChanged
+            AddHandler cmbbun.SelectedIndexChanged, AddressOf cmbbun_TextChanged
         Catch ex As Exception
             Throw
         End Try

@@ -33,15 +33,6 @@ Public Class MastersTests
         form.GetType.GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
     End Sub
 
-    ''' <summary>
-    ''' Selects a combo item as a user does. Windows raises TextChanged for a drop-down list's new
-    ''' selection, Mono does not, so the form's TextChanged handler is run here.
-    ''' </summary>
-    Private Shared Sub Pick(ByVal cmb As ComboBox, ByVal item As String)
-        cmb.SelectedItem = item
-        Raise(cmb.FindForm, cmb.Name & "_TextChanged")
-    End Sub
-
     ''' <summary>Types the path into the next file dialog, before Ui presses its Open button.</summary>
     Private Shared Sub ChooseFile(ByVal path As String)
         Dim t As New Windows.Forms.Timer With {.Interval = 20}
@@ -202,9 +193,9 @@ Public Class MastersTests
                    With MyProject.Forms.frmMT10
                        .opsyu.PerformClick()
                        Dim mine = Function() .tklist.Items.Cast(Of String).Where(Function(i) i.StartsWith("700")).ToList
-                       Pick(.cmbJyo, "フリガナ")
+                       .cmbJyo.SelectedItem = "フリガナ"
                        Assert.Equal({"7002", "7001"}, mine().Select(Function(i) i.Substring(0, 4)))
-                       Pick(.cmbJyo, "コード")
+                       .cmbJyo.SelectedItem = "コード"
                        Assert.Equal({"7001", "7002"}, mine().Select(Function(i) i.Substring(0, 4)))
                        .tklist.SelectedIndex = .tklist.Items.IndexOf(mine()(0))
                        Assert.Equal("翌月", .cmbtkSight.Text)
@@ -257,11 +248,11 @@ Public Class MastersTests
                        .opsyu.PerformClick()
                        .selTab.SelectedIndex = 1
                        Raise(MyProject.Forms.frmMT30, "selTab_Click")
-                       Pick(.cmbkana, "カ～コ")
+                       .cmbkana.SelectedItem = "カ～コ"
                        Assert.Equal({"70001"}, mine(.kanalist))
                        .selTab.SelectedIndex = 2
                        Raise(MyProject.Forms.frmMT30, "selTab_Click")
-                       Pick(.cmbbun, .cmbbun.Items.Cast(Of String).First(Function(i) i.StartsWith("73")))
+                       .cmbbun.SelectedItem = .cmbbun.Items.Cast(Of String).First(Function(i) i.StartsWith("73"))
                        Assert.Equal({"70002"}, mine(.bunlist))
                        Choose(.bunlist, "70002")
                        Assert.Equal("73 七三分類", .cmbbuncode.Text)
