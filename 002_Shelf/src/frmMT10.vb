@@ -77,7 +77,7 @@ Public Class frmMT10
     ''' Forces a database refetch when the search condition changes. In register mode it does
     ''' nothing, because the list stays empty there.
     ''' </summary>
-    Private Sub cmbJyo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbJyo.TextChanged
+    Private Sub cmbJyo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbJyo.SelectedIndexChanged
         Try
             '登録時は処理を行わない
             If opent.Checked = False Then
@@ -101,7 +101,7 @@ Public Class frmMT10
     ''' Runs whenever the tax notice changes. If slips exist for this supplier and the new value
     ''' differs from the stored one, the stored value is put back.
     ''' </summary>
-    Private Sub cmbtkZei_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbtkZei.TextChanged
+    Private Sub cmbtkZei_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbtkZei.SelectedIndexChanged
         Dim i As Long
         Dim shiArray As New ArrayList
         Dim cmbSelIndex As Long = 0
@@ -466,15 +466,15 @@ Public Class frmMT10
 
             '検索条件表示
             With cmbJyo
-                ' Clearing and selecting items raises TextChanged, which would refetch both lists
-                ' from the database. The handler is detached for the rebuild and attached again
+                ' Clearing and selecting items raises SelectedIndexChanged, which would refetch both
+                ' lists from the database. The handler is detached for the rebuild and attached again
                 ' afterwards.
-                RemoveHandler cmbJyo.TextChanged, AddressOf cmbJyo_TextChanged
+                RemoveHandler cmbJyo.SelectedIndexChanged, AddressOf cmbJyo_TextChanged
                 .Items.Clear()
                 .Items.Add("コード")
                 .Items.Add("フリガナ")
                 .SelectedIndex = 0
-                AddHandler cmbJyo.TextChanged, AddressOf cmbJyo_TextChanged
+                AddHandler cmbJyo.SelectedIndexChanged, AddressOf cmbJyo_TextChanged
             End With
 
 
@@ -532,7 +532,7 @@ Public Class frmMT10
                 ItmArray = {"伝票", "請求", "非課税"}
                 ' Detaching the handler stops the slip check from running while the combo is
                 ' cleared and reset to "--".
-                RemoveHandler cmbtkZei.TextChanged, AddressOf cmbtkZei_TextChanged
+                RemoveHandler cmbtkZei.SelectedIndexChanged, AddressOf cmbtkZei_TextChanged
                 ' The order matches zSet: "伝票" is code 1, "請求" is 2 and "非課税" is 3.
                 With cmbtkZei
                     .Items.Clear()
@@ -542,7 +542,7 @@ Public Class frmMT10
                     Next
                     .SelectedIndex = 0
                 End With
-                AddHandler cmbtkZei.TextChanged, AddressOf cmbtkZei_TextChanged
+                AddHandler cmbtkZei.SelectedIndexChanged, AddressOf cmbtkZei_TextChanged
 
                 '期首残高
                 txttkZan.Text = 0
@@ -611,12 +611,12 @@ Public Class frmMT10
             ' Both lists are fetched together when the supplier cache is empty or a refresh is
             ' forced. Otherwise the cached arrays are shown as they are.
             If nyuArray.Count = 0 Or bool更新 Then
-                SQL = "select * from FT10 where FT10010 = '1' order by FT10010"
+                SQL = "select * from FT10 where FT10010 = '1' order by " & sortKeySetMT10()
                 '全取得
                 fetchResult = FETCHCLS.fetchFT10(SQL, nyuArray)
                 SQL = Nothing
 
-                SQL = "select * from FT10 where FT10010 = '2' order by FT10010"
+                SQL = "select * from FT10 where FT10010 = '2' order by " & sortKeySetMT10()
                 '全取得
                 fetchResult = FETCHCLS.fetchFT10(SQL, syuArray)
             End If
@@ -1437,6 +1437,24 @@ Public Class frmMT10
         End Try
     End Function
 
+    Private Function sightName(ByVal sData As String) As String
+        Dim itmArray() As String = {}
+
+        Try
+            ' The inverse of ySet: the stored digit "0" to "4" gives the sight name. Any other
+            ' value, such as a space, gives an empty string.
+            itmArray = {"当月", "翌月", "翌々", "3ケ月", "4ケ月"}
+            Select Case sData
+                Case "0", "1", "2", "3", "4"
+                    Return itmArray(CInt(sData))
+            End Select
+            Return ""
+
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+
     Private Function zSet(ByVal zData As String) As String
         Dim itmArray() As String = {}
         Dim colIndex As Integer = 0
@@ -1479,6 +1497,24 @@ Public Class frmMT10
         End Try
     End Function
 
+    Private Function hData(ByVal hCode As String) As String
+        Dim itmArray() As String = {}
+
+        Try
+            ' The inverse of hSet: "1" to "3" give the rounding name. "000", a space or any other
+            ' value gives an empty string, which matches no item of the list.
+            itmArray = {"四捨五入", "切捨て", "切上げ"}
+            Select Case hCode
+                Case "1", "2", "3"
+                    Return itmArray(CInt(hCode) - 1)
+            End Select
+            Return ""
+
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+
     Private Function zeiDataSet(ByVal cmbName As ComboBox, ByVal zeiCode As String) As Boolean
         Dim ItmArray() As String = {}
         Dim idxCnt As Integer = 0
@@ -1488,7 +1524,7 @@ Public Class frmMT10
             ItmArray = {"伝票", "請求", "非課税"}
             ' Detaches cmbtkZei's handler whichever combo is passed in, so filling the list cannot
             ' trigger zeiInpCheck.
-            RemoveHandler cmbtkZei.TextChanged, AddressOf cmbtkZei_TextChanged
+            RemoveHandler cmbtkZei.SelectedIndexChanged, AddressOf cmbtkZei_TextChanged
 
             With cmbName
                 .Items.Clear()
@@ -1510,7 +1546,7 @@ Public Class frmMT10
 
                 .SelectedIndex = 0
             End With
-            AddHandler cmbtkZei.TextChanged, AddressOf cmbtkZei_TextChanged
+            AddHandler cmbtkZei.SelectedIndexChanged, AddressOf cmbtkZei_TextChanged
 
         Catch ex As Exception
             zeiDataSet = False
