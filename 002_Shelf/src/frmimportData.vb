@@ -444,9 +444,9 @@ Public Class frmimportData
                 strSql = strSql & " where FD00010 = '1';"
                 strSql = strSql & "select FD00020 as denNo from FD00 where FD00010 = '1'"
             Else
-                strSql = "update FD00 set FD00030 = FD00030 + 1"
+                strSql = "update FD00 set FD00040 = FD00040 + 1"
                 strSql = strSql & " where FD00010 = '1';"
-                strSql = strSql & "select FD00030 as denNo from FD00 where FD00010 = '1'"
+                strSql = strSql & "select FD00040 as denNo from FD00 where FD00010 = '1'"
             End If
             getDenNo = FETCHCLS.updDenNo(strSql)
         Catch ex As Exception

@@ -33,23 +33,6 @@ Public Class MastersTests
         form.GetType.GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
     End Sub
 
-    ''' <summary>Types the path into the next file dialog, before Ui presses its Open button.</summary>
-    Private Shared Sub ChooseFile(ByVal path As String)
-        Dim t As New Windows.Forms.Timer With {.Interval = 20}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   Dim owner = f.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                   Dim dlg = TryCast(owner?.GetValue(f), FileDialog)
-                                   If dlg Is Nothing Then Continue For
-                                   Dim box = DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), ComboBox)
-                                   box.Text = path
-                                   t.Stop()
-                                   Return
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
     Private Shared Function Csv(ByVal name As String, ByVal ParamArray lines() As String) As String
         Dim p = Path.Combine(Ui.AppPath, name)
         File.WriteAllText(p, String.Join(vbCrLf, lines) & vbCrLf, Text.Encoding.GetEncoding(932))
@@ -290,7 +273,6 @@ Public Class MastersTests
         Ui.Run(Sub()
                    Menu("ファイル", "インポート", "商品インポート")
                    With MyProject.Forms.frmImportFS30
-                       ChooseFile(path)
                        .cmdImp.PerformClick()
                        .chkSkip.Checked = True
                        .cmbSyCode.SelectedIndex = 0 : .cmbSyName.SelectedIndex = 1 : .cmbBunCode.SelectedIndex = 3 : .cmbKana.SelectedIndex = 4
@@ -304,7 +286,7 @@ Public Class MastersTests
                        .ToolStrip.Items(0).PerformClick()
                        .ToolStrip.Items(3).PerformClick()
                    End With
-               End Sub, "Open", "Yes", "OK")
+               End Sub, "Open:" & path, "Yes", "OK")
         Assert.Contains("商品データインポート完了しました。", Ui.Last(1)(0))
         Dim a = FS30("70011")
         Assert.Equal({"七取込一", "741", "ななとり", "L", "箱", "100.5", "3", "1"}, {a.FS30030R, a.FS30020R, a.FS30040R, a.FS30050R, a.FS30060R, CStr(a.FS30080R), a.FS30110R, a.FS30120R})
@@ -318,7 +300,6 @@ Public Class MastersTests
         Ui.Run(Sub()
                    Menu("ファイル", "インポート", "取引先インポート")
                    With MyProject.Forms.frmImportFT10
-                       ChooseFile(path)
                        .cmdImp.PerformClick()
                        .chkSkip.Checked = True
                        .cmbTkCode.SelectedIndex = 0 : .cmbTkName.SelectedIndex = 1 : .cmbKana.SelectedIndex = 3
@@ -326,7 +307,7 @@ Public Class MastersTests
                        .ToolStrip.Items(0).PerformClick()
                        .ToolStrip.Items(3).PerformClick()
                    End With
-               End Sub, "Open", "Yes", "OK")
+               End Sub, "Open:" & path, "Yes", "OK")
         Assert.Contains("仕入先データインポート完了しました。", Ui.Last(1)(0))
         Dim a = FT10("1", "7011")
         Assert.Equal({"七取込先", "ななとり", "20", "000", "000", "5000"}, {a.FT10030R, a.FT10040R, a.FT10110R, a.FT10140R, a.FT10150R, CStr(a.FT10160R)})
@@ -346,11 +327,10 @@ Public Class MastersTests
         Dim path = Csv("den_7.csv", lines.ToArray)
         Ui.Run(Sub() exeSQL("insert into FS30 values ('70021','74','七伝票品',' ',' ','個',0,50,0,'7-C','1','1',' ');insert into FS30 values ('70022','74','七伝票品二',' ',' ','本',0,50,0,' ','1','1',' ')"))
         Dim no0 = 0L
-        Ui.Run(Sub() no0 = GetDenNo(1) - 1)
+        Ui.Run(Sub() no0 = GetDenNo(2) - 1)
         Ui.Run(Sub()
                    Menu("ファイル", "インポート", "伝票データインポート")
                    With MyProject.Forms.frmimportData
-                       ChooseFile(path)
                        .cmdImp.PerformClick()
                        .RadioButton1.Checked = True
                        .cmbDenDate.SelectedIndex = 0 : .cmbTkCode.SelectedIndex = 2 : .cmbSyCode.SelectedIndex = 2
@@ -358,7 +338,7 @@ Public Class MastersTests
                        .cmdOk.PerformClick()
                        .cmdEnd.PerformClick()
                    End With
-               End Sub, "Open", "Yes", "OK")
+               End Sub, "Open:" & path, "Yes", "OK")
         Assert.Contains("伝票インポート正常終了しました。", Ui.Last(1)(0))
         Dim rows As New ArrayList
         Ui.Run(Sub() fetchMei("select * from FZ50 where FZ50010 = '5' and FZ50050 > " & no0 & " and FZ50070 = '7021' order by FZ50050, FZ50060", rows))
@@ -463,13 +443,12 @@ Public Class MastersTests
         Ui.Run(Sub()
                    Menu("ファイル", "インポート", "伝票データインポート")
                    With MyProject.Forms.frmimportData
-                       ChooseFile(path)
                        .cmdImp.PerformClick()
                        .cmbSyCode.SelectedIndex = 1 : .cmbSu.SelectedIndex = 2
                        .cmdOk.PerformClick()
                        .cmdEnd.PerformClick()
                    End With
-               End Sub, "Open", "Yes", "OK")
+               End Sub, "Open:" & path, "Yes", "OK")
         Ui.Run(Sub() no1 = GetDenNo(0))
         Assert.Equal(no0, no1)
         Assert.False(Exists("select * from FZ50 where FZ50010 = '5' and FZ50040 = '2026/01/08'"))

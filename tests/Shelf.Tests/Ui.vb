@@ -68,11 +68,20 @@ Public Module Ui
             SyncLock answers
                 If answers.Count > 0 Then wanted = answers.Dequeue
             End SyncLock
+            ' "Open:<path>" types the path into a file dialog, then presses Open.
+            If wanted IsNot Nothing AndAlso wanted.StartsWith("Open:") Then
+                Dim owner = f.GetType.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                CType(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), ComboBox).Text = wanted.Substring(5)
+                wanted = "Open"
+            End If
             Dim btn = Buttons(f).FirstOrDefault(Function(b) wanted IsNot Nothing AndAlso b.Text.Replace("&", "").StartsWith(wanted, StringComparison.OrdinalIgnoreCase))
             ' An unscripted dialog, or one without the scripted button, is recorded and closed.
             Messages.Add(If(btn Is Nothing, "UNEXPECTED " & wanted & ": ", "") & text)
-            If btn Is Nothing Then btn = Buttons(f).Last
-            btn.PerformClick()
+            If btn Is Nothing Then
+                f.Close()
+            Else
+                btn.PerformClick()
+            End If
             Return
         Next
     End Sub
