@@ -639,15 +639,15 @@ Partial Public Class FETCHCLS
                 SQL = "select * from FS40"
                 frmProperty.txtBun.Text = mdbDataCnt(SQL)
                 SQL = Nothing
-                SQL = "select * from FS48 where FS48010 = '1'"
+                SQL = "select * from FS48 where FS48010 = '3'"
                 daoFS48 = mdbDataCnt(SQL)
                 SQL = Nothing
-                SQL = "select * from FS48 where FS48010 = '2'"
+                SQL = "select * from FS48 where FS48010 = '4'"
                 daoFS480 = mdbDataCnt(SQL)
                 SQL = Nothing
-                SQL = "select * from FS48 where FS48010 = '3'"
+                SQL = "select * from FS48 where FS48010 = '5'"
                 daoFS481 = mdbDataCnt(SQL)
-                ' The total in txtBk sums FS48010 kinds '1', '2' and '3'; rows with any other kind
+                ' The total in txtBk sums FS48010 kinds '3', '4' and '5'; rows with any other kind
                 ' are not counted.
                 .txtBk.Text = daoFS48 + daoFS480 + daoFS481
                 SQL = Nothing

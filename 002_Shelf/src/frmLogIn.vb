@@ -66,7 +66,7 @@ Public Class frmlogIn
                 ShelfNeo.MenuStrip.Items.Item(i).Enabled = False
             Next i
 
-            Me.Dispose()
+            Me.Close()
 
         Catch ex As Exception
             errProc("frmlogIn_btnCancel_Click", ex.ToString)
@@ -104,7 +104,7 @@ Public Class frmlogIn
                 With ShelfNeo
                     '認証OK   メニュー表示＆使用可能とす
                     For i = 0 To 7
-                        .MenuStrip.Items.Item(6).Enabled = True
+                        .MenuStrip.Items.Item(i).Enabled = True
                     Next i
 
                     frmMenu.Enabled = True
@@ -123,7 +123,7 @@ Public Class frmlogIn
                 Next i
                 ShelfNeo.MenuStrip.Enabled = True
 
-                Me.Dispose()
+                Me.Close()
 
             Else
                 MsgBox("ユーザー認証に失敗しました。", MsgBoxStyle.Information, "ユーザ認証処理")

@@ -106,8 +106,11 @@ Public Class frmMDBCr
                     ' This runs even after a failed creation. menuEnabled re-reads PATH from the
                     ' ini and turns items 0 to 7 on only if zk.mdb is really there.
                     menuEnabled()
+                    ' 使用期限の設定・確認と初期設定の読込（起動時と同じ）
+                    If Not (limitSet() AndAlso initDataSet()) Then errProc("frmMDBCr-btnPath_Click", "初期設定読み込みに失敗しました。")
                     With frmMenu
                         .MdiParent = ShelfNeo
+                        .Enabled = ShelfNeo.MenuStrip.Items.Item(0).Enabled
                         .Show()
                     End With
 

@@ -167,7 +167,6 @@ Public Class frmMDBImp
                 End If
 
             Else
-                Call errProc("frmMDBImp-btnOk_Click", "決算日更新に失敗しました")
                 Exit Sub
             End If
 
@@ -205,7 +204,7 @@ Public Class frmMDBImp
         Try
             With ofdAns
                 .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
-                .Filter = "MDBファイル(*.MDB;*.mdb)|"
+                .Filter = "MDBファイル(*.MDB;*.mdb)|*.MDB;*.mdb"
                 .Title = "インポートを行う「zk.mdb」を選択して下さい"
                 .RestoreDirectory = True
                 .CheckFileExists = True
@@ -213,7 +212,7 @@ Public Class frmMDBImp
             End With
             If ofdAns.ShowDialog() = DialogResult.OK Then
                 ' Checks the last path segment, so only a file named exactly zk.mdb is accepted.
-                arrPath = Split(ofdAns.FileName, "\")
+                arrPath = Split(ofdAns.FileName, IO.Path.DirectorySeparatorChar)
                 If arrPath(UBound(arrPath)) = "zk.mdb" Then
                     strName = ofdAns.FileName
 
@@ -267,7 +266,7 @@ Public Class frmMDBImp
                     ' 16 matches the column count built by ft10SQL, so the two must change
                     ' together. A table that already has 16 fields is kept with its rows.
                     If intItems <> 16 Then
-                        strSQL = "select count(*) from FT10"
+                        strSQL = "select * from FT10"
                         lngCnt = tbCnt(strSQL)
 
                         '0件なら作り直し
@@ -519,7 +518,7 @@ Public Class frmMDBImp
                 intWkImpMDB = Len(Me.txtPath.Text)
                 strImpMDB = Replace(Me.txtPath.Text, "zk.mdb", "")
 
-                If Microsoft.VisualBasic.Right(strImpMDB, 1) = "\" Then
+                If Microsoft.VisualBasic.Right(strImpMDB, 1) = IO.Path.DirectorySeparatorChar Then
                     ' The source always ends in "\zk.mdb", so 7 characters are cut:
                     ' "C:\data\zk.mdb" (14 characters) gives "C:\data".
                     intCmpLen = intWkImpMDB - 7

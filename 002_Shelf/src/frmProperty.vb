@@ -13,11 +13,11 @@ Partial Public Class frmProperty
         ' Both combo choices are written here as well as in btnEnd_Click, so closing by the title
         ' bar saves the same values as the close button.
         Try
-            Me.Dispose()
             '開くタブを更新
             Call IniFileWrite("Shelf", "OPENTAB", cmbKensaku.Text, GetAppPath() & "\shelf_sys.ini")
             '戻る先を更新
             Call IniFileWrite("Shelf", "BACKADR", cmbBack.Text, GetAppPath() & "\shelf_sys.ini")
+            Me.Dispose()
         Catch ex As Exception
             Call errProc("frmProperty-FormClosing", ex.ToString)
         End Try
