@@ -110,7 +110,6 @@ Public Class frmMDBCr
                     If Not (limitSet() AndAlso initDataSet()) Then errProc("frmMDBCr-btnPath_Click", "初期設定読み込みに失敗しました。")
                     With frmMenu
                         .MdiParent = ShelfNeo
-                        .Enabled = ShelfNeo.MenuStrip.Items.Item(0).Enabled
                         .Show()
                     End With
 
@@ -119,6 +118,8 @@ Public Class frmMDBCr
                 ' Once Yes is chosen the form is always disposed, whatever happened above. On No
                 ' it stays open for another try.
                 Call Dispose()
+                ' 期限切れで未認証なら業務NAVIも使用不可（起動時と同じ、閉じた後に設定）
+                frmMenu.Enabled = ShelfNeo.MenuStrip.Items.Item(0).Enabled
 
             End If
 

@@ -2,6 +2,8 @@ Public Class frmSysErr
 
     Private Sub frmSysErr_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
+            ' 表示時に ShelfNeo.Controls へ追加したので外してから破棄する（Mono は Owner 付きの子フォームを破棄しても外さない）
+            ShelfNeo.Controls.Remove(Me)
             Me.Dispose()
         Catch ex As Exception
             errProc("frmSysErr-FormClosing", ex.ToString)

@@ -239,4 +239,226 @@ Public Class CoreTests
             FETCHCLS.initDataSet()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ImportRefusesWrongFileSameFolderExistingDatabaseAndExpiredSource()
+        Dim src = Path.Combine(Ui.AppPath, "core_old2"), dest = Path.Combine(Ui.AppPath, "core_imp2")
+        MakeOldDb(src, "2000/01/01")
+        File.WriteAllText(Path.Combine(src, "old.mdb"), "")
+        If Directory.Exists(dest) Then Directory.Delete(dest, True)
+        Directory.CreateDirectory(dest)
+        Dim path0 = Ini("PATH")
+        Ui.Run(Sub()
+                   OpenImport()
+                   Dim f = MyProject.Forms.frmMDBImp
+                   PickFile(Path.Combine(src, "old.mdb"))
+                   f.btnSelect.PerformClick()
+                   f.txtSend.Text = src
+                   PickFile(Path.Combine(src, "zk.mdb"))
+                   f.btnSelect.PerformClick()
+                   Assert.False(f.btnOk.Enabled)
+                   f.txtSend.Text = Ui.AppPath
+                   PickFile(Path.Combine(src, "zk.mdb"))
+                   f.btnSelect.PerformClick()
+                   f.btnOk.PerformClick()
+                   f.btnOk.PerformClick()
+                   f.txtSend.Text = dest
+                   f.btnOk.PerformClick()
+               End Sub, "Open", "OK", "Open", "OK", "Open", "Yes", "OK", "No", "Yes", "OK")
+        Dim said = Ui.Last(10)
+        Assert.Contains("MDBファイル名に誤りがあります", said(1))
+        Assert.Contains("インポート元パスと出力先が重複の為不可です", said(3))
+        Assert.Contains("インポート先にデータベースが既に存在します", said(6))
+        Assert.Contains("このデータベースはインポート済みです", said(9))
+        Assert.False(File.Exists(Path.Combine(dest, "zk.mdb")))
+        Assert.Equal(path0, Ini("PATH"))
+        Ui.Run(Sub() MyProject.Forms.frmMDBImp.Close())
+    End Sub
+
+    <Fact>
+    Public Sub BackupCopiesTheDatabaseAndKeepsAnExistingCopy()
+        Dim dest = Path.Combine(Ui.AppPath, "core_back")
+        If Directory.Exists(dest) Then Directory.Delete(dest, True)
+        Directory.CreateDirectory(dest)
+        For Each overwrite In {True, False}
+            Ui.Run(Sub()
+                       Item(0, "バックアップ").PerformClick()
+                       Dim f = MyProject.Forms.frmDbBack
+                       f.txtPath.Text = dest
+                       f.btnCopy.Enabled = True
+                       f.chkDup.Checked = overwrite
+                       f.btnCopy.PerformClick()
+                   End Sub, "Yes", "OK")
+        Next
+        Assert.Contains("バックアップが完了しました", Ui.Last(3)(0))
+        Assert.Contains("同一名のファイルが存在する為コピーできません", Ui.Last(1)(0))
+        Assert.Equal(New FileInfo(Path.Combine(Ui.AppPath, "zk.mdb")).Length, New FileInfo(Path.Combine(dest, "zk.mdb")).Length)
+        Ui.Run(Sub() MyProject.Forms.frmDbBack.Close())
+    End Sub
+
+    <Fact>
+    Public Sub OptimiseCompactsTheDatabaseAndExitNoKeepsTheProgram()
+        Dim mdb = Path.Combine(Ui.AppPath, "zk.mdb")
+        FETCHCLS.exeSQL(String.Join(";", Enumerable.Range(1, 1000).Select(Function(i) $"insert into FS49(FS49010) values('1CORE-OPT{i:0000}{New String("x"c, 30)}')")))
+        FETCHCLS.exeSQL("delete from FS49 where FS49010 like '1CORE-OPT%'")
+        Dim before = New FileInfo(mdb).Length
+        Ui.Run(Sub()
+                   Item(0, "データベース最適化").PerformClick()
+                   MyProject.Forms.frmDbOpt.ToolStrip.Items(0).PerformClick()
+                   MyProject.Forms.frmDbOpt.Close()
+               End Sub, "Yes")
+        Assert.True(New FileInfo(mdb).Length < before)
+        Assert.False(File.Exists(Path.Combine(Ui.AppPath, "newzk.mdb")))
+        Assert.Equal(1L, Count("select * from FC00"))
+        ' ファイル → 終了 asks first; No keeps the program running (Yes ends it: tried by hand).
+        Ui.Run(Sub() Item(0, "終了").PerformClick(), "No")
+        Assert.Contains("システムを終了します", Ui.Last(1)(0))
+        Ui.Run(Sub() Assert.True(MyProject.Forms.ShelfNeo.Visible))
+    End Sub
+
+    <Fact>
+    Public Sub PropertiesShowTheCountsAndSaveTheSettings()
+        Dim saved = {"Confirm", "OPENTAB", "BACKADR"}.ToDictionary(Function(k) k, Function(k) Ini(k))
+        Dim errLog = Path.Combine(Ui.AppPath, "err.Log")
+        Dim hadLog = File.Exists(errLog)
+        If Not hadLog Then File.WriteAllText(errLog, "core test log" & vbCrLf)
+        FETCHCLS.exeSQL("insert into FS48(FS48010,FS48020) values('4','1CORE備考');insert into FS48(FS48010,FS48020) values('5','1CORE備考')")
+        Try
+            Ui.Run(Sub()
+                       Item(9, "プロパティ").PerformClick()
+                       Dim f = MyProject.Forms.frmProperty
+                       Assert.Equal(CStr(Count("select * from FS48 where FS48010 in ('3','4','5')")), f.txtBk.Text)
+                       Assert.Equal(Path.Combine(Ui.AppPath, "zk.mdb").Replace("/zk.mdb", "\zk.mdb"), f.txtDbPath.Text)
+                       f.chkMsg.Checked = Not f.chkMsg.Checked
+                       f.cmbKensaku.SelectedItem = "カナ順"
+                       f.cmbBack.SelectedItem = "取引先コード"
+                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.linkErr, {EventArgs.Empty})
+                       Dim log = MyProject.Forms.frmSysErr
+                       Assert.Contains("core test log", log.txtErrData.Text)
+                       log.btnCopy.PerformClick()
+                       log.Close()
+                       Assert.False(MyProject.Forms.ShelfNeo.Controls.Contains(log))
+                       f.Close()
+                   End Sub, "OK")
+            Assert.Contains("クリップボードにコピーしました。", Ui.Last(1)(0))
+            Assert.Equal(If(saved("Confirm") = "On", "Off", "On"), Ini("Confirm"))
+            Assert.Equal("カナ順", Ini("OPENTAB"))
+            Assert.Equal("取引先コード", Ini("BACKADR"))
+        Finally
+            For Each kv In saved
+                SetIni(kv.Key, kv.Value)
+            Next
+            If Not hadLog Then File.Delete(errLog)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MailInquiryIsSentThroughTheSendersHost()
+        Dim received As New Text.StringBuilder
+        Dim smtp = Serve(25, "-u -m smtpd -n -c DebuggingServer 127.0.0.1:25", received)
+        Try
+            Ui.Run(Sub()
+                       Item(9, "メール問合せ").PerformClick()
+                       Dim f = MyProject.Forms.frmMailSend
+                       f.txtMailAdr.Text = "t@127.0.0.1"
+                       f.txtMail.Text = "core1 body"
+                       f.ToolStrip.Items(0).PerformClick()
+                       f.txtSubject.Text = "core1 subject"
+                       f.txtMailAdr.Text = "t@localhost"
+                       f.ToolStrip.Items(0).PerformClick()
+                       f.txtMailAdr.Text = "t@127.0.0.1"
+                       f.ToolStrip.Items(0).PerformClick()
+                   End Sub, "OK", "OK", "Yes")
+            Assert.Contains("件名が未入力です", Ui.Last(3)(0))
+            Assert.Contains("送信元メールアドレスが不正です", Ui.Last(3)(1))
+            For i = 1 To 50
+                If received.ToString.Contains("core1 body") Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Contains("Subject: core1 subject", received.ToString)
+            Assert.Contains("support@helpdesk.example", received.ToString)
+        Finally
+            [Stop](smtp)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ShortcutIsWrittenOnTheDesktop()
+        Dim lnk = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "Shelf.lnk")
+        File.Delete(lnk)
+        Ui.Run(Sub() Item(9, "ショートカット").PerformClick(), "Yes")
+        Assert.Contains("TargetPath=" & Windows.Forms.Application.ExecutablePath, File.ReadAllText(lnk))
+        File.Delete(lnk)
+    End Sub
+
+    <Fact>
+    Public Sub HelpPagesVersionAndNaviOpenTheirForms()
+        Dim titles As New HashSet(Of String)
+        Ui.Run(Sub()
+                   For Each page As ToolStripMenuItem In Item(9, "ヘルプ").DropDownItems
+                       page.PerformClick()
+                       Assert.True(MyProject.Forms.frmhelpWeb.Visible)
+                       titles.Add(MyProject.Forms.frmhelpWeb.Text)
+                   Next
+                   Assert.Equal(Item(9, "ヘルプ").DropDownItems.Count, titles.Count)
+                   Item(9, "バージョン").PerformClick()
+                   Assert.Contains(MyProject.Forms.frmVer, MyProject.Forms.ShelfNeo.MdiChildren)
+                   MyProject.Forms.frmVer.Close()
+                   MyProject.Forms.frmhelpWeb.Close()
+               End Sub)
+        Try
+            SetIni("NAVI", "Off")
+            Ui.Run(Sub() Item(9, "業務NAVI").PerformClick(), "OK")
+            Assert.Contains("業務メニュー表示設定が無効になっています", Ui.Last(1)(0))
+        Finally
+            SetIni("NAVI", "On")
+        End Try
+        Ui.Run(Sub()
+                   Item(9, "業務NAVI").PerformClick()
+                   Assert.True(MyProject.Forms.frmMenu.Visible)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WindowMenuArrangesAndClosesTheChildren()
+        Ui.Run(Sub()
+                   Dim w = DirectCast(MyProject.Forms.ShelfNeo.MenuStrip.Items(9), ToolStripMenuItem).DropDownItems.OfType(Of ToolStripMenuItem).First(Function(i) i.Text.StartsWith("ウィンドウ")).DropDownItems
+                   Item(9, "バージョン").PerformClick()
+                   Item(9, "業務NAVI").PerformClick()
+                   Dim a = MyProject.Forms.frmVer, b = MyProject.Forms.frmMenu
+                   w(0).PerformClick()
+                   Assert.NotEqual(a.Location, b.Location)
+                   w(1).PerformClick()
+                   Assert.Equal(a.Left, b.Left)
+                   w(2).PerformClick()
+                   Assert.Equal(a.Top, b.Top)
+                   w(3).PerformClick()
+                   Assert.True(a.IsDisposed)
+                   Assert.True(b.IsDisposed)
+                   Item(9, "業務NAVI").PerformClick()
+               End Sub)
+    End Sub
+
+    <Fact(Skip:="frmInpDen and frmZaikoMei still end the run at Load (their areas' placeholders): drop this Skip once those areas are merged")>
+    Public Sub MenuButtonsOpenTheirForms()
+        Ui.Run(Sub()
+                   Dim menu = MyProject.Forms.frmMenu
+                   For Each btn In Buttons(menu)
+                       Dim before = MyProject.Forms.ShelfNeo.MdiChildren
+                       btn.PerformClick()
+                       Dim opened = MyProject.Forms.ShelfNeo.MdiChildren.Except(before).ToList
+                       Assert.True(opened.Count = 1, btn.Name)
+                       opened(0).Close()
+                   Next
+               End Sub)
+    End Sub
+
+    Private Shared Iterator Function Buttons(ByVal c As Control) As IEnumerable(Of Button)
+        For Each child As Control In c.Controls
+            If TypeOf child Is Button Then Yield DirectCast(child, Button)
+            For Each b In Buttons(child)
+                Yield b
+            Next
+        Next
+    End Function
 End Class
