@@ -79,7 +79,7 @@ Partial Module COMMONMDL
     Public Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" Alias "WritePrivateProfileStringA" _
       (ByVal lpAppName As String, _
        ByVal lpKeyName As String, _
-       ByVal lpString As String, _
+       <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpString As String, _
        ByVal lpFileName As String) As Integer
 
     Public Declare Function GetPrivateProfileString Lib "KERNEL32.DLL" _

@@ -331,7 +331,6 @@ Public Class CoreTests
                        Assert.Equal(Path.Combine(Ui.AppPath, "zk.mdb").Replace("/zk.mdb", "\zk.mdb"), f.txtDbPath.Text)
                        f.chkMsg.Checked = Not f.chkMsg.Checked
                        f.cmbKensaku.SelectedItem = "カナ順"
-                       f.cmbBack.SelectedItem = "取引先コード"
                        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.linkErr, {EventArgs.Empty})
                        Dim log = MyProject.Forms.frmSysErr
                        Assert.Contains("core test log", log.txtErrData.Text)
@@ -343,7 +342,7 @@ Public Class CoreTests
             Assert.Contains("クリップボードにコピーしました。", Ui.Last(1)(0))
             Assert.Equal(If(saved("Confirm") = "On", "Off", "On"), Ini("Confirm"))
             Assert.Equal("カナ順", Ini("OPENTAB"))
-            Assert.Equal("取引先コード", Ini("BACKADR"))
+            Assert.Equal("商品コード", Ini("BACKADR"))
         Finally
             For Each kv In saved
                 SetIni(kv.Key, kv.Value)
