@@ -106,6 +106,8 @@ Public Class frmMDBCr
                     ' This runs even after a failed creation. menuEnabled re-reads PATH from the
                     ' ini and turns items 0 to 7 on only if zk.mdb is really there.
                     menuEnabled()
+                    ' 使用期限の設定・確認と初期設定の読込（起動時と同じ）
+                    If Not (limitSet() AndAlso initDataSet()) Then errProc("frmMDBCr-btnPath_Click", "初期設定読み込みに失敗しました。")
                     With frmMenu
                         .MdiParent = ShelfNeo
                         .Show()
@@ -116,6 +118,8 @@ Public Class frmMDBCr
                 ' Once Yes is chosen the form is always disposed, whatever happened above. On No
                 ' it stays open for another try.
                 Call Dispose()
+                ' 期限切れで未認証なら業務NAVIも使用不可（起動時と同じ、閉じた後に設定）
+                frmMenu.Enabled = ShelfNeo.MenuStrip.Items.Item(0).Enabled
 
             End If
 
