@@ -438,7 +438,7 @@ Public Class CoreTests
                End Sub)
     End Sub
 
-    <Fact(Skip:="frmInpDen and frmZaikoMei still end the run at Load (their areas' placeholders): drop this Skip once those areas are merged")>
+    <Fact>
     Public Sub MenuButtonsOpenTheirForms()
         Ui.Run(Sub()
                    Dim menu = MyProject.Forms.frmMenu

@@ -9,6 +9,7 @@ Public Class FirstStartTests
         Program.FirstStart()
         Assert.Contains(Program.StartMessages, Function(m) m.Contains("データベースを新規作成します"))
         Assert.Contains(Program.StartMessages, Function(m) m.Contains("データベース作成が完了しました。"))
+        Assert.DoesNotContain(Program.StartMessages, Function(m) m.StartsWith("UNEXPECTED"))
         Dim ini = File.ReadAllText(Path.Combine(Ui.AppPath, "shelf_sys.ini"))
         Assert.Contains("PATH=" & Ui.AppPath, ini)
         Assert.Contains("NAVI=On", ini)

@@ -11,9 +11,9 @@ Public Module Program
         File.Delete(Path.Combine(Ui.AppPath, "shelf_sys.ini"))
         File.Delete(Path.Combine(Ui.AppPath, "zk.mdb"))
         Ui.Run(Sub() MyProject.Forms.ShelfNeo.Show())
-        ' The folder dialog starts at the program's folder: OK, then Yes and OK to the two messages.
-        Ui.Run(Sub() MyProject.Forms.frmMDBCr.btnPath.PerformClick(), "OK", "Yes", "OK")
-        StartMessages = Ui.Last(3)
+        ' The folder dialog starts at the program's folder: OK, then Yes and OK to the messages.
+        Ui.Run(Sub() MyProject.Forms.frmMDBCr.btnPath.PerformClick(), "OK", "Yes", "OK", "OK")
+        StartMessages = Ui.Last(4)
         ' Start again: a new main form (the default instance) over the database just made.
         Ui.Run(Sub() MyProject.Forms.ShelfNeo.Dispose())
         Ui.Run(Sub() MyProject.Forms.ShelfNeo.Show(), "OK")

@@ -61,7 +61,8 @@ Public Module Ui
 
     ''' <summary>Presses the next scripted button on an open modal dialog.</summary>
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+        ' The topmost modal form: the last opened.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList
             If Not f.Modal OrElse Not f.Visible Then Continue For
             Dim text = DialogText(f)
             Dim wanted As String = Nothing
