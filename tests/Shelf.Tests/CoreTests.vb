@@ -442,6 +442,10 @@ Public Class CoreTests
     Public Sub MenuButtonsOpenTheirForms()
         Ui.Run(Sub()
                    Dim menu = MyProject.Forms.frmMenu
+                   ' Windows other tests left open go first, so that each button opens one.
+                   For Each c In MyProject.Forms.ShelfNeo.MdiChildren
+                       If c IsNot menu Then c.Dispose()
+                   Next
                    For Each btn In Buttons(menu)
                        Dim before = MyProject.Forms.ShelfNeo.MdiChildren
                        btn.PerformClick()
