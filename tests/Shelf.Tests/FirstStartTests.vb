@@ -7,6 +7,7 @@ Public Class FirstStartTests
     <Fact>
     Public Sub FirstStartCreatesTheDatabaseAndOpensTheMenus()
         Program.FirstStart()
+        Assert.False(Program.CancelWroteIni)
         Assert.Contains(Program.StartMessages, Function(m) m.Contains("データベースを新規作成します"))
         Assert.Contains(Program.StartMessages, Function(m) m.Contains("データベース作成が完了しました。"))
         Assert.DoesNotContain(Program.StartMessages, Function(m) m.StartsWith("UNEXPECTED"))
