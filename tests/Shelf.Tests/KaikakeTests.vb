@@ -45,12 +45,6 @@ Public Class KaikakeTests
             ",0,0,' ',' ','31','0','2026/05/31');"
     End Function
 
-    ' Opens a form from 仕入管理 and returns it.
-    Private Shared Sub Open(item As String)
-        Dim menu = MyProject.Forms.ShelfNeo.MenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(m) m.Text.StartsWith("仕入管理"))
-        menu.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(m) m.Text.StartsWith(item)).PerformClick()
-    End Sub
-
     ' 閉じる
     Private Shared Sub Close(toolStrip As Func(Of ToolStrip))
         Ui.Run(Sub() toolStrip().Items(4).PerformClick())
@@ -116,7 +110,7 @@ Public Class KaikakeTests
     Public Sub KaikakeSearchPrintAndExcel()
         Seed()
         Ui.Run(Sub()
-                   Open("買掛管理表")
+                   Menu("仕入管理", "買掛管理表")
                    SetYm(f.cmbNen, f.cmbMonth, "2026/05")
                    SetRange(f.chkAll, f.cmbScode, f.cmbEcode, "5001", "5002")
                    f.ToolStrip.Items(0).PerformClick()
@@ -150,7 +144,7 @@ Public Class KaikakeTests
     Public Sub ShMotoLedgerForAMonthAndForAPeriod()
         Seed()
         Ui.Run(Sub()
-                   Open("仕入先元帳")
+                   Menu("仕入管理", "仕入先元帳")
                    SetYm(m.cmbNen, m.cmbMonth, "2026/05")
                    SetRange(m.chkAll, m.cmbScode, m.cmbEcode, "5001", "5001")
                    m.ToolStrip.Items(0).PerformClick()
@@ -198,7 +192,7 @@ Public Class KaikakeTests
     Public Sub ShMotoPrintAndExcelPerSupplier()
         Seed()
         Ui.Run(Sub()
-                   Open("仕入先元帳")
+                   Menu("仕入管理", "仕入先元帳")
                    SetYm(m.cmbNen, m.cmbMonth, "2026/05")
                    SetRange(m.chkAll, m.cmbScode, m.cmbEcode, "5001", "5002")
                    m.ToolStrip.Items(0).PerformClick()
@@ -225,7 +219,7 @@ Public Class KaikakeTests
     Public Sub SyohinPurchasesByCategoryMonthAndYearToDate()
         Seed()
         Ui.Run(Sub()
-                   Open("商品管理")
+                   Menu("仕入管理", "商品管理")
                    sy.shSyPage.SelectedIndex = 0
                    SetYm(sy.cmbNen, sy.cmbMonth, "2026/05")
                    SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "501", "502")
@@ -259,7 +253,7 @@ Public Class KaikakeTests
     Public Sub SyohinLedgerPerSupplier()
         Seed()
         Ui.Run(Sub()
-                   Open("商品管理")
+                   Menu("仕入管理", "商品管理")
                    SetYm(sy.cmbNen, sy.cmbMonth, "2026/05")
                    sy.shSyPage.SelectedIndex = 1
                    SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "5001", "5002")
@@ -290,7 +284,7 @@ Public Class KaikakeTests
     Public Sub SyohinLedgerPerProduct()
         Seed()
         Ui.Run(Sub()
-                   Open("商品管理")
+                   Menu("仕入管理", "商品管理")
                    SetYm(sy.cmbNen, sy.cmbMonth, "2026/05")
                    sy.shSyPage.SelectedIndex = 2
                    SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "50001", "50002")

@@ -13,16 +13,6 @@ Public Class MastersTests
     ' ---- helpers ----
 
     ''' <summary>Clicks a menu item of ShelfNeo by the start of its texts, e.g. "台帳管理", "分類設定".</summary>
-    Private Shared Sub Menu(ByVal ParamArray path() As String)
-        Dim items As ToolStripItemCollection = MyProject.Forms.ShelfNeo.MenuStrip.Items
-        Dim item As ToolStripMenuItem = Nothing
-        For Each p In path
-            item = items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text.StartsWith(p))
-            items = item.DropDownItems
-        Next
-        item.PerformClick()
-    End Sub
-
     ''' <summary>Selects the first list item that starts with the text.</summary>
     Private Shared Sub Choose(ByVal list As ListBox, ByVal start As String)
         list.SelectedIndex = list.Items.Cast(Of String).ToList.FindIndex(Function(i) i.StartsWith(start))

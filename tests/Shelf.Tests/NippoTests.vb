@@ -53,12 +53,6 @@ Public Class NippoTests
                qty & "," & price & "," & amount & ",0,0,'" & biko & "','" & due & "','末','0','2026/03/01');"
     End Function
 
-    ' Opens a form from the 日報 menu, as the user does.
-    Private Shared Sub Menu(text As String)
-        Dim np = MyProject.Forms.ShelfNeo.MenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "日報(&N)")
-        np.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = text).PerformClick()
-    End Sub
-
     ' Presses a toolstrip button, or an item of the print drop-down while that is enabled.
     Private Shared Sub Tool(f As Form, text As String)
         Dim ts = DirectCast(f.Controls.Find("ToolStrip", True)(0), ToolStrip)
@@ -142,7 +136,7 @@ Public Class NippoTests
         Seed()
         Dim f As frmNpShiire = Nothing
         Ui.Run(Sub()
-                   Menu("仕入日報(&P)")
+                   Menu("日報(&N)", "仕入日報(&P)")
                    f = MyProject.Forms.frmNpShiire
                    SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, from)
                    SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, [to])
@@ -257,7 +251,7 @@ Public Class NippoTests
         Seed()
         Dim f As frmPick = Nothing
         Ui.Run(Sub()
-                   Menu("出荷指示書(&S)")
+                   Menu("日報(&N)", "出荷指示書(&S)")
                    f = MyProject.Forms.frmPick
                    SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, "2026/03/06")
                    Tool(f, "検索(&S)")
@@ -292,7 +286,7 @@ Public Class NippoTests
         Close(f)
         Dim p As frmPick = Nothing
         Ui.Run(Sub()
-                   Menu("出荷指示書(&S)")
+                   Menu("日報(&N)", "出荷指示書(&S)")
                    p = MyProject.Forms.frmPick
                    GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p.chkAll, {EventArgs.Empty})
                    p.cmbStart.SelectedIndex = p.cmbStart.FindString("3002 ")

@@ -54,11 +54,6 @@ Public Class ShiharaiTests
                "," & kin & ",0,0,'" & biko & "','" & tgDate & "','24','0','" & dt & "');"
     End Function
 
-    Private Shared Sub Menu(top As String, item As String)
-        Dim t = MyProject.Forms.ShelfNeo.MenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text.StartsWith(top))
-        CType(t, ToolStripMenuItem).DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text.StartsWith(item)).PerformClick()
-    End Sub
-
     Private Shared Sub Pick(cmb As ComboBox, text As String)
         If Not cmb.Items.Contains(text) Then cmb.Items.Add(text)
         cmb.SelectedItem = text

@@ -37,6 +37,17 @@ Public Module Ui
         Assert.Empty(answers)
     End Sub
 
+    '''<summary>Clicks a menu item of the main form by the start of each level's text.</summary>
+    Public Sub Menu(ByVal ParamArray path() As String)
+        Dim items As ToolStripItemCollection = Shelf.My.MyProject.Forms.ShelfNeo.MenuStrip.Items
+        Dim item As ToolStripMenuItem = Nothing
+        For Each p In path
+            item = items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text.StartsWith(p))
+            items = item.DropDownItems
+        Next
+        item.PerformClick()
+    End Sub
+
     Public Function Last(ByVal count As Integer) As List(Of String)
         Return Messages.Skip(Math.Max(0, Messages.Count - count)).ToList
     End Function

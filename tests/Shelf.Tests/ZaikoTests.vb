@@ -35,16 +35,6 @@ Public Class ZaikoTests
             "','000','000','000','6A','" & code & "','601','name',' ','個','1'," & su & "," & tanka & "," & kin & ",0,0,' ','  ','31','0','" & d & "');"
     End Function
 
-    Private Shared Sub MenuClick(ParamArray path() As String)
-        Dim items As ToolStripItemCollection = MyProject.Forms.ShelfNeo.MenuStrip.Items
-        Dim item As ToolStripMenuItem = Nothing
-        For Each t In path
-            item = items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = t)
-            items = item.DropDownItems
-        Next
-        item.PerformClick()
-    End Sub
-
     Private Shared Function Tool(f As Form, text As String) As ToolStripItem
         Dim strip = CType(f.Controls("ToolStrip"), ToolStrip)
         For Each i As ToolStripItem In strip.Items
@@ -78,7 +68,7 @@ Public Class ZaikoTests
     Private Shared Function Tana(tab As Integer, Optional month As String = "06") As Shelf.frmTana
         Dim f As Shelf.frmTana = Nothing
         Ui.Run(Sub()
-                   MenuClick("棚卸管理(&T)")
+                   Menu("棚卸管理(&T)")
                    f = MyProject.Forms.frmTana
                End Sub)
         Ui.Run(Sub()
@@ -186,7 +176,7 @@ Public Class ZaikoTests
         Seed()
         Dim f As Shelf.frmZaiko = Nothing
         Ui.Run(Sub()
-                   MenuClick("在庫管理(&Z)", "在庫月報(&G)")
+                   Menu("在庫管理(&Z)", "在庫月報(&G)")
                    f = MyProject.Forms.frmZaiko
                    f.cmbNen.Text = "2026"
                    f.cmbMonth.Text = "06"
@@ -205,7 +195,7 @@ Public Class ZaikoTests
     Private Shared Function ZaikoMei(code As String) As Shelf.frmZaikoMei
         Dim f As Shelf.frmZaikoMei = Nothing
         Ui.Run(Sub()
-                   MenuClick("在庫管理(&Z)", "入出庫台帳(&M)")
+                   Menu("在庫管理(&Z)", "入出庫台帳(&M)")
                    f = MyProject.Forms.frmZaikoMei
                    f.cmbNen.Text = "2026"
                    f.cmbMonth.Text = "06"
@@ -268,7 +258,7 @@ Public Class ZaikoTests
     Public Sub ReversedRangesAndANonNumericCountAreReported()
         Seed()
         Ui.Run(Sub()
-                   MenuClick("在庫管理(&Z)", "在庫月報(&G)")
+                   Menu("在庫管理(&Z)", "在庫月報(&G)")
                    Dim z = MyProject.Forms.frmZaiko
                    z.chkAll.Checked = False
                    z.cmbStart.SelectedIndex = z.cmbStart.FindString("60002")
@@ -278,7 +268,7 @@ Public Class ZaikoTests
                End Sub, "OK")
         Assert.Equal("在庫管理表: 範囲指定に誤りがあります", Ui.Last(1)(0))
         Ui.Run(Sub()
-                   MenuClick("在庫管理(&Z)", "入出庫台帳(&M)")
+                   Menu("在庫管理(&Z)", "入出庫台帳(&M)")
                    Dim m = MyProject.Forms.frmZaikoMei
                    m.chkAll.Checked = False
                    m.cmbStart.SelectedIndex = m.cmbStart.FindString("60002")
