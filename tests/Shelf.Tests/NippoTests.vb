@@ -108,6 +108,8 @@ Public Class NippoTests
         Ui.Run(Sub() Tool(f, "印刷(&I)"), "Yes")
         Dim dir = New DirectoryInfo(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF"))
         For i = 1 To 60
+            ' The printer makes the folder with its first PDF, and Exists keeps its first reading.
+            dir.Refresh()
             If dir.Exists Then
                 For Each pdf In dir.GetFiles("*.pdf").Where(Function(x) x.LastWriteTimeUtc >= since)
                     Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
