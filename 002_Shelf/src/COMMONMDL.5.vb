@@ -66,6 +66,9 @@ Partial Module COMMONMDL
 
                             '取引先税
                             frmInpDen.txtTrZei.Text = zeiName(hdTyP.typeToriZei, False)
+                            '端数処理（合計欄の税計算が読む）
+                            frmInpDen.txt仕入税端数.Text = hdTyP.type税端数
+                            frmInpDen.txt仕入金額端数.Text = hdTyP.type金額端数
 
                             If intdenSw = 2 Or intdenSw = 3 Then
                                 '仕入区分の設定

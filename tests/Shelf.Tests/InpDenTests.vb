@@ -192,6 +192,27 @@ Public Class InpDenTests
     End Sub
 
     <Fact>
+    Public Sub SlipShownInANewlyOpenedFormKeepsItsTaxAndSavesUnchanged()
+        Open()
+        Dim denNo = NewPurchase("20001", "20")
+        Dim stored = Rows("3", denNo).Cast(Of Object).Select(Function(x) CStr(x.FZ50120R) & "|" & CLng(x.FZ50200R)).ToList
+        Ui.Run(Sub() F.ToolStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "閉じる(&E)").PerformClick())
+        Open()
+        Ui.Run(Sub()
+                   F.btnSearch.PerformClick()
+                   With MyProject.Forms.frmDenSearch
+                       Pick(.denlist, "2026/02/10  " & Format(denNo, "0000000000"))
+                       .btnOk.PerformClick()
+                       Assert.Equal({stored(1), stored(2)}, {"zeicode|" & CLng(F.shiZei.Text), "合計|" & CLng(F.shiGkei.Text)})
+                       F.btnSave.PerformClick()
+                       .btnCan.PerformClick()
+                   End With
+               End Sub, "Yes")
+        Assert.True(CLng(Split(stored(1), "|")(1)) > 0)
+        Assert.Equal(stored, Rows("3", denNo).Cast(Of Object).Select(Function(x) CStr(x.FZ50120R) & "|" & CLng(x.FZ50200R)).ToList)
+    End Sub
+
+    <Fact>
     Public Sub SlipsAreBrowsedAndTheShownOneDeleted()
         Open()
         Dim a = NewPurchase("20001", "2")
