@@ -671,12 +671,13 @@ Partial Public Class frmInpDen
 
                     ' Mid skips the three-letter page prefix. "Tan" is compared on three
                     ' characters, so shiTan and shiTanka are both excluded and a non-numeric unit
-                    ' price is left as typed. Fields such as Su and Kin fall back to 0 before
-                    ' focus moves back.
+                    ' price is left as typed. The note's due date and number (harTg*) are kept as
+                    ' typed too. Fields such as Su and Kin fall back to 0 before focus moves back.
                     If Mid(tbx.Name, 4, 6) <> "SyCode" And _
                         Mid(tbx.Name, 4, 6) <> "SyName" And _
                         Mid(tbx.Name, 4, 6) <> "Kikaku" And _
                         Mid(tbx.Name, 4, 3) <> "Tan" And _
+                        Mid(tbx.Name, 4, 2) <> "Tg" And _
                         Mid(tbx.Name, 4, 5) <> "Bikoh" Then
 
                         If IsNumeric(tbx.Text) = False Then
@@ -714,8 +715,13 @@ Partial Public Class frmInpDen
                 MsgBox(saveMsg(DenTab.SelectedIndex) & "が入力されていません", _
                         MsgBoxStyle.Exclamation, "伝票入力")
                 ' The current row is cleared and focus returns to the supplier code, so row input
-                ' typed before a supplier is entered is discarded.
-                gyoDel(inpGyoNo)
+                ' typed before a supplier is entered is discarded. The note boxes (harGp) have no
+                ' row number: they belong to payment row 5. 備考 (shiBikoh) has no row to clear.
+                If tbx.Parent Is harGp Then
+                    gyoDel(5)
+                ElseIf inpGyoNo > 0 Then
+                    gyoDel(inpGyoNo)
+                End If
                 txtTrCode.Focus()
             End If
 

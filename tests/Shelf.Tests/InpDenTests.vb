@@ -140,6 +140,37 @@ Public Class InpDenTests
     End Sub
 
     <Fact>
+    Public Sub TypedNoteNumberAndDueDateSurviveTheBackKeysAndAreSaved()
+        Open(1)
+        Dim denNo As Long
+        Ui.Run(Sub()
+                   Key("txtTrCode", "2001")
+                   Key("harKin5", "7000")
+                   Key("harTgNo", "N-77", Keys.Left)
+                   Key("harTgDate", "2027/02/28", Keys.F12)
+                   Key("harTgNo", Nothing, Keys.Tab Or Keys.Shift)
+                   Key("harTgDate", Nothing, Keys.Left)
+                   Raise(F.harTgBkName, "OnDoubleClick", EventArgs.Empty)
+                   MyProject.Forms.frmBankSelect.btnOk.PerformClick()
+                   denNo = CLng(F.txtDenNo.Text)
+                   F.btnSave.PerformClick()
+               End Sub, "Yes")
+        Dim r = Rows("4", denNo)
+        Assert.Equal({"5", "N-77", "2027/02/28"}, {r(0).FZ50020R, r(0).FZ50120R, r(0).FZ50240R})
+    End Sub
+
+    <Fact>
+    Public Sub KeysInTheNoteOrRemarksBeforeASupplierOnlyWarn()
+        Open(1)
+        Ui.Run(Sub() Key("harTgDate", Nothing, Keys.F1), "OK")
+        Assert.Contains("仕入先が入力されていません", Ui.Last(1)(0))
+        Open()
+        Ui.Run(Sub() Key("shiBikoh", "x", Keys.X), "OK")
+        Assert.Contains("仕入先が入力されていません", Ui.Last(1)(0))
+        Ui.Run(Sub() Assert.True(F.Visible AndAlso F.txtTrCode.Focused))
+    End Sub
+
+    <Fact>
     Public Sub StockIssueSlipWithoutDestinationTakesNamesFromTheProduct()
         Open(2)
         Dim denNo As Long
