@@ -891,12 +891,11 @@ Public Class frmKaikake
                 If blnPreView = True Then
                     .Preview()
                     With frmKanriPrint
-                        ' A form must stop being top level before it can be added to another
-                        ' control's Controls collection. The preview is then shown inside
-                        ' ShelfNeo.
+                        ' Shown as an MDI child of ShelfNeo, like frmDenSearch: Mono draws no caption or
+                        ' close box for a form added to ShelfNeo.Controls.
                         .TopLevel = False
                         .Location = New Point(30, 30)
-                        ShelfNeo.Controls.Add(frmKanriPrint)
+                        .MdiParent = ShelfNeo
                         .Show()
                         .BringToFront()
                     End With

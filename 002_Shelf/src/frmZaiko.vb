@@ -1703,11 +1703,11 @@ Public Class frmZaiko
                     .Preview()
 
                     With frmKanriPrint
-                        ' A form must not be top-level to be added to another control's Controls,
-                        ' so TopLevel is cleared before the Add.
+                        ' Shown as an MDI child of ShelfNeo, like frmDenSearch: Mono draws no caption or
+                        ' close box for a form added to ShelfNeo.Controls.
                         .TopLevel = False
                         .Location = New Point(30, 30)
-                        ShelfNeo.Controls.Add(frmKanriPrint)
+                        .MdiParent = ShelfNeo
                         .Show()
                         .BringToFront()
 

@@ -332,11 +332,11 @@ Partial Public Class frmZaikoMei
                         .Preview()
 
                         With frmKanriPrint
-                            ' A Form has to stop being top level before it can be added to another
-                            ' control's Controls. Without this, the Add call throws.
+                            ' Shown as an MDI child of ShelfNeo, like frmDenSearch: Mono draws no caption or
+                            ' close box for a form added to ShelfNeo.Controls.
                             .TopLevel = False
                             .Location = New System.Drawing.Point(30, 30)
-                            ShelfNeo.Controls.Add(frmKanriPrint)
+                            .MdiParent = ShelfNeo
                             .Show()
 
                             .BringToFront()

@@ -203,12 +203,11 @@ Partial Public Class frmZaikoMei
                         If blnPreView Then
                             .Preview()
                             With frmKanriPrint
-                                ' TopLevel must be False before the form is added to another
-                                ' control's Controls collection, otherwise Windows Forms rejects
-                                ' it.
+                                ' Shown as an MDI child of ShelfNeo, like frmDenSearch: Mono draws no caption or
+                                ' close box for a form added to ShelfNeo.Controls.
                                 .TopLevel = False
                                 .Location = New System.Drawing.Point(30, 30)
-                                ShelfNeo.Controls.Add(frmKanriPrint)
+                                .MdiParent = ShelfNeo
                                 .Show()
                                 .BringToFront()
                             End With

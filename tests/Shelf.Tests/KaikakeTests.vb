@@ -125,7 +125,14 @@ Public Class KaikakeTests
         Assert.Contains("作成年=2026", rep)
         Assert.Contains("[0]" & vbTab & "コード=5001" & vbTab & "仕入先名=仕入先5001" & vbTab & "前月繰越額=11,100", rep)
         Assert.Contains("[2]" & vbTab & "コード=" & vbTab & "仕入先名=◆◇　合計　◇◆", rep)
-        Ui.Run(Sub() Assert.Contains(MyProject.Forms.frmKanriPrint, MyProject.Forms.ShelfNeo.Controls.Cast(Of Control)))
+        ' The preview is a window of ShelfNeo with a caption and close box; closed, the report screen is back.
+        Ui.Run(Sub()
+                   Dim p = MyProject.Forms.ShelfNeo.MdiChildren.OfType(Of Shelf.frmKanriPrint).Single
+                   Assert.True(p.Visible And p.ControlBox And p.FormBorderStyle = FormBorderStyle.FixedSingle)
+                   p.Close()
+                   Assert.True(p.IsDisposed)
+                   Assert.Same(f, MyProject.Forms.ShelfNeo.ActiveMdiChild)
+               End Sub)
         Ui.Run(Sub() f.ToolStrip.Items(2).PerformClick(), "Yes", "OK")
         Assert.Contains("データ出力が完了しました。", Ui.Last(1)(0))
         Dim xl = Out("excel/Sheet1.txt")
