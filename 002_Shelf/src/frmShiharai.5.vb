@@ -427,6 +427,10 @@ NEXTINTCNT:
 
                 intArr = intArrayIndex
 
+                ' Print and Excel fill FZ50ArrayList with each ticked supplier's lines, so the
+                ' shown lines, whose double-click reads it, are cleared.
+                har_meisai.Items.Clear()
+
             End If
 
             ' The rate is taken at the period start and scaled to a percent, for example 0.1

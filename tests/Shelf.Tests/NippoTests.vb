@@ -211,6 +211,23 @@ Public Class NippoTests
     End Sub
 
     <Fact>
+    Public Sub AMonitorSearchLeavesNoRowsOfTheOtherMonitorsToOpen()
+        Dim f = OpenNippo(1, "2026/03/01", "2026/03/09")
+        Ui.Run(Sub() Tool(f, "検索(&S)"))
+        Ui.Run(Sub()
+                   f.NpPage.SelectedIndex = 3
+                   Tool(f, "検索(&S)")
+                   Assert.NotEmpty(f.syuView.Items)
+                   Assert.Empty(f.shiView.Items)
+                   f.NpPage.SelectedIndex = 1
+                   Tool(f, "検索(&S)")
+                   Assert.Empty(f.syuView.Items)
+               End Sub)
+        Assert.Equal("0003900001 3001 0", OpenSlip(f.shiView, 2))
+        Close(f)
+    End Sub
+
+    <Fact>
     Public Sub IssueMonitorListsIssuesExportsPrintsAndOpensTheSlip()
         Dim f = OpenNippo(3, "2026/03/06", "2026/03/06")
         Ui.Run(Sub() Tool(f, "検索(&S)"))

@@ -194,6 +194,31 @@ Public Class ShiharaiTests
     End Sub
 
     <Fact>
+    Public Sub LedgerLinesLeftAfterPrintingOtherSuppliersAreNotOpened()
+        Seed()
+        Dim f = Shiharai(2)
+        Ui.Run(Sub()
+                   For Each r As ListViewItem In f.har_header.Items
+                       r.Checked = (r.Text = "4001" Or r.Text = "4002")
+                   Next
+                   Dim first = f.har_header.Items.Cast(Of ListViewItem).First(Function(r) r.Text = "4001")
+                   first.Selected = True
+                   Invoke(f, "har_header_Click")
+                   Assert.NotEmpty(f.har_meisai.Items)
+                   PrintPages(f)
+                   Assert.Empty(f.har_meisai.Items)
+                   ' Shown again, a line opens its own slip.
+                   Invoke(f, "har_header_Click")
+                   If MyProject.Forms.frmInpDen.Visible Then MyProject.Forms.frmInpDen.Dispose()
+                   f.har_meisai.Items(3).Selected = True
+                   Invoke(f, "har_meisai_DoubleClick")
+                   Dim d = MyProject.Forms.frmInpDen
+                   Assert.Equal("0004001002 4001", d.txtDenNo.Text & " " & d.txtTrCode.Text)
+                   d.Dispose()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LedgerPrintsOnlyTheTickedSupplierEveryTime()
         Seed()
         Dim f = Shiharai(2)
