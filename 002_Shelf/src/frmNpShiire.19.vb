@@ -363,13 +363,10 @@ Partial Public Class frmNpShiire
                     ' double-clicking them does nothing.
                     If sitem.SubItems.Item(4).Text = Nothing Then  'スペースしかない行の時なにもしない
                     Else
-                        ' The row's index is used as a position in FZ50Edit. This only works if
-                        ' shiView rows, spacer rows included, match FZ50Edit one to one and in the
-                        ' same order. Index.ToString is converted back to Integer under Option
-                        ' Strict Off.
-                        Row = Me.shiView.SelectedItems.Item(0).Index.ToString
+                        ' The slip number is read from the row itself (sub-item 3): the three
+                        ' monitors share FZ50Edit, which a search on another monitor refills.
                         derivation = "2"
-                        strDspDen = 伝票DispMain(FZ50Edit.Item(Row).FZ50050R, derivation)
+                        strDspDen = 伝票DispMain(CLng(sitem.SubItems.Item(3).Text), derivation)
                         ' A non-empty return value is error text and goes to errProc.
                         If strDspDen <> Nothing Then
                             errProc("frmNpShiire-shiView_DoubleClick", strDspDen)
@@ -402,11 +399,9 @@ Partial Public Class frmNpShiire
                     ' Spacer rows in this list are detected by an empty sub-item 2.
                     If sitem.SubItems.Item(2).Text = Nothing Then ''スペースしかない行の時なにもしない
                     Else
-                        ' Same rule as shiView: harView rows must line up one to one with
-                        ' FZ50Edit.
-                        Row = Me.harView.SelectedItems.Item(0).Index.ToString
+                        ' As in shiView, the slip number is read from the row (sub-item 2).
                         derivation = "3"
-                        strDspDen = 伝票DispMain(FZ50Edit.Item(Row).FZ50050R, derivation)
+                        strDspDen = 伝票DispMain(CLng(sitem.SubItems.Item(2).Text), derivation)
                         If strDspDen <> Nothing Then
                             errProc("frmNpShiire-harView_DoubleClick", strDspDen)
                         End If
@@ -437,11 +432,10 @@ Partial Public Class frmNpShiire
                     ' Spacer rows in this list are detected by an empty sub-item 1.
                     If sitem.SubItems.Item(1).Text = Nothing Then ''スペースしかない行の時なにもしない
                     Else
-                        ' Unlike the other two lists, this one indexes FZ50ArrayList, so syuView
-                        ' rows must line up with it.
-                        Row = Me.syuView.SelectedItems.Item(0).Index.ToString
+                        ' As in shiView, the slip number is read from the row (sub-item 1), not
+                        ' from FZ50ArrayList, which a search on another monitor refills.
                         derivation = "4"
-                        strDspDen = 伝票DispMain(FZ50ArrayList.Item(Row).FZ50050R, derivation)
+                        strDspDen = 伝票DispMain(CLng(sitem.SubItems.Item(1).Text), derivation)
                         If strDspDen <> Nothing Then
                             errProc("frmNpShiire-syuView_DoubleClick", strDspDen)
                         End If

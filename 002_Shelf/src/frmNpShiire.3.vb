@@ -436,11 +436,6 @@ Partial Public Class frmNpShiire
             ElseIf Me.NpPage.SelectedIndex <= 3 Then      '仕入モニタ・支払モニタ・出庫モニタ
                 '日付範囲指定チェック
                 If startEnd() = True Then
-                    ' The three monitors share the lists their double-clicks read (FZ50ArrayList,
-                    ' FZ50Edit), so only the tab searched last keeps its rows on screen.
-                    shiView.Items.Clear()
-                    harView.Items.Clear()
-                    syuView.Items.Clear()
                     ' When nothing is fetched, the tab's list is cleared and printing and export
                     ' are disabled, so the previous results are not left on screen.
                     blnFlag = GetDispData()     'データ抽出（必要データFZ50−＞FZ50 Edit）

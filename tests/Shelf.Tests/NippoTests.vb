@@ -211,19 +211,21 @@ Public Class NippoTests
     End Sub
 
     <Fact>
-    Public Sub AMonitorSearchLeavesNoRowsOfTheOtherMonitorsToOpen()
+    Public Sub AMonitorRowOpensItsOwnSlipAfterSearchesOnTheOtherMonitors()
         Dim f = OpenNippo(1, "2026/03/01", "2026/03/09")
-        Ui.Run(Sub() Tool(f, "検索(&S)"))
         Ui.Run(Sub()
-                   f.NpPage.SelectedIndex = 3
-                   Tool(f, "検索(&S)")
-                   Assert.NotEmpty(f.syuView.Items)
-                   Assert.Empty(f.shiView.Items)
-                   f.NpPage.SelectedIndex = 1
-                   Tool(f, "検索(&S)")
-                   Assert.Empty(f.syuView.Items)
+                   For Each t In {1, 2, 3}
+                       f.NpPage.SelectedIndex = t
+                       Tool(f, "検索(&S)")
+                   Next
                End Sub)
         Assert.Equal("0003900001 3001 0", OpenSlip(f.shiView, 2))
+        Assert.Equal("0003900011 3002 1", OpenSlip(f.harView, 1))
+        Ui.Run(Sub()
+                   f.NpPage.SelectedIndex = 1
+                   Tool(f, "検索(&S)")
+               End Sub)
+        Assert.Equal("0003900022 3001 2", OpenSlip(f.syuView, 2))
         Close(f)
     End Sub
 
