@@ -118,6 +118,9 @@ Partial Public Class frmshMoto
                 m = lvitm.Index
             Else
                 m = intArrayIndex
+                ' Print and Excel fill FZ50ArrayList with each ticked supplier's lines, so the
+                ' shown lines, whose double-click reads it, are cleared.
+                shi_meisai.Items.Clear()
             End If
             ''消費税の処理　・・・Start
             sngZeiRate = COMMONMDL.syouhiZei(KaDate.startDay, False) * 100  '消費税率の取得

@@ -223,6 +223,23 @@ Public Class KaikakeTests
     End Sub
 
     <Fact>
+    Public Sub ShMotoLinesLeftAfterPrintingOtherSuppliersAreNotOpened()
+        Seed()
+        Ui.Run(Sub()
+                   Menu("仕入管理", "仕入先元帳")
+                   SetYm(m.cmbNen, m.cmbMonth, "2026/05")
+                   SetRange(m.chkAll, m.cmbScode, m.cmbEcode, "5001", "5002")
+                   m.ToolStrip.Items(0).PerformClick()
+                   m.shi_header.Items(0).Selected = True
+                   Invoke(m, "shi_header_Click", m.shi_header, EventArgs.Empty)
+                   Assert.NotEmpty(m.shi_meisai.Items)
+               End Sub)
+        Ui.Run(Sub() DirectCast(m.ToolStrip.Items(1), ToolStripDropDownButton).DropDownItems(0).PerformClick(), "Yes")
+        Ui.Run(Sub() Assert.Empty(m.shi_meisai.Items))
+        Close(Function() m.ToolStrip)
+    End Sub
+
+    <Fact>
     Public Sub SyohinPurchasesByCategoryMonthAndYearToDate()
         Seed()
         Ui.Run(Sub()
