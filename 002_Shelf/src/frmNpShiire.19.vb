@@ -348,7 +348,6 @@ Partial Public Class frmNpShiire
     ''' shiView_DoubleClick処理
     ''' </summary>
     Private Sub shiView_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles shiView.DoubleClick
-        Dim Row As Integer = 0
         Dim derivation As String = Nothing
         Dim strDspDen As String = Nothing
         Dim sitem As New ListViewItem
@@ -385,7 +384,6 @@ Partial Public Class frmNpShiire
     ''' harView_DoubleClick処理
     ''' </summary>
     Private Sub harView_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles harView.DoubleClick
-        Dim Row As Integer = 0
         Dim derivation As String = Nothing
         Dim strDspDen As String = Nothing
 
@@ -419,7 +417,6 @@ Partial Public Class frmNpShiire
     ''' syuView_DoubleClick処理
     ''' </summary>
     Private Sub syuView_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles syuView.DoubleClick
-        Dim Row As Integer = 0
         Dim derivation As String = Nothing
         Dim strDspDen As String = Nothing
         Dim sitem As New ListViewItem

@@ -205,8 +205,13 @@ Public Class KaikakeTests
                    m.ToolStrip.Items(0).PerformClick()
                    Assert.Equal(2, m.shi_header.Items.Count)
                    m.chkDenZei.Checked = True
+                   m.shi_header.Items(0).Selected = True
+                   Invoke(m, "shi_header_Click", m.shi_header, EventArgs.Empty)
+                   Assert.NotEmpty(m.shi_meisai.Items)
                End Sub)
         Ui.Run(Sub() DirectCast(m.ToolStrip.Items(1), ToolStripDropDownButton).DropDownItems(0).PerformClick(), "Yes")
+        ' The print refilled the list the lines open from, so the shown lines are cleared.
+        Ui.Run(Sub() Assert.Empty(m.shi_meisai.Items))
         Dim rep = Out("KAIMOTO.txt")
         Assert.Contains("Pages=2", rep)
         Assert.Contains("仕入先名=(5001         ) 仕入先5001", rep)
@@ -219,23 +224,6 @@ Public Class KaikakeTests
         Assert.Contains("データ出力が完了しました。", Ui.Last(1)(0))
         Assert.Contains("【繰越残高】", Out("excel/仕入先5001.txt"))
         Assert.Contains("商品50002", Out("excel/仕入先5002.txt"))
-        Close(Function() m.ToolStrip)
-    End Sub
-
-    <Fact>
-    Public Sub ShMotoLinesLeftAfterPrintingOtherSuppliersAreNotOpened()
-        Seed()
-        Ui.Run(Sub()
-                   Menu("仕入管理", "仕入先元帳")
-                   SetYm(m.cmbNen, m.cmbMonth, "2026/05")
-                   SetRange(m.chkAll, m.cmbScode, m.cmbEcode, "5001", "5002")
-                   m.ToolStrip.Items(0).PerformClick()
-                   m.shi_header.Items(0).Selected = True
-                   Invoke(m, "shi_header_Click", m.shi_header, EventArgs.Empty)
-                   Assert.NotEmpty(m.shi_meisai.Items)
-               End Sub)
-        Ui.Run(Sub() DirectCast(m.ToolStrip.Items(1), ToolStripDropDownButton).DropDownItems(0).PerformClick(), "Yes")
-        Ui.Run(Sub() Assert.Empty(m.shi_meisai.Items))
         Close(Function() m.ToolStrip)
     End Sub
 
