@@ -52,6 +52,8 @@ Partial Module COMMONMDL
 			For i = 0 To FT10ArrayList.Count - 1
 
 				seek = False
+				sumTax(0) = 0
+				sumTax(1) = 0
 
 				' Account rows are found as the span from first to last row with this code, so
 				' each account's rows must sit together in FZ50ArrayList.
@@ -71,7 +73,7 @@ Partial Module COMMONMDL
 							'消費税設定を行う　開始
 							If seek = False Then
 								taxret = beforeTax(FC00280Z, FZ50ArrayList(j).FZ50040R, ftoDate, beforeTaxArray, False)
-								taxret = afterTax(FC00280Z, ftoDate, FZ50ArrayList(j).FZ50040R, afterTaxArray)
+								taxret = afterTax(FC00280Z, ftoDate, FZ50ArrayList(j).FZ50040R, afterTaxArray) And taxret
 
 								arrDateIdx(0) = arrayStartIndex(FZ50ArrayList, beforeTaxArray, fz50070rSt)
 								arrayJ(0) = arrayEndIndex(FZ50ArrayList, beforeTaxArray, fz50070rEd)
