@@ -131,7 +131,7 @@ Partial Module COMMONMDL
                     残数 = (l + 1) Mod 10
                     ' Refreshes the status text on every tenth record. DoEvents lets the label
                     ' repaint but also lets other UI events run mid-loop.
-                    If 残数 = 0 Or (l + 1) = zaikoArrayList.Count Then
+                    If 残数 = 0 Or (l + 1) = ZiArrayList.Count Then
                         ShelfNeo.ToolStripStatusLabelCnt.Text = CStr(l + 1) & "件処理中です…"
                         Application.DoEvents()
                     End If
