@@ -306,6 +306,7 @@ Partial Module COMMONMDL
                         ' old text.
                         If lngZeiKin = -999999 Then
                             totalCmp = False
+                            Exit Function
                         Else
                             frmInpDen.shiPage.Controls("shiZei").Text = Format(lngZeiKin, "###,##0")
                         End If
