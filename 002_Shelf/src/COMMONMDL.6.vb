@@ -14,20 +14,20 @@ Partial Module COMMONMDL
                     If strHasuu = "1" Then
                         ' Format itself rounds to whole units. Example: 2 × 123.4 = 246.8 gives
                         ' "247".
-                        strRet = Format(Suryo * CDbl(Tanka), "###,##0")      '四捨五入
+                        strRet = Format(CDec(Suryo) * CDec(Tanka), "###,##0")      '四捨五入
                     ElseIf strHasuu = "2" Then
-                        strRet = Format(Fix(Suryo * CDbl(Tanka)), "###,##0") '切捨
+                        strRet = Format(Fix(CDec(Suryo) * CDec(Tanka)), "###,##0") '切捨
                     ElseIf strHasuu = "3" Then
-                        ' Adding 0.99 before Fix rounds a fraction up. Example: 3 × 33.4 = 100.2
-                        ' gives Fix(101.19) = 101.
-                        strRet = Format(Fix(Suryo * CDbl(Tanka) + 0.99), "###,##0") '切上
+                        ' Math.Ceiling rounds a fraction up. Example: 3 × 33.4 = 100.2
+                        ' gives 101.
+                        strRet = Format(Math.Ceiling(CDec(Suryo) * CDec(Tanka)), "###,##0") '切上
                     End If
                 ElseIf str端数処理 = "1" Then
-                    strRet = Format(Suryo * CDbl(Tanka), "###,##0")      '四捨五入
+                    strRet = Format(CDec(Suryo) * CDec(Tanka), "###,##0")      '四捨五入
                 ElseIf str端数処理 = "2" Then
-                    strRet = Format(Fix(Suryo * CDbl(Tanka)), "###,##0") '切捨
+                    strRet = Format(Fix(CDec(Suryo) * CDec(Tanka)), "###,##0") '切捨
                 ElseIf str端数処理 = "3" Then
-                    strRet = Format(Fix(Suryo * CDbl(Tanka) + 0.99), "###,##0") '切上
+                    strRet = Format(Math.Ceiling(CDec(Suryo) * CDec(Tanka)), "###,##0") '切上
                 End If
             Else
                 ' Converted implicitly, so the caller receives "0".
