@@ -190,13 +190,13 @@ Partial Module COMMONMDL
 			' rate disables it. Dates compare as strings, so both sides need the same yyyy/MM/dd
 			' form.
 			If IsDate(FC00250Z) And FC00260Z <> 0 And strDenDate >= FC00250Z Then
-				If str課税区分 = "3" Then
+				If str課税区分 = "1" Then
 					zeiIndex = "Next"
 				Else
 					zeiIndex = "Next軽減"
 				End If
 			ElseIf IsDate(FC00210Z) And FC00220Z <> 0 And strDenDate >= FC00210Z Then
-				If str課税区分 = False Then
+				If str課税区分 = "1" Then
 					zeiIndex = "10"
 				Else
 					zeiIndex = "10軽減"
