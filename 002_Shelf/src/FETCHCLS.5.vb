@@ -29,7 +29,7 @@ Partial Public Class FETCHCLS
                     Db.Execute(strArray(i), Type.Missing)
                 Catch ex As Exception
                     DbEngine.Rollback()
-                    errProc("FETCHCLS-exeSQL", Err.ToString)
+                    errProc("FETCHCLS-exeSQL", ex.ToString)
                 End Try
             Next
             DbEngine.CommitTrans()
@@ -234,7 +234,7 @@ Partial Public Class FETCHCLS
         Catch ex As Exception
             ' A failure while opening, committing or loading ends up here, and the function
             ' returns False, because exeSQL is set True only as the last step.
-            errProc("FETCHCLS-exeSQL", Err.ToString)
+            errProc("FETCHCLS-exeSQL", ex.ToString)
         End Try
     End Function
     ''' <summary>
