@@ -276,7 +276,7 @@ Partial Public Class FETCHCLS
                 Db.Execute(strWork(0))
             Catch e As Exception
                 DbEngine.Rollback()
-                Call errProc("FETCHCLS-伝票削除SQL", Err.ToString)
+                Call errProc("FETCHCLS-伝票削除SQL", e.ToString)
             End Try
 
 
@@ -300,7 +300,7 @@ Partial Public Class FETCHCLS
 
             blnRetValue = True
         Catch ex As Exception
-            Call errProc("FETCHCLS-伝票削除SQL", Err.ToString)
+            Call errProc("FETCHCLS-伝票削除SQL", ex.ToString)
         End Try
 
         伝票削除SQL = blnRetValue
@@ -349,7 +349,7 @@ Partial Public Class FETCHCLS
                     Db.Execute(strWork(intCnt))
                 Catch e As Exception
                     DbEngine.Rollback()
-                    Call errProc("FETCHCLS-FC00UPD", Err.ToString)
+                    Call errProc("FETCHCLS-FC00UPD", e.ToString)
                 End Try
             Next
 
@@ -410,7 +410,7 @@ Partial Public Class FETCHCLS
             ' the return value.
             rtnValue = True
         Catch ex As Exception
-            Call errProc("FETCHCLS-FC00UPD", Err.ToString)
+            Call errProc("FETCHCLS-FC00UPD", ex.ToString)
         End Try
 
         FC00UPD = rtnValue
