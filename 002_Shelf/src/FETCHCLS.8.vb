@@ -72,7 +72,7 @@ Partial Public Class FETCHCLS
                     DbEngine.CommitTrans(0)
                 Catch ex As Exception
                     DbEngine.Rollback()
-                    Call errProc("FETCHCLS-insSQL", Err.ToString)
+                    Call errProc("FETCHCLS-insSQL", ex.ToString)
                 End Try
                 rs = Db.OpenRecordset(aryrec(1))
                 If rs.RecordCount <> 0 Then
@@ -81,6 +81,7 @@ Partial Public Class FETCHCLS
                 Else
                     CK_denNo = -1
                 End If
+                rs.Close()
             End If
 
             ' The ledgers are loaded when a customer code is entered, and always for the stock
@@ -141,10 +142,9 @@ Partial Public Class FETCHCLS
                     End While
 
                 End If
+                rs.Close()
 
             End If
-
-            rs.Close()
 
 
             COMMONMDL.UnSetClass(rs)
@@ -361,7 +361,7 @@ Partial Public Class FETCHCLS
                 '商品数分Insertを作成。
                 'ここでの””でインサートをしないようにする + And 伝票２行１のみ入っていたときの処理不正と備考入力時(5行目の調整)のみの場合の処理のためそれぞれ下記のif文を調査、訂正をおこなった。22.03.11 add 
                 For i = 1 To 8
-                    If Not frmInpDen.harPage.Controls("harKin" & CStr(i)).Text = Nothing And _
+                    If Not frmInpDen.harPage.Controls("harKin" & CStr(i)).Text = Nothing AndAlso _
                            Not (frmInpDen.harPage.Controls("harKin" & CStr(i)).Text = 0) Then
                         idx = idx + 1
                         '請求書(掛)からの伝票No
@@ -412,10 +412,9 @@ Partial Public Class FETCHCLS
                         strSQL = strSQL & "'" & COMMONMDL.shimeInt(frmInpDen.txtTrShime.Text) & "',"
                         strSQL = strSQL & "'0'," '※０を更新のために使用。
                         strSQL = strSQL & "'" & Date.Today & "');"
+                        ' Only the rows that were written are converted and added to the total.
+                        trKinRec = trKinRec + CLng(frmInpDen.harPage.Controls("harKin" & CStr(i)).Text)
                     End If
-                    ' Every harKin box must hold a number, because all eight are converted here,
-                    ' not only the rows that were written. Zero rows add nothing to the total.
-                    trKinRec = trKinRec + CLng(frmInpDen.harPage.Controls("harKin" & CStr(i)).Text)
                 Next i
 
                 '必ず１レコードがインサート。
@@ -584,7 +583,7 @@ Partial Public Class FETCHCLS
 
                 Catch ex As Exception
                     DbEngine.Rollback()
-                    Call errProc("FETCHCLS-insSQL", Err.ToString)
+                    Call errProc("FETCHCLS-insSQL", ex.ToString)
                 End Try
             Next
 
