@@ -386,9 +386,11 @@ Partial Public Class FETCHCLS
 
                 Next
 
+                j = 0
                 For i = 1 To 10
 
                     If frmInpDen.shiPage.Controls("shiSyCode" & i).Text <> Nothing Then
+                        j += 1
 
                         'FS30(商品マスター)にヒットするか？
 
@@ -404,7 +406,7 @@ Partial Public Class FETCHCLS
                             ' the slip gives one insert.
                             If nIdx = -1 Then
                                 '見つからない
-                                If syArrayCheck(frmInpDen.shiPage.Controls("shiSyCode" & i).Text, i, syArray) Then
+                                If syArrayCheck(frmInpDen.shiPage.Controls("shiSyCode" & i).Text, j, syArray) Then
                                     still = still & "insert into FT47(FT47010,FT47020,FT47030,FT47040,FT47050) values("     '20071029-Y--
                                     ' Single quotes are doubled so the text stays inside its SQL
                                     ' literal.
@@ -414,9 +416,8 @@ Partial Public Class FETCHCLS
                                     ' CSng throws when the unit price box is not numeric, and the
                                     ' exception passes on to the caller.
                                     still = still & CSng(frmInpDen.shiPage.Controls("shiTanka" & i).Text) & ","
-                                    ' The ledger date stored here is today's date as text in the
-                                    ' current culture's format, not denDate.
-                                    still = still & "'" & Date.Today & "');"
+                                    ' The ledger date stored here is the slip date, denDate.
+                                    still = still & "'" & Replace(Trim(denDate), "'", "''") & "');"
                                 End If
 
                             Else
@@ -426,11 +427,12 @@ Partial Public Class FETCHCLS
 
                                 If frmInpDen.opUri.Checked Then
                                     ' Only a positive unit price that differs from the ledger
-                                    ' price is written. The later of the ledger date and denDate
-                                    ' is kept, compared as text, so both must use one year-first,
-                                    ' zero-padded format for the order to hold.
+                                    ' price is written, and only when denDate is not earlier than
+                                    ' the ledger date, compared as text, so both must use one
+                                    ' year-first, zero-padded format for the order to hold.
                                     If CSng(frmInpDen.shiPage.Controls("shiTanka" & i).Text) > 0 And _
-                                       xyLafArrayList.Item(nIdx).FT47040R <> CSng(frmInpDen.shiPage.Controls("shiTanka" & i).Text) Then
+                                       xyLafArrayList.Item(nIdx).FT47040R <> CSng(frmInpDen.shiPage.Controls("shiTanka" & i).Text) And _
+                                       xyLafArrayList.Item(nIdx).FT47050R <= Trim(denDate) Then
                                         '                                                      台帳上登録された取引価格日付           明細上日付
                                         If xyLafArrayList.Item(nIdx).FT47050R < Trim(denDate) Then
                                             Date_kawari = denDate
@@ -551,8 +553,8 @@ Partial Public Class FETCHCLS
     End Function
 
     ''' <summary>
-    ''' Returns False when syCode equals any of strSyArray(0) to strSyArray(i-2). Row 1 has nothing
-    ''' before it and always gets True.
+    ''' Returns False when syCode equals any of strSyArray(0) to strSyArray(i-2). Position 1 has
+    ''' nothing before it and always gets True.
     ''' </summary>
     Private Shared Function syArrayCheck(ByVal syCode As String, ByVal i As Integer, ByRef strSyArray() As String) As Boolean
 
