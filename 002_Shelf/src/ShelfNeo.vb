@@ -775,7 +775,7 @@ Public Class ShelfNeo
             Dim menuFileEnd As New ToolStripMenuItem
             With menuFileEnd
                 .Text = "終了(&X)"
-                .ShortcutKeys = Keys.Control + Keys.X
+                .ShortcutKeys = Keys.None
             End With
             menuFile.DropDownItems.Add(menuFileEnd)
             MenuStrip.Items.Add(menuFile)
@@ -918,7 +918,7 @@ Public Class ShelfNeo
             Dim menuMTBRUI As New ToolStripMenuItem
             With menuMTBRUI
                 .Text = "分類設定(&C)"
-                .ShortcutKeys = Keys.Control + Keys.C
+                .ShortcutKeys = Keys.None
             End With
 
             menuMT.DropDownItems.Add(menuMTBRUI)
@@ -1021,7 +1021,7 @@ Public Class ShelfNeo
             Dim menuHelpDbCr As New ToolStripMenuItem
             With menuHelpDbCr
                 .Text = "データベース作成(&C)"
-                .ShortcutKeys = Keys.Control + Keys.C
+                .ShortcutKeys = Keys.None
             End With
             menuHelpAD.DropDownItems.Add(menuHelpDbCr)
             Dim menuHelpImp As New ToolStripMenuItem
@@ -1106,7 +1106,7 @@ Public Class ShelfNeo
             Dim menuWinCascade As New ToolStripMenuItem
             With menuWinCascade
                 .Text = "ウィンドウを重ねる(&C)"
-                .ShortcutKeys = Keys.Control + Keys.C
+                .ShortcutKeys = Keys.None
             End With
             menuHelpWindows.DropDownItems.Add(menuWinCascade)
             Dim menuWinHorizontal As New ToolStripMenuItem
@@ -1118,13 +1118,13 @@ Public Class ShelfNeo
             Dim menuWinVertical As New ToolStripMenuItem
             With menuWinVertical
                 .Text = "ウィンドウを左右に並べる(&V)"
-                .ShortcutKeys = Keys.Control + Keys.V
+                .ShortcutKeys = Keys.None
             End With
             menuHelpWindows.DropDownItems.Add(menuWinVertical)
             Dim menuWinAllClose As New ToolStripMenuItem
             With menuWinAllClose
                 .Text = "全てのウィンドウを閉じる(&X)"
-                .ShortcutKeys = Keys.Control + Keys.X
+                .ShortcutKeys = Keys.None
             End With
             menuHelpWindows.DropDownItems.Add(menuWinAllClose)
 
@@ -1148,7 +1148,7 @@ Public Class ShelfNeo
             Dim menuHelpVer As New ToolStripMenuItem
             With menuHelpVer
                 .Text = "バージョン(&V)"
-                .ShortcutKeys = Keys.Control + Keys.V
+                .ShortcutKeys = Keys.None
             End With
             menuHelp.DropDownItems.Add(menuHelpVer)
 
