@@ -424,7 +424,7 @@ Partial Public Class FETCHCLS
                 dbEng.CommitTrans()
             Catch ex As Exception
                 dbEng.Rollback()
-                Call errProc("FETCHCLS-updDenNo", Err.ToString)
+                Call errProc("FETCHCLS-updDenNo", ex.ToString)
             End Try
             'Fetch sql
             rs = Db.OpenRecordset(sqls(1))
