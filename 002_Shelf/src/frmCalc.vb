@@ -233,8 +233,8 @@ Public Class frmCalc
     ''' </summary>
     Private Sub cmddot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddot.Click
         Try
-            'confirm whether the final character which is placed on the display is '.' which is a point or not.
-            If Microsoft.VisualBasic.Strings.Right(txtAns.Text, 1) = "." Then
+            'confirm whether the entry which is placed on the display already has '.' which is a point or not.
+            If blnClick = False And txtAns.Text.Contains(".") Then
                 Exit Sub
             End If
             'Determine the click 
@@ -353,6 +353,7 @@ Public Class frmCalc
     Private Sub cmdEq_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEq.Click
         Try
             '表示コマンドエラー以外であれば
+            blnClick = True
             If regDisp(txtAns.Text, True, strSelMark) = False Then
                 Call errSub()
             End If
@@ -416,9 +417,11 @@ Public Class frmCalc
 
     Private Sub txtClear(ByVal numData As String)
         If blnClick = True Then
-            ' A point right after an operator keeps the shown value and appends to it.
+            ' A point right after an operator starts the new entry from zero.
             If numData <> "." Then
                 txtAns.Text = Nothing
+            Else
+                txtAns.Text = "0"
             End If
             blnClick = False
         End If
