@@ -145,7 +145,7 @@ Public Class frmImportFS30
         Else
             ' Only the first three characters of the trimmed 分類 value are kept, e.g. " 12345"
             ' gives "123". Single quotes are doubled for the SQL literal.
-            insString = insString & "'" & spaceSet(Replace(Trim(Microsoft.VisualBasic.Left(csvArray(i, cmbBunCode.SelectedIndex - 1), 3)), "'", "''")) & "',"
+            insString = insString & "'" & spaceSet(Replace(Microsoft.VisualBasic.Left(Trim(csvArray(i, cmbBunCode.SelectedIndex - 1)), 3), "'", "''")) & "',"
         End If
         insString = insString & "'" & spaceSet(cvInpData(csvArray(i, cmbSyName.SelectedIndex))) & "',"
         If cmbKana.Text = "--" Then
