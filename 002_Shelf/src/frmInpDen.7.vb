@@ -13,13 +13,13 @@ Partial Public Class frmInpDen
         Dim ttl As TextBox = TryCast(sender, TextBox)
         Try
             'システムでタブキーとして認識するキーを設定する
-            If Strings.Left(ttl.Name, 9) = "shiSyCode" Or _
+            If (Strings.Left(ttl.Name, 9) = "shiSyCode" Or _
                 Strings.Left(ttl.Name, 5) = "shiSu" Or _
                 Strings.Left(ttl.Name, 8) = "shiTanka" Or _
                 Strings.Left(ttl.Name, 6) = "shiKin" Or _
                 Strings.Left(ttl.Name, 6) = "harKin" Or _
                 Strings.Left(ttl.Name, 9) = "syuSyCode" Or _
-                Strings.Left(ttl.Name, 5) = "syuSu" And e.KeyCode = Windows.Forms.Keys.Tab Then
+                Strings.Left(ttl.Name, 5) = "syuSu") And e.KeyCode = Windows.Forms.Keys.Tab Then
                 ' Marking the key as an input key sends it to the form's own KeyDown handling
                 ' instead of letting Windows move focus, so the form decides which field comes
                 ' next.
@@ -253,20 +253,20 @@ Partial Public Class frmInpDen
                 '仕入
                 For i = 1 To 10
                     If IsNumeric(shiPage.Controls("shiKin" & i).Text) Then
-                        inpCnt += 1
+                        inpCnt = i
                     End If
                 Next
             ElseIf DenTab.SelectedIndex = 1 Then
                 '支払
                 For i = 1 To 8
                     If IsNumeric(harPage.Controls("harKin" & i).Text) Then
-                        inpCnt += 1
+                        inpCnt = i
                     End If
                 Next
             Else
                 For i = 1 To 10
                     If IsNumeric(syuPage.Controls("syuSu" & i).Text) Then
-                        inpCnt += 1
+                        inpCnt = i
                     End If
                 Next
             End If
