@@ -635,7 +635,7 @@ Public Class frmMDBImp
         wkSQL = wkSQL & CStr(0) & ","
         wkSQL = wkSQL & CStr(0) & ","
         wkSQL = wkSQL & "'" & FC00040R & "',"
-        wkSQL = wkSQL & "'" & "1988" & "',"
+        wkSQL = wkSQL & "'" & FC00050R & "',"
         wkSQL = wkSQL & "'" & FC00060R & "',"
         wkSQL = wkSQL & "' ',"
         wkSQL = wkSQL & "' ',"
