@@ -57,7 +57,7 @@ Public Class frmMT40
                     Exit Sub
                 End If
                 '１：コード重複チェック
-                sql = "select * from FS40 where FS40010 = '" & Replace(buncode.Text, "'", "''") & "'"
+                sql = "select * from FS40 where FS40010 = '" & Replace(Trim(buncode.Text), "'", "''") & "'"
                 If existCheck(sql) = False Then
                     '２：ﾃﾞｰﾀ追加実行
                     If insSQL() = False Then
