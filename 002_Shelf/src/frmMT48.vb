@@ -5,7 +5,7 @@
 ''' </summary>
 Public Class frmMT48
     ' 使用変数定義
-    Private intIndex As Integer                         ' リストボックス選択Index
+    Private intIndex As Integer = -1                    ' リストボックス選択Index
     ''' <summary>
     ''' Cached rows per group: nyuArray for tab 0, harArray for tab 1 and syuArray for tab 2.
     ''' listDisp reads the database only while the array is empty. Every write passes the matching
@@ -172,6 +172,8 @@ Public Class frmMT48
     ''' ------------------------------------------------------------------
     Private Sub selTab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles selTab.Click
         Try
+            ' 選択Indexクリア
+            intIndex = -1
             ' リスト表示処理
             If listDisp() Then
                 ' A click on a tab header reloads the new tab's list and sets its lock state. Its
@@ -384,6 +386,7 @@ Public Class frmMT48
         Try
             ' 各コントロールのデータをクリア
             ' (こまめな変更とデータ不正つぶしのため)
+            intIndex = -1
             Select Case selTab.SelectedIndex
                 Case 0
                     shibikoh.Text = Nothing
@@ -793,9 +796,9 @@ Public Class frmMT48
                     Case 0
                         ' レコード件数分処理
                         For cnt = 0 To shilist.Items.Count - 1
-                            ' intIndex starts at 0 and is set only by a list click in modify mode.
-                            ' initClr does not reset it. A value at or above Items.Count replaces
-                            ' no position.
+                            ' intIndex starts at -1 and is set only by a list click in modify mode.
+                            ' initClr and a tab click reset it to -1. A value of -1 or at or above
+                            ' Items.Count replaces no position.
                             If cnt = intIndex Then
                                 ' リスト選択レコード
                                 editData = shibikoh.Text
