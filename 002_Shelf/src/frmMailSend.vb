@@ -101,6 +101,10 @@ Public Class frmMailSend
 
             errProc("frmMailSend-toolstripUpd_Click", ex.ToString)
 
+        Finally
+
+            SmtpC.Dispose()
+
         End Try
 
     End Sub
