@@ -15,7 +15,7 @@ Public Class frmMenu
         Catch ex As Exception
             ' The tag passed to errProc is the only thing identifying the source in the error
             ' report. Keep it matching the handler when renaming.
-            errProc("frmMenu_FromClosed", ex.ToString)
+            errProc("frmMenu_FormClosed", ex.ToString)
         End Try
 
     End Sub
