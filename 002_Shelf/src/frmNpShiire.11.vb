@@ -53,7 +53,7 @@ Partial Public Class frmNpShiire
         gCount = 0
 
         Dim sql As String = Nothing
-        objExcel = New Object
+        objExcel = Nothing
 
         Try
             '仕入先取得
@@ -218,7 +218,9 @@ Partial Public Class frmNpShiire
         Finally
             ' This runs in Finally, so the reference is released even when an error is rethrown.
             ' The Excel window itself stays open.
-            Marshal.ReleaseComObject(objExcel)
+            If objExcel IsNot Nothing Then
+                Marshal.ReleaseComObject(objExcel)
+            End If
             objExcel = Nothing
             GC.Collect()
         End Try
