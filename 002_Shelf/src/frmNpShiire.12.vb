@@ -120,7 +120,7 @@ Partial Public Class frmNpShiire
         Catch ex As Exception
             Throw
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
             objExcel = Nothing
 
             'WORKBOOKオブジェクトの中で開放
