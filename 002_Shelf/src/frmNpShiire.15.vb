@@ -151,7 +151,7 @@ Partial Public Class frmNpShiire
             Throw
 
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(excel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(excel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(excel)
             excel = Nothing
             GC.Collect()
         End Try
