@@ -25,7 +25,7 @@ Partial Public Class frmNpShiire
             FZ50Data.FZ50100R = FZ50ArrayList(i).FZ50100R
             FZ50Data.FZ50110R = FZ50ArrayList(i).FZ50110R
             FZ50Data.FZ50120R = FZ50ArrayList(i).FZ50120R
-            FZ50Data.FZ50140R = FZ50ArrayList(i).FZ50130R
+            FZ50Data.FZ50130R = FZ50ArrayList(i).FZ50130R
             FZ50Data.FZ50140R = FZ50ArrayList(i).FZ50140R
             FZ50Data.FZ50150R = FZ50ArrayList(i).FZ50150R
             FZ50Data.FZ50160R = FZ50ArrayList(i).FZ50160R
