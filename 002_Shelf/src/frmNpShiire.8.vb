@@ -227,7 +227,9 @@ Partial Public Class frmNpShiire
         Finally
             ' Runs on success and on a rethrown error. Only this reference is released; the
             ' visible workbook stays open for the user.
-            Runtime.InteropServices.Marshal.ReleaseComObject(XlsApp)
+            If Runtime.InteropServices.Marshal.IsComObject(XlsApp) Then
+                Runtime.InteropServices.Marshal.ReleaseComObject(XlsApp)
+            End If
             XlsApp = Nothing
             ' Collects the sheet and range wrappers left by the chained late-bound calls, which
             ' were never released one by one.
