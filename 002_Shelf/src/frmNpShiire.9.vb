@@ -262,11 +262,18 @@ Partial Public Class frmNpShiire
 
         Catch ex As Exception
             ' Rethrowing keeps the original stack trace, and the Finally still releases Excel.
+            xlWS = Nothing
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+            End If
             Throw
         Finally
             ' This drops the COM reference and forces a collection so no hidden reference is left
             ' behind. Excel stays open because it was made visible.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            End If
             xlApp = Nothing                  'Excelオブジェクト解放
             Call System.GC.Collect()           '全てのオブジェクトに対して実行
 
