@@ -156,6 +156,12 @@ Namespace Global.ExcelStandIn
             End Get
         End Property
 
+        Public ReadOnly Property Count As Integer
+            Get
+                Return Book.SheetList.Count
+            End Get
+        End Property
+
         ' As in Excel, the new sheet goes before the active sheet unless Before or After is given,
         ' is named Sheet<n> with the workbook's next number, and becomes the active sheet.
         Public Function Add(Optional before As Object = Nothing, Optional after As Object = Nothing) As Worksheet

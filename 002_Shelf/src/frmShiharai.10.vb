@@ -59,13 +59,13 @@ Partial Public Class frmShiharai
                     If har_header.Items(r).Checked And FS10ArrayList.Item(r).kaiDataCnt <> 0 Then
                         If harMeiSet(True, r) = True Then
                             Cursor.Current = Cursors.WaitCursor
-                            ' The first account reuses the default "Sheet1". Later accounts insert
+                            ' The first account reuses the first sheet. Later accounts insert
                             ' after the last sheet built, so the current sheet is always at index
                             ' myOOPage + 1.
                             If (myOOPage = 0) Then
                                 ' Excel rejects duplicate or invalid sheet names with an error,
                                 ' which the Catch rethrows.
-                                myBooks.Worksheets("Sheet1").Name = FS10ArrayList.Item(r).kaiName
+                                myBooks.Worksheets(1).Name = FS10ArrayList.Item(r).kaiName
                             Else
                                 myBooks.Worksheets.Add(after:=myBooks.Worksheets(myOOPage))
                                 myBooks.ActiveSheet.Name = FS10ArrayList.Item(r).kaiName
@@ -239,9 +239,9 @@ Partial Public Class frmShiharai
                 myBooks = Nothing
 
                 ' Delete the leftover default sheets. Any sheet whose name starts with "Sheet" is
-                ' removed, including an account sheet named that way.
+                ' removed, including an account sheet named that way, but the last sheet is kept.
                 For Each sheets In xlapp.Worksheets
-                    If Strings.Left(sheets.Name, 5) = "Sheet" Then
+                    If Strings.Left(sheets.Name, 5) = "Sheet" AndAlso xlapp.Worksheets.Count > 1 Then
                         sheets.Delete()
                     End If
                 Next
@@ -258,6 +258,13 @@ Partial Public Class frmShiharai
 
         Catch ex As Exception
 
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlapp) Then
+                Try
+                    xlapp.Application.DisplayAlerts = False
+                    xlapp.Quit()
+                Catch
+                End Try
+            End If
             Throw
 
         Finally
