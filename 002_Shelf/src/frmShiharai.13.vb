@@ -99,7 +99,7 @@ Partial Public Class frmShiharai
         Catch ex As Exception
             Throw
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             xlApp = Nothing
             System.GC.Collect()
         End Try
