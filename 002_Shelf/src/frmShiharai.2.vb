@@ -305,9 +305,9 @@ Partial Public Class frmShiharai
                 End If
             ElseIf Me.shimePage.SelectedIndex = 2 Then
                 If Me.har_header.Items.Count <> 0 Then
-                    ' The ledger tab needs select-all or a selected row. Only SelectedItems is
-                    ' consulted here, not CheckedItems.
-                    If Me.chkAll.Checked Or Me.har_header.SelectedItems.Count > 0 Then
+                    ' The ledger tab needs select-all or a checked row. Only CheckedItems is
+                    ' consulted here, not SelectedItems.
+                    If Me.chkAll.Checked Or Me.har_header.CheckedItems.Count > 0 Then
                         Me.toolStripDropDownPrint.Enabled = True
                         Me.toolStripItemExcel.Enabled = True
                     Else
