@@ -193,6 +193,8 @@ Line_MEC4_Kei_Next:
                                 Next
                             End If
                         End If
+                        tmpArray(TMP_ZEI1) = 0
+                        tmpArray(TMP_ZEI2) = 0
                     End If
 
                 End If
