@@ -81,9 +81,8 @@ Partial Public Class frmShiharai
 
                                     .Cells(rCnt, 9).Value = shimeData(kensu).kaiYaku
 
-                                    ' The top and bottom borders are drawn only when the last
-                                    ' entry is written, so they are missing if the last supplier
-                                    ' is skipped.
+                                    ' The top and bottom borders are drawn when the last entry is
+                                    ' written, and again after the loop on the last written row.
                                     If kensu = shimeData.Count - 1 Then
                                         With .Range(.Cells(rCnt, 1), .Cells(rCnt, 9))
                                             .Borders(8).LineStyle = 1
@@ -98,6 +97,13 @@ Partial Public Class frmShiharai
                                 barDisp("支払一覧表", kensu, shimeData.Count)
 
                             Next
+
+                            If rCnt > 1 Then
+                                With .Range(.Cells(rCnt, 1), .Cells(rCnt, 9))
+                                    .Borders(8).LineStyle = 1
+                                    .Borders(9).LineStyle = 1
+                                End With
+                            End If
 
                             '---------------------------------------------------------------------------
                             'ページ設定
@@ -130,7 +136,9 @@ Partial Public Class frmShiharai
             Throw
         Finally
             ' Runs on success and on rethrow, releasing this reference to Excel.
-            Runtime.InteropServices.Marshal.ReleaseComObject(xlsApp)
+            If Runtime.InteropServices.Marshal.IsComObject(xlsApp) Then
+                Runtime.InteropServices.Marshal.ReleaseComObject(xlsApp)
+            End If
             xlsApp = Nothing
             GC.Collect()
         End Try
