@@ -251,7 +251,9 @@ Partial Public Class frmTana
                     fs30Ix = FS30CodeArrayList.IndexOf(FZ60ArrayList(ix).FZ60020R)
 
                     '商品名
-                    tanaInPage.Controls("txtSyName" & intCnt + 1).Text = Strings.Left(FS30ArrayList.Item(fs30Ix).FS30030R, 40)
+                    If fs30Ix >= 0 Then
+                        tanaInPage.Controls("txtSyName" & intCnt + 1).Text = Strings.Left(FS30ArrayList.Item(fs30Ix).FS30030R, 40)
+                    End If
 
 
                     '棚番
@@ -432,7 +434,7 @@ Partial Public Class frmTana
 
                         Else
                             'Tanka書式
-                            tbx.Text = String.Format("{0:######0.00}", CSng(tbx.Text))
+                            tbx.Text = String.Format("{0:######0.00}", CDec(tbx.Text))
 
                             '最終行でないとき
                             If intGyo < 15 Then
@@ -645,7 +647,9 @@ Partial Public Class frmTana
                 fs30Ix = FS30CodeArrayList.IndexOf(FZ60ArrayList(ix).FZ60020R)
 
                 '商品名
-                tanaInPage.Controls("txtSyName" & inIx + 1).Text = Strings.Left(FS30ArrayList.Item(fs30Ix).FS30030R, 40)
+                If fs30Ix >= 0 Then
+                    tanaInPage.Controls("txtSyName" & inIx + 1).Text = Strings.Left(FS30ArrayList.Item(fs30Ix).FS30030R, 40)
+                End If
 
                 '棚番
                 tanaInPage.Controls("txtTana" & inIx + 1).Text = FZ60ArrayList(ix).FZ60040R
