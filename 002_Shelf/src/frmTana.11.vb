@@ -283,7 +283,8 @@ Partial Public Class frmTana
             For rowCount = 1 To 15
                 For fz60Count = 0 To FZ60ArrayList.Count - 1
                     If Not Me.tanaInPage.Controls("txtSyCode" & CStr(rowCount)).Text = Nothing _
-                        AndAlso FZ60ArrayList(fz60Count).FZ60020R = Me.tanaInPage.Controls("txtSyCode" & CStr(rowCount)).Text Then
+                        AndAlso FZ60ArrayList(fz60Count).FZ60020R = Me.tanaInPage.Controls("txtSyCode" & CStr(rowCount)).Text _
+                        AndAlso FZ60ArrayList(fz60Count).FZ60040R = Me.tanaInPage.Controls("txtTana" & CStr(rowCount)).Text Then
 
                         ' A non-numeric quantity is written back to the box as 0, then stored as
                         ' 0.
@@ -300,8 +301,8 @@ Partial Public Class frmTana
                         If Me.tanaInPage.Controls("txtTanka" & CStr(rowCount)).Text > 0 Then
                             FZ60ArrayList(fz60Count).FZ60060R = Me.tanaInPage.Controls("txtTanka" & CStr(rowCount)).Text
                         End If
-                        ' Only the first record with a matching product code is updated. Later
-                        ' records with the same code keep their values.
+                        ' Only the first record with a matching product code and shelf is updated.
+                        ' Later records with the same code and shelf keep their values.
                         Exit For
                     End If
                 Next
