@@ -173,11 +173,20 @@ Partial Public Class frmTana
 			棚卸記入表Excel = True
 			
 		Catch ex As Exception
+			If ObjEXC IsNot Nothing AndAlso Marshal.IsComObject(ObjEXC) Then
+				Try
+					ObjEXC.DisplayAlerts = False
+					ObjEXC.Quit()
+				Catch
+				End Try
+			End If
 			Throw
 		Finally
 			
 			' Releasing the reference leaves the shown workbook open in Excel for the user.
-			Marshal.ReleaseComObject(ObjEXC)
+			If ObjEXC IsNot Nothing AndAlso Marshal.IsComObject(ObjEXC) Then
+				Marshal.ReleaseComObject(ObjEXC)
+			End If
 			ObjEXC = Nothing
 			System.GC.Collect()
 			
