@@ -189,7 +189,7 @@ Partial Public Class frmTana
                     End If
 
                     '棚番で改頁
-                    If strSaveTrk = Nothing Then                        '初期値発生時
+                    If strSaveTrk Is Nothing Then                       '初期値発生時
                         strSaveTrk = FZ60ArrayList(intNextNo).FZ60040R
                     ElseIf strSaveTrk <> FZ60ArrayList(intNextNo).FZ60040R Then
                         ' The first row of the new shelf becomes the start of the next page.
