@@ -24,7 +24,7 @@ Public Class frmTgDate
         End Try
     End Sub
 
-    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
+    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged, cmbNen.SelectedIndexChanged
         Dim sday() As String = {}
         Dim i As Integer = 0
         Try
