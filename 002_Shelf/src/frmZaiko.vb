@@ -769,7 +769,7 @@ Public Class frmZaiko
                         zaiKin = cmpDec((zaikoArrayList(intIdx).zaiTasu + zaikoArrayList(intIdx).zaiKuri), tnkaAns)
 
                     Else
-                        zaiKin = cmpDec((zaikoArrayList(intIdx).zaiTasu + zaikoArrayList(intIdx).zaiKuri), zaikoArrayList(intIdx).zaiIdoTanka)
+                        zaiKin = cmpDec((zaikoArrayList(intIdx).zaiTasu + zaikoArrayList(intIdx).zaiKuri), zaikoArrayList(intIdx).zaiTanka)
 
                     End If
                     total(0) = total(0) + zaiKin
