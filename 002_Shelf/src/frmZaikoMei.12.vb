@@ -117,6 +117,8 @@ Partial Public Class frmZaikoMei
                                     Exit Function
                                 End If
                                 lngCnt = 0
+                                strOldKbn = Nothing
+                                lngDenban = 0
                                 For lngSCnt = 0 To fz30ArrayList.Count - 1
                                     '④1ページに収まるまで明細を処理する
                                     If lngCnt > 39 Then
@@ -126,6 +128,8 @@ Partial Public Class frmZaikoMei
                                         If r <> 0 Then Return False
                                         mCnt += 1
                                         lngCnt = 0
+                                        strOldKbn = Nothing
+                                        lngDenban = 0
                                         ' The new page header repeats the running balance at the
                                         ' break as its opening quantity.
                                         If zaiHeader_Ido(zaikoArrayList, i, strKeiM, mCnt, sngTasu) = False Then
