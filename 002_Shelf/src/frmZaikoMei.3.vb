@@ -127,7 +127,7 @@ Partial Public Class frmZaikoMei
                     sql = sql & " where FZ50040 between '"
                     sql = sql & strSi & "'"
                     sql = sql & " and '" & strSh & "'"
-                    sql = sql & " and FZ50120 = '" & ary(0).zaiCode & "'"
+                    sql = sql & " and FZ50120 = '" & Replace(ary(0).zaiCode, "'", "''") & "'"
                     ' Rows with FZ50060 = 99 are carry-forward lines like the one cmpKuri
                     ' adds, so they are excluded from the movement totals.
                     sql = sql & " and FZ50060 <> " & 99
@@ -137,7 +137,7 @@ Partial Public Class frmZaikoMei
                     sql = sql & " where FZ50060 <> " & 99
                     sql = sql & " and FZ50040 <= " & "'"
                     sql = sql & selDate() & sMark & daym(CInt(mkn(1)) - 1) & "'"
-                    sql = sql & " and FZ50120 = '" & ary(0).zaiCode & "'"
+                    sql = sql & " and FZ50120 = '" & Replace(ary(0).zaiCode, "'", "''") & "'"
                     sql = sql & " order by FZ50040,FZ50010 DESC,FZ50050,FZ50060"
                 End If
 
