@@ -5,10 +5,10 @@ Partial Public Class frmZaikoMei
 
 	Private Function meiDisp(ByRef zaikoArrayList As System.Collections.ArrayList) As Boolean
 		Try
-			' Single holds about seven significant digits, so long runs of movements can drift in
-			' the balance.
-			Dim dbl_ZaiGaku As Single
-			Dim dbl_ZaiTotal As Single
+			' Double keeps enough significant digits for long runs of movements in the
+			' balance.
+			Dim dbl_ZaiGaku As Double
+			Dim dbl_ZaiTotal As Double
 			
 			Dim intCount As Integer
 			Dim lngSyukei As Long
