@@ -296,11 +296,12 @@ Partial Public Class frmZaikoMei
                         Next
                     End With
 
-                    ' Removes every sheet whose name begins with "Sheet": the unused defaults,
-                    ' any sheet left unnamed because neither naming mode was set, and also a
-                    ' ledger sheet whose item name or code starts with "Sheet".
+                    ' Removes every sheet whose name begins with "Sheet", keeping at least one
+                    ' sheet in the book: the unused defaults, any sheet left unnamed because
+                    ' neither naming mode was set, and also a ledger sheet whose item name or
+                    ' code starts with "Sheet".
                     For Each wkSheet In excelApp.Worksheets
-                        If Strings.Left(wkSheet.Name, 5) = "Sheet" Then
+                        If Strings.Left(wkSheet.Name, 5) = "Sheet" AndAlso excelApp.Worksheets.Count > 1 Then
                             wkSheet.Delete()
                         End If
                     Next
@@ -323,6 +324,13 @@ Partial Public Class frmZaikoMei
             zaikoMeiExcel = True
 
         Catch excepExcel As Exception
+            If excelApp IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(excelApp) Then
+                Try
+                    excelApp.DisplayAlerts = False
+                    excelApp.Quit()
+                Catch
+                End Try
+            End If
             ' Rethrows with the original stack trace; the Finally block still runs.
             Throw
         Finally
