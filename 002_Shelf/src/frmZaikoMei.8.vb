@@ -155,6 +155,8 @@ Partial Public Class frmZaikoMei
                             ' 20 = 120, a receipt of 30 gives 150, and an issue of 50 gives 100.
                             totFt = zaikoArrayList(cnt).zaiTasu + zaikoArrayList(cnt).zaiKuri
                             xlSheet = .WorkSheets(printCount + 1)
+                            preZaiHin = Nothing
+                            preCode = 0
 
                             For reccnt2 = 0 To wrkMeisaiArrayList.Count - 1
                                 If recCnt = 4 Then
@@ -280,7 +282,7 @@ Partial Public Class frmZaikoMei
 
             ' Removes the unused default sheets of the new workbook.
             For Each xlSheet1 As Object In xlAP.Worksheets
-                If VB.Left(xlSheet1.Name, 5) = "Sheet" Then
+                If VB.Left(xlSheet1.Name, 5) = "Sheet" AndAlso xlAP.Worksheets.Count > 1 Then
                     xlSheet1.Delete()
                 End If
             Next xlSheet1
@@ -294,9 +296,14 @@ Partial Public Class frmZaikoMei
         Catch ex As Exception
             Throw
         Finally
-            ' Only the COM reference is released, so the visible Excel stays open. GC.Collect
+            ' A hidden Excel is quit; otherwise only the COM reference is released, so the
+            ' visible Excel stays open. GC.Collect
             ' frees the wrappers created by the chained Workbooks and Worksheets calls.
             If xlAP IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(xlAP) Then
+                If Not xlAP.Visible Then
+                    xlAP.DisplayAlerts = False
+                    xlAP.Quit()
+                End If
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(xlAP)
             End If
             xlAP = Nothing
