@@ -145,6 +145,11 @@ Partial Public Class frmshMoto
                             End With
 
                         End If
+                    Else
+                        Me.toolStripDropDownPrint.Enabled = False
+                        Me.toolStripItemExcel.Enabled = False
+                        Me.chkDenZei.Enabled = False
+                        Me.chkKaipage.Enabled = False
                     End If
 
                     ' The header list is filled whether or not any supplier has detail rows, so
@@ -527,6 +532,10 @@ Partial Public Class frmshMoto
                     '縦スクロールバーが表示されない場合
                     Me.shi_header.Width = 745
                 End If
+
+            Else
+
+                Me.shi_header.Items.Clear()
 
             End If
 
