@@ -352,6 +352,9 @@ ExitLine:
 						mDCntSw = False
 						shShCnt = shShCnt + 1
 						prtShCnt = prtShCnt + 1
+						Do While shShCnt < FT10ArrayList.Count AndAlso xyLafTkPrt(FT10ArrayList, shShCnt) = False
+							shShCnt = shShCnt + 1
+						Loop
 						If tk_header.CheckedItems.Count = 0 Then
 
 							If chkAll.Checked = True Then
@@ -377,9 +380,9 @@ ExitLine:
 							End If
 
 						Else
-							' When shops are checked in the list, printing stops once as many
-							' shops have been printed as are checked.
-							If (prtShCnt < tk_header.CheckedItems.Count) Then
+							' When shops are checked in the list, printing stops once no checked
+							' shop with data remains.
+							If (shShCnt < FT10ArrayList.Count) Then
 								xyLafTkPrint = True
 								GoTo ExitLine
 							Else
