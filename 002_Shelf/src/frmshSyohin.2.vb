@@ -430,7 +430,7 @@ Partial Public Class frmshSyohin
                 End If
             End If
 
-            Return True
+            Return GetDispData
         Catch ex As Exception
             Throw
         End Try
