@@ -116,6 +116,8 @@ Partial Public Class frmshSyohin
                                 Else
                                     crkRsu = 0
                                 End If
+                            Else
+                                crkRsu = 0
                             End If
                         Else
                             ' Rows with no code are subtotal or total rows, so their share is
