@@ -186,10 +186,13 @@ Partial Public Class frmshSyohin
                         intHeader = intHeader + 1
                         '仕入先コードが未チェックの時は'１件ずつ出力
                         intHeaderCount = intHeaderCount + 1
+                        Do While intHeader < FS30ArrayList.Count AndAlso xyLafSyPrt(FS30ArrayList, intHeader) = False
+                            intHeader = intHeader + 1
+                        Loop
                         ' The selection decides when printing stops. With nothing checked in
                         ' sy_header, every header in the list prints (the code range already
-                        ' limits the list). With items checked, printing stops once as many
-                        ' headers have finished as there are checked items.
+                        ' limits the list). With items checked, printing stops once no checked
+                        ' header with data remains.
                         If Me.sy_header.CheckedItems.Count = 0 Then
                             If Me.chkAll.Checked = True Then
                                 If intHeader < FS30ArrayList.Count Then
@@ -207,7 +210,7 @@ Partial Public Class frmshSyohin
                                 Return False
                             End If
                         Else
-                            If intHeaderCount < Me.sy_header.CheckedItems.Count Then
+                            If intHeader < FS30ArrayList.Count Then
                                 Return True
                             End If
                             intHeader = Nothing
