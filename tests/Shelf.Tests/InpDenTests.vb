@@ -109,6 +109,45 @@ Public Class InpDenTests
         Dim ft47 As New ArrayList
         Shelf.FETCHCLS.fetchFT47("select * from FT47 where FT47010 = '2001' order by FT47020", ft47)
         Assert.Equal({130.0F, 55.0F}, ft47.Cast(Of Object).Select(Function(x) CSng(x.FT47040R)))
+        Assert.Equal("2026/02/10", ft47(1).FT47050R)
+    End Sub
+
+    <Fact>
+    Public Sub DecimalQuantitiesAreTruncatedExactlyAndOlderSlipsLeaveTheLatestPrice()
+        Open()
+        ' Supplier 2003 truncates amounts (FT10140 '2') and has no prices yet; quantities take
+        ' two decimals for this test.
+        Ui.Run(Sub() Shelf.FETCHCLS.exeSQL("insert into FT10 values('1','2003','二千三商店','ﾆｾﾝｻﾝ',' ',' ',' ',' ',' ',' ','31','131','1','2','1',0)"))
+        Dim su = Shelf.COMMONMDL.FC00320Z
+        Try
+            Shelf.COMMONMDL.FC00320Z = "2"
+            Ui.Run(Sub()
+                       Key("txtTrCode", "2003")
+                       ' Row 1 stays empty.
+                       Key("shiSyCode2", "20001")
+                       Key("shiSu2", "1.15")
+                       Key("shiTanka2", "100")
+                       Assert.Equal("115", F.shiKin2.Text)
+                       F.btnSave.PerformClick()
+                   End Sub, "Yes")
+        Finally
+            Shelf.COMMONMDL.FC00320Z = su
+        End Try
+        Dim ft47 As New ArrayList
+        Shelf.FETCHCLS.fetchFT47("select * from FT47 where FT47010 = '2003'", ft47)
+        Assert.Equal({"20001|100|2026/02/10"}, ft47.Cast(Of Object).Select(Function(x) x.FT47020R & "|" & x.FT47040R & "|" & x.FT47050R))
+        ' A slip dated before the ledger's price date does not replace the price.
+        Ui.Run(Sub()
+                   F.cmbMonth.SelectedItem = "01"
+                   Key("txtTrCode", "2003")
+                   Key("shiSyCode1", "20001")
+                   Key("shiSu1", "1")
+                   Key("shiTanka1", "90")
+                   F.btnSave.PerformClick()
+               End Sub, "Yes")
+        ft47.Clear()
+        Shelf.FETCHCLS.fetchFT47("select * from FT47 where FT47010 = '2003'", ft47)
+        Assert.Equal({"20001|100|2026/02/10"}, ft47.Cast(Of Object).Select(Function(x) x.FT47020R & "|" & x.FT47040R & "|" & x.FT47050R))
     End Sub
 
     <Fact>
@@ -122,6 +161,9 @@ Public Class InpDenTests
                    Key("harKin5", "20000")
                    Key("harTgDate", Nothing, Keys.F1)
                    With MyProject.Forms.frmTgDate
+                       ' February's days follow the year chosen after the month.
+                       .cmbNen.SelectedItem = "2028" : .cmbMonth.SelectedItem = "02" : .cmbNen.SelectedItem = "2027"
+                       Assert.Equal(28, .cmbDay.Items.Count)
                        .cmbNen.SelectedItem = "2027" : .cmbMonth.SelectedItem = "03" : .cmbDay.SelectedItem = "31"
                        .btnOk.PerformClick()
                    End With
@@ -330,6 +372,11 @@ Public Class InpDenTests
                            b.PerformClick()
                        Next
                        Assert.Equal("3", .txtAns.Text)
+                       ' After '=' a digit starts a new entry, which takes one point only.
+                       For Each b In { .cmd5, .cmddot, .cmd2, .cmddot}
+                           b.PerformClick()
+                       Next
+                       Assert.Equal("5.2", Trim(.txtAns.Text))
                        .toolstripEnd.PerformClick()
                    End With
                End Sub)

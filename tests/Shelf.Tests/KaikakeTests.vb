@@ -283,6 +283,9 @@ Public Class KaikakeTests
         Assert.Contains("50001" & vbTab & "商品50001" & vbTab & "2" & vbTab & "2,000" & vbTab & "3" & vbTab & "3,000", xl)
         Assert.Contains("50002" & vbTab & "商品50002", Out("excel/5002.txt"))
         Assert.Equal(2, PreviewPages())
+        ' With the range narrowed to 5001 after the search, no page follows 5001's.
+        Ui.Run(Sub() SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "5001", "5001"))
+        Assert.Equal(1, PreviewPages())
         ' Supplier codes are compared in full (13 characters), not by their first 3.
         Ui.Run(Sub()
                    SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "5002", "5001")
@@ -312,6 +315,9 @@ Public Class KaikakeTests
         Assert.Contains("コード" & vbTab & "仕入先名", xl)
         Assert.Contains("5001" & vbTab & "仕入先5001" & vbTab & "2" & vbTab & "2,000" & vbTab & "3" & vbTab & "3,000", xl)
         Assert.Equal(2, PreviewPages())
+        ' With the range narrowed to 50001 after the search, no page follows 50001's.
+        Ui.Run(Sub() SetRange(sy.chkAll, sy.cmbScode, sy.cmbEcode, "50001", "50001"))
+        Assert.Equal(1, PreviewPages())
         Close(Function() sy.ToolStrip)
     End Sub
 End Class

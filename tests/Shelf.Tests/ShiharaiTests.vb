@@ -234,6 +234,21 @@ Public Class ShiharaiTests
     End Sub
 
     <Fact>
+    Public Sub LedgerTickedBeforeATabChangeCanStillBePrinted()
+        Seed()
+        Dim f = Shiharai(2)
+        Ui.Run(Sub()
+                   f.har_header.Items.Cast(Of ListViewItem).First(Function(r) r.Text = "4002").Checked = True
+                   f.shimePage.SelectedIndex = 0
+                   Invoke(f, "shimePage_Click")
+                   f.shimePage.SelectedIndex = 2
+                   Invoke(f, "shimePage_Click")
+                   Dim tools = CType(f.Controls("ToolStrip"), ToolStrip).Items
+                   Assert.True(tools(1).Enabled And tools(2).Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LedgerExcelAfterASearchOnAnotherTabExportsTheLedger()
         Seed()
         Dim f = Shiharai(2)
