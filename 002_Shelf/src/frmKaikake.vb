@@ -708,7 +708,7 @@ Public Class frmKaikake
 
             ' Only this program's reference to Excel is released here. The application was made
             ' visible and stays open for the user.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(sheetName)
+            If System.Runtime.InteropServices.Marshal.IsComObject(sheetName) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(sheetName)
             sheetName = Nothing
             GC.Collect()
 

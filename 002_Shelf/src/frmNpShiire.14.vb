@@ -165,7 +165,7 @@ EndSub:
             Throw
         Finally
             'COMオブジェクトの解放
-            Runtime.InteropServices.Marshal.ReleaseComObject(xlcel)
+            If Runtime.InteropServices.Marshal.IsComObject(xlcel) Then Runtime.InteropServices.Marshal.ReleaseComObject(xlcel)
             xlcel = Nothing
             GC.Collect()
         End Try

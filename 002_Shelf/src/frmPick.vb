@@ -458,7 +458,7 @@ Public Class frmPick
         Catch Ex As Exception
             Throw
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(excel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(excel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(excel)
             excel = Nothing
             System.GC.Collect()
 

@@ -193,7 +193,7 @@ Partial Public Class frmTana
             Throw
         Finally
             ' Microsoft Excelを解放する
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             xlApp = Nothing
             GC.Collect()
         End Try

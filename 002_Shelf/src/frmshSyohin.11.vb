@@ -189,7 +189,7 @@ Partial Public Class frmshSyohin
         Finally
             ' The release runs in Finally so the Excel reference is dropped even after an error.
             ' If no sheet was written, Excel was never made visible.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
             objExcel = Nothing
 
             GC.Collect()

@@ -266,7 +266,7 @@ Partial Public Class frmshSyohin
             Throw
         Finally
             ' Only this reference is released. A visible Excel instance stays open for the user.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             xlApp = Nothing
             System.GC.Collect()
         End Try

@@ -180,7 +180,7 @@ Partial Public Class frmshSyohin
             Throw
         Finally
             'プロセスの強制終了を外した
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlsObj) 'リリース
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlsObj) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlsObj) 'リリース
             'UPGRADE_NOTE: オブジェクト xlsObj をガベージ コレクションできるようにするために、その既定プロパティを設定解除しました。 詳細については、'ms-help://MS.VSCC.' をクリックしてください。
             xlsObj = Nothing
             System.GC.Collect()
