@@ -1,4 +1,0 @@
-Partial Public Class frmInpDen
-    Inherits System.Windows.Forms.Form
-
-End Class
