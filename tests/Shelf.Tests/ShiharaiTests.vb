@@ -45,7 +45,7 @@ Public Class ShiharaiTests
         Return "insert into FT10 values('1','" & code & "','" & name & "',' ',' ',' ',' ',' ',' ',' ','24','" & yaku & "','" & zei & "','1','1'," & zan & ");"
     End Function
 
-    ' A slip line with the columns FETCHCLS.8.vb writes (kind 3 purchase lines, kind 4 payments).
+    ' A slip line with the columns FETCHCLS.SaveSlip.vb writes (kind 3 purchase lines, kind 4 payments).
     Private Shared Function Fz50(kub As String, tr As String, dt As String, no As Long, line As Integer, code As String,
                                  sy As String, name As String, unit As String, zei As String, su As Long, tanka As Long,
                                  kin As Long, biko As String, tgDate As String) As String

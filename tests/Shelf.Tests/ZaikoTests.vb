@@ -6,7 +6,7 @@ Public Class ZaikoTests
     Private Shared seeded As Boolean
 
     ' Shelves 6A/6B; in 2026/06 product 60001 (6A) 10 in at 100, 4 out; 60002 (6B) 5 in at 200,
-    ' 2 out, 5 in at 260; rows as FETCHCLS.8.vb writes purchase (kind 3) and issue (kind 5) lines.
+    ' 2 out, 5 in at 260; rows as FETCHCLS.SaveSlip.vb writes purchase (kind 3) and issue (kind 5) lines.
     ' 60001 counted 3 in 2026/09, 1 out on 2026/10/01.
     Private Shared Sub Seed()
         Program.FirstStart()
