@@ -290,7 +290,7 @@ Partial Module COMMONMDL
                     If blnKei(intPageNo) = True Then
                         ' Amount cells that fail IsNumeric are left out, so bad input lowers the
                         ' total instead of throwing.
-                        For i = 1 To xlEdgeRight
+                        For i = 1 To 10
                             'システムテスト対応　不正な数量/金額を入力した際の仕入合計額計算時のエラーを防止 2006/12/27 start
                             If IsNumeric(frmInpDen.shiPage.Controls("shiKin" & i).Text) Then
                                 lSumKin += CLng(frmInpDen.shiPage.Controls("shiKin" & i).Text)
@@ -335,7 +335,7 @@ Partial Module COMMONMDL
         Dim intRow As Integer = 0
         Try
             If intPageNo = 0 Then
-                For intRow = 1 To xlEdgeRight
+                For intRow = 1 To 10
                     If frmInpDen.shiPage.Controls("shiSyCode" & intRow).Text <> Nothing Then
                         blnKei = True
                         Exit For
