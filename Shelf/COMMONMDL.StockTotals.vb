@@ -16,7 +16,7 @@ Partial Module COMMONMDL
                 ' Nothing for a Long is 0, so the print area is set only when a nonzero endRow is
                 ' given; otherwise the sheet's existing print area is kept.
                 If endRow <> Nothing Then .PrintArea = ws.Range(ws.Cells(1, 1), ws.Cells(endRow, endCol)).Address
-                .Orientation = 2
+                .Orientation = xlLandscape
                 ' Zoom must be False for the FitToPages settings to take effect: one page wide, as
                 ' many pages tall as needed.
                 .Zoom = False

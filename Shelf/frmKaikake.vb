@@ -675,8 +675,8 @@ Public Class frmKaikake
                                     With .Range(.Cells(lngXLRow, 1), _
                                                .Cells(lngXLRow, 12))
 
-                                        .Borders(8).LineStyle = 1 'xlEdgeTop, xlContinuous
-                                        .Borders(9).LineStyle = 1 'xlEdgeBottom, xlContinuous
+                                        .Borders(xlEdgeTop).LineStyle = xlContinuous 'xlEdgeTop, xlContinuous
+                                        .Borders(xlEdgeBottom).LineStyle = xlContinuous 'xlEdgeBottom, xlContinuous
                                     End With
                                 End If
                             End If
@@ -755,8 +755,7 @@ Public Class frmKaikake
                 With .Range(.Cells(1, 3), .Cells(1, 4))
 
                     .MergeCells = True
-                    ' -4108 is xlCenter.
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "買掛管理表"
 
                 End With
@@ -767,13 +766,13 @@ Public Class frmKaikake
                 End With
 
                 With .Range(.Cells(1, 10), .Cells(1, 10))
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "(期首より" & keiM(cmbMonth.Text) & "ケ月)"
                 End With
 
                 With .Range(.Cells(2, 1), .Cells(2, 12))
-                    .HorizontalAlignment = -4108
-                    .Borders(9).LineStyle = 1 'xlEdgeBottom, xlContinuous
+                    .HorizontalAlignment = xlCenter
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous 'xlEdgeBottom, xlContinuous
                 End With
 
                 .Cells(2, 1).Value = "コード"

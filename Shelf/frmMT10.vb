@@ -1123,19 +1123,18 @@ Public Class frmMT10
 
                             With .Range(.Cells(1, 1), .Cells(1, 3))
                                 .MergeCells = True
-                                ' -4108 is Excel's xlCenter; -4152 further down is xlRight.
-                                .HorizontalAlignment = -4108
+                                .HorizontalAlignment = xlCenter
                                 .Value = "仕入先一覧"
                             End With
 
                             With .Range(.Cells(1, 8), .Cells(1, 9))
                                 .MergeCells = True
-                                .HorizontalAlignment = -4108
+                                .HorizontalAlignment = xlCenter
                                 .Value = "端数"
                             End With
 
                             With .Range(.Cells(2, 1), .Cells(2, 2))
-                                .HorizontalAlignment = -4108
+                                .HorizontalAlignment = xlCenter
                             End With
 
                             .Cells(2, 1).Value = "コード"
@@ -1158,7 +1157,7 @@ Public Class frmMT10
                                 .Cells(idxCnt + 3, 1).Value = nyuArray.Item(idxCnt).FT10020R
                                 .Cells(idxCnt + 3, 2).Value = nyuArray.Item(idxCnt).FT10030R
                                 .Cells(idxCnt + 3, 3).Value = nyuArray.Item(idxCnt).FT10040R
-                                .Range(.Cells(idxCnt + 3, 4), .Cells(idxCnt + 3, 5)).HorizontalAlignment = -4152
+                                .Range(.Cells(idxCnt + 3, 4), .Cells(idxCnt + 3, 5)).HorizontalAlignment = xlRight
                                 .Cells(idxCnt + 3, 4).Value = shimeChar(nyuArray.Item(idxCnt).FT10110R)
                                 ' Splits FT10120 the same way as yakuDataSet: "125" gives
                                 ' sightName("1") followed by shimeChar("25").
@@ -1217,12 +1216,12 @@ Public Class frmMT10
 
                             With .Range(.Cells(1, 1), .Cells(1, 3))
                                 .MergeCells = True
-                                .HorizontalAlignment = -4108
+                                .HorizontalAlignment = xlCenter
                                 .Value = "出庫先一覧"
                             End With
 
                             With .Range(.Cells(2, 1), .Cells(2, 2))
-                                .HorizontalAlignment = -4108
+                                .HorizontalAlignment = xlCenter
                             End With
 
                             .Cells(2, 1).Value = "コード"

@@ -1312,17 +1312,16 @@ Public Class frmMT30
 
                     With .Range(.Cells(1, 3), .Cells(1, 4))
                         .MergeCells = True
-                        ' -4108 is Excel's centre alignment constant. Borders 8 and 9 are the top
-                        ' and bottom edges of the header row.
-                        .HorizontalAlignment = -4108
+                        ' The header row gets top and bottom edges.
+                        .HorizontalAlignment = xlCenter
                         .Value = "商品一覧"
                     End With
 
                     ' 罫線指定
                     With .Range(.Cells(2, 1), .Cells(2, 9))
-                        .HorizontalAlignment = -4108
-                        .Borders(8).LineStyle = 1
-                        .Borders(9).LineStyle = 1
+                        .HorizontalAlignment = xlCenter
+                        .Borders(xlEdgeTop).LineStyle = xlContinuous
+                        .Borders(xlEdgeBottom).LineStyle = xlContinuous
                     End With
 
                     .Cells(2, 1).Value = "ｺｰﾄﾞ"

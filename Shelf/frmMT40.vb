@@ -538,12 +538,11 @@ outstep:
                     'セルを結合する
                     With .Range(.Cells(1, 1), .Cells(1, 2))
                         .MergeCells = True
-                        ' -4108 is Excel's xlCenter constant.
-                        .HorizontalAlignment = -4108
+                        .HorizontalAlignment = xlCenter
                         .Value = "分類一覧"
                     End With
                     With .Range(.Cells(2, 1), .Cells(2, 2))
-                        .HorizontalAlignment = -4108
+                        .HorizontalAlignment = xlCenter
                     End With
                     '指定セルに書き込み
                     '項目

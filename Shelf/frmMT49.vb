@@ -449,7 +449,7 @@ Public Class frmMT49
                         '1行目
                         With .Range(.Cells(1, 1), .Cells(1, 1))
                             .MergeCells = True
-                            .HorizontalAlignment = -4108
+                            .HorizontalAlignment = xlCenter
                             .Value = "棚番一覧"
                         End With
                         'ヘッダー設定

@@ -63,7 +63,7 @@ Partial Public Class frmNpShiire
 
                     With sheet1.Range(sheet1.Cells(1, 2), sheet1.Cells(1, 3))
                         .MergeCells = True
-                        .HorizontalAlignment = -4108 '中央寄せ
+                        .HorizontalAlignment = xlCenter '中央寄せ
                     End With
 
                     'データ部
@@ -73,10 +73,10 @@ Partial Public Class frmNpShiire
                     sheet1.Cells(3, 4).Value = "月報"
 
                     With sheet1.Range(sheet1.Cells(3, 1), sheet1.Cells(3, 4))
-                        .HorizontalAlignment = -4108 '中央寄せ
+                        .HorizontalAlignment = xlCenter '中央寄せ
                         ' 8 is the top edge and 9 the bottom edge of the range.
-                        .Borders(8).LineStyle = 1
-                        .Borders(9).LineStyle = 1
+                        .Borders(xlEdgeTop).LineStyle = xlContinuous
+                        .Borders(xlEdgeBottom).LineStyle = xlContinuous
                     End With
 
                     ExcelRow = 4
@@ -114,14 +114,14 @@ Partial Public Class frmNpShiire
                     Next Idx
 
                     'データ部罫線引き
-                    sheet1.Range(sheet1.Cells(ExcelRow, 2), sheet1.Cells(ExcelRow, 2)).HorizontalAlignment = -4108
-                    sheet1.Range(sheet1.Cells(ExcelRow, 1), sheet1.Cells(ExcelRow, 4)).Borders(8).LineStyle = 1
+                    sheet1.Range(sheet1.Cells(ExcelRow, 2), sheet1.Cells(ExcelRow, 2)).HorizontalAlignment = xlCenter
+                    sheet1.Range(sheet1.Cells(ExcelRow, 1), sheet1.Cells(ExcelRow, 4)).Borders(xlEdgeTop).LineStyle = xlContinuous
 
                     sheet1.Cells(ExcelRow, 2).Value = "◆◇　合計　◇◆"
                     sheet1.Cells(ExcelRow, 3).Value = Format(NyuKinSubTotal, "###,##0")
                     sheet1.Cells(ExcelRow, 4).Value = Format(ShuKinSubTotal, "###,##0")
 
-                    sheet1.Range(sheet1.Cells(ExcelRow, 1), sheet1.Cells(ExcelRow, 4)).Borders(9).LineStyle = 1
+                    sheet1.Range(sheet1.Cells(ExcelRow, 1), sheet1.Cells(ExcelRow, 4)).Borders(xlEdgeBottom).LineStyle = xlContinuous
 
                     '改ぺージプレビューにする
                     If Not printSetup(excel.Worksheets("Sheet1"), "$1:$3") Then

@@ -73,8 +73,7 @@ Partial Public Class frmNpShiire
                 xlrng = xlsht.Range(xlsht.Cells(1, 2), _
                         xlsht.Cells(1, 3))
                 xlrng.MergeCells = True
-                ' -4108 centres the cells horizontally.
-                xlrng.HorizontalAlignment = -4108
+                xlrng.HorizontalAlignment = xlCenter
                 xlrng = Nothing
 
                 xlsht.Cells(3, 1).Value = "コード"
@@ -85,11 +84,9 @@ Partial Public Class frmNpShiire
 
                 xlrng = xlsht.Range(xlsht.Cells(3, 1), _
                                     xlsht.Cells(3, 4))
-                xlrng.HorizontalAlignment = -4108
-                ' Borders 8 and 9 are the top and bottom edges, and line style 1 draws a
-                ' continuous line.
-                xlrng.Borders(8).LineStyle = 1
-                xlrng.Borders(9).LineStyle = 1
+                xlrng.HorizontalAlignment = xlCenter
+                xlrng.Borders(xlEdgeTop).LineStyle = xlContinuous
+                xlrng.Borders(xlEdgeBottom).LineStyle = xlContinuous
 
                 xlrng = Nothing
 
@@ -130,16 +127,16 @@ Partial Public Class frmNpShiire
 
                 '合計行
                 xlsht.Range(xlsht.Cells(goukeiCol, 2), _
-                        xlsht.Cells(goukeiCol, 2)).HorizontalAlignment = -4108
+                        xlsht.Cells(goukeiCol, 2)).HorizontalAlignment = xlCenter
                 xlsht.Range(xlsht.Cells(goukeiCol, 1), _
-                        xlsht.Cells(goukeiCol, 4)).Borders(8).LineStyle = 1
+                        xlsht.Cells(goukeiCol, 4)).Borders(xlEdgeTop).LineStyle = xlContinuous
 
                 xlsht.Cells(goukeiCol, 2).Value = "◆◇　合計　◇◆"
                 xlsht.Cells(goukeiCol, 3).Value = Format(sum1, "###,##0")
                 xlsht.Cells(goukeiCol, 4).Value = Format(sum2, "###,##0")
 
                 xlsht.Range(xlsht.Cells(goukeiCol, 1), _
-                            xlsht.Cells(goukeiCol, 4)).Borders(9).LineStyle = 1
+                            xlsht.Cells(goukeiCol, 4)).Borders(xlEdgeBottom).LineStyle = xlContinuous
 
                 'プリントタイトル行
                 If printSetup(xlcel.Worksheets("Sheet1"), "$1:$3", 0.0, 0.0) = False Then

@@ -14,9 +14,8 @@ Partial Public Class frmNpShiire
                 .Cells(1, 1).Value = cmbNen.Text & "年" & cmbMonth.Text & "月" & cmbDay.Text & "日～" & cmbtoDay.Text & "日迄"
                 With .Range(.Cells(1, 5), .Cells(1, 6))
                     .MergeCells = True
-                    ' -4108 is Excel's xlCenter, so the merged title is centered across columns 5
-                    ' and 6.
-                    .HorizontalAlignment = -4108
+                    ' The merged title is centered across columns 5 and 6.
+                    .HorizontalAlignment = xlCenter
                     .Value = "出庫モニタリスト"
                 End With
 
@@ -25,10 +24,9 @@ Partial Public Class frmNpShiire
                 .Cells(2, 1).Value = System.DateTime.Today & "作成"
 
                 With .Range(.Cells(3, 1), .Cells(3, 11))
-                    .HorizontalAlignment = -4108
-                    ' Borders(9) is the bottom edge and LineStyle 1 a continuous line, underlining
-                    ' the heading row.
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    ' The heading row is underlined.
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
 
                 .Cells(3, 1).Value = "伝票日付"

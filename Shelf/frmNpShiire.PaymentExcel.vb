@@ -89,18 +89,16 @@ Partial Public Class frmNpShiire
                     'タイトル
                     objRange = objSheet.Range(objSheet.Cells(1, 2), objSheet.Cells(1, 6))
                     objRange.MergeCells = True
-                    objRange.HorizontalAlignment = -4108   ' 中央寄せ
+                    objRange.HorizontalAlignment = xlCenter   ' 中央寄せ
                     objRange = Nothing
                     objSheet.Cells(1, 2).Value = "支払伝票モニタ"
 
                     ''明細行-------------------------------------------------------------
                     'ヘッダー
                     objRange = objSheet.Range(objSheet.Cells(3, 1), objSheet.Cells(3, 11))
-                    objRange.HorizontalAlignment = -4108 ' 中央寄せ
-                    ' Edges 8 and 9 are the top and bottom borders, and line style 1 is a
-                    ' continuous line.
-                    objRange.Borders(8).LineStyle = 1
-                    objRange.Borders(9).LineStyle = 1
+                    objRange.HorizontalAlignment = xlCenter ' 中央寄せ
+                    objRange.Borders(xlEdgeTop).LineStyle = xlContinuous
+                    objRange.Borders(xlEdgeBottom).LineStyle = xlContinuous
                     objRange = Nothing
 
                     objSheet.Cells(3, 1).Value = "伝票日付"

@@ -98,7 +98,7 @@ Partial Public Class frmNpShiire
                                     xlWS.Cells(lngRow, 9).Value = "(伝票No" & dblDenNo & "計"
 
                                     '右寄せ
-                                    xlWS.Range(xlWS.Cells(lngRow, 11), xlWS.Cells(lngRow, 13)).HorizontalAlignment = -4152
+                                    xlWS.Range(xlWS.Cells(lngRow, 11), xlWS.Cells(lngRow, 13)).HorizontalAlignment = xlRight
                                     If dblSuu <> 0 Then
                                         xlWS.Cells(lngRow, 11).Value = "税"
                                         xlWS.Cells(lngRow, 12).Value = Format(dblSuu, "###,###")
@@ -203,7 +203,7 @@ Partial Public Class frmNpShiire
                         xlWS.Cells(lngRow, 9).Value = "(伝票No" & dblDenNo & "計"
 
                         '右寄せ
-                        xlWS.Range(xlWS.Cells(lngRow, 11), xlWS.Cells(lngRow, 13)).HorizontalAlignment = -4152
+                        xlWS.Range(xlWS.Cells(lngRow, 11), xlWS.Cells(lngRow, 13)).HorizontalAlignment = xlRight
                         If dblSuu <> 0 Then
                             xlWS.Cells(lngRow, 11).Value = "税"
                             xlWS.Cells(lngRow, 12).Value = Format(dblSuu, "###,###")
@@ -215,25 +215,25 @@ Partial Public Class frmNpShiire
                     End If
 
                     'セルの罫線を引く
-                    xlWS.Range(xlWS.Cells(lngRow, 1), xlWS.Cells(lngRow, 15)).Borders(8).LineStyle = 1
+                    xlWS.Range(xlWS.Cells(lngRow, 1), xlWS.Cells(lngRow, 15)).Borders(xlEdgeTop).LineStyle = xlContinuous
 
                     xlWS.Cells(lngRow, 9).Value = "(◆◇　合計　◇◆"
 
                     '右寄せ
-                    xlWS.Range(xlWS.Cells(lngRow, 11), xlWS.Cells(lngRow, 13)).HorizontalAlignment = -4152
+                    xlWS.Range(xlWS.Cells(lngRow, 11), xlWS.Cells(lngRow, 13)).HorizontalAlignment = xlRight
                     xlWS.Cells(lngRow, 11).Value = "税"
                     ' "###,###" shows a zero tax total as an empty cell.
                     xlWS.Cells(lngRow, 12).Value = Format(dblGKinKei, "###,###")
 
                     '右寄せ
-                    xlWS.Range(xlWS.Cells(lngRow, 13), xlWS.Cells(lngRow, 13)).HorizontalAlignment = -4152
+                    xlWS.Range(xlWS.Cells(lngRow, 13), xlWS.Cells(lngRow, 13)).HorizontalAlignment = xlRight
                     ' The grand total includes tax. For example, 50000 in amounts plus 4000 in tax
                     ' prints "54,000".
                     xlWS.Cells(lngRow, 13).Value = Format(dblGSuuAll + dblGKinKei, "###,##0")
                     xlWS.Cells(lngRow, 14).Value = ")"
 
                     '罫線
-                    xlWS.Range(xlWS.Cells(lngRow, 1), xlWS.Cells(lngRow, 15)).Borders(9).LineStyle = 1
+                    xlWS.Range(xlWS.Cells(lngRow, 1), xlWS.Cells(lngRow, 15)).Borders(xlEdgeBottom).LineStyle = xlContinuous
 
                     '*************************
                     '

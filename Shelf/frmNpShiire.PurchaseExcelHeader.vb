@@ -20,17 +20,16 @@ Partial Public Class frmNpShiire
                 .Cells(2, 1).Value = Today & "作成"
                 With .Range(.Cells(1, 4), .Cells(1, 8))
                     .MergeCells = True
-                    ' -4108 is Excel's xlCenter; the title is centred across the merged D1:H1.
-                    .HorizontalAlignment = -4108
+                    ' The title is centred across the merged D1:H1.
+                    .HorizontalAlignment = xlCenter
                     .Value = "仕入伝票モニタ"
                 End With
 
                 With .Range(.Cells(3, 1), .Cells(3, 15))
-                    .HorizontalAlignment = -4108
-                    ' Borders 8 and 9 are the top and bottom edges, and LineStyle 1 is a
-                    ' continuous line, so the caption row A3:O3 is ruled above and below.
-                    .Borders(8).LineStyle = 1
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    ' The caption row A3:O3 is ruled above and below.
+                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
                 .Cells(3, 1).Value = "伝票日付"
                 .Cells(3, 2).Value = "ｺｰﾄﾞ"

@@ -70,8 +70,7 @@ Partial Public Class frmNpShiire
                     MergeRange = XlsSheet.Range(XlsSheet.Cells(1, 3), XlsSheet.Cells(1, 4))
                     With MergeRange
                         .MergeCells = True
-                        ' -4108 is the Excel center alignment constant.
-                        .HorizontalAlignment = -4108
+                        .HorizontalAlignment = xlCenter
                     End With
 
                     MergeRange = Nothing
@@ -82,7 +81,7 @@ Partial Public Class frmNpShiire
                     MergeRange = XlsSheet.Range(XlsSheet.Cells(2, 1), XlsSheet.Cells(2, 3))
                     With MergeRange
                         .MergeCells = True
-                        .HorizontalAlignment = -4108
+                        .HorizontalAlignment = xlCenter
                     End With
                     MergeRange = Nothing
 
@@ -95,22 +94,21 @@ Partial Public Class frmNpShiire
                     MergeRange = XlsSheet.Range(XlsSheet.Cells(2, 4), XlsSheet.Cells(2, 6)) ' ***ADD 2003/09/21
                     With MergeRange
                         .MergeCells = True
-                        .HorizontalAlignment = -4108
+                        .HorizontalAlignment = xlCenter
                     End With
                     MergeRange = Nothing
 
                     MergeRange = XlsSheet.Range(XlsSheet.Cells(2, 1), XlsSheet.Cells(2, 6))
                     With MergeRange
-                        ' 8 and 9 are the top and bottom cell edges, so the heading row is framed
-                        ' above and below.
-                        .Borders(8).LineStyle = 1
-                        .Borders(9).LineStyle = 1
+                        ' The heading row is framed above and below.
+                        .Borders(xlEdgeTop).LineStyle = xlContinuous
+                        .Borders(xlEdgeBottom).LineStyle = xlContinuous
                     End With
                     MergeRange = Nothing
 
                     XlsSheet.Cells(2, 4).Value = "支払"
 
-                    XlsSheet.Range(XlsSheet.Cells(3, 2), XlsSheet.Cells(3, 6)).HorizontalAlignment = -4108
+                    XlsSheet.Range(XlsSheet.Cells(3, 2), XlsSheet.Cells(3, 6)).HorizontalAlignment = xlCenter
 
                     XlsSheet.Cells(3, 2).Value = "日報"
                     XlsSheet.Cells(3, 3).Value = "月報"
@@ -175,7 +173,7 @@ Partial Public Class frmNpShiire
 
                     MergeRange = XlsSheet.Range(XlsSheet.Cells(12, 1), XlsSheet.Cells(12, 6))
                     With MergeRange
-                        .Borders(8).LineStyle = 1
+                        .Borders(xlEdgeTop).LineStyle = xlContinuous
                     End With
                     MergeRange = Nothing
 
@@ -187,7 +185,7 @@ Partial Public Class frmNpShiire
 
                     MergeRange = XlsSheet.Range(XlsSheet.Cells(13, 1), XlsSheet.Cells(13, 6))
                     With MergeRange
-                        .Borders(9).LineStyle = 1
+                        .Borders(xlEdgeBottom).LineStyle = xlContinuous
                     End With
                     MergeRange = Nothing
 

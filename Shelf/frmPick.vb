@@ -474,14 +474,14 @@ Public Class frmPick
                 .Cells(1, 1).Value = cmbNen.Text & "年" & cmbMonth.Text & "月" & cmbDay.Text & "日"
                 With .Range(.Cells(1, 3), .Cells(1, 4))
                     .MergeCells = True
-                    .HorizontalAlignment = -4108    'xlCenter
+                    .HorizontalAlignment = xlCenter
                     .Value = "出荷指示書"
                 End With
                 .Cells(2, 1).Value = CType(Date.Today, String) & "作成"
 
                 With .Range(.Cells(3, 1), .Cells(3, 8))
-                    .HorizontalAlignment = -4108    'xlCenter
-                    .Borders(9).LineStyle = 1       'xlEdgeBottom
+                    .HorizontalAlignment = xlCenter
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous       'xlEdgeBottom
                 End With
 
                 .Cells(3, 1).Value = "出荷先ｺｰﾄﾞ"

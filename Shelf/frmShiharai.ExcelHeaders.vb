@@ -14,9 +14,7 @@ Partial Public Class frmShiharai
                 '表題
                 With .Range(.Cells(1, 2), .Cells(1, 4))
                     .MergeCells = True 'セル結合
-                    ' -4108 is Excel's xlCenter. The sheet is late-bound, so numeric values are
-                    ' used instead of the enum names.
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "支払一覧表"
                 End With
                 '締め2008/04/17
@@ -26,10 +24,9 @@ Partial Public Class frmShiharai
                 End With
 
                 With .Range(.Cells(2, 1), .Cells(2, 9))
-                    .HorizontalAlignment = -4108
-                    ' Borders(9) is the bottom edge and LineStyle 1 is a continuous line,
-                    ' underlining the headings in A–I.
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    ' The headings in A–I are underlined.
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
                 ' The nine headings fill columns A–I. harFormat sizes the same nine columns, so
                 ' keep both in step.

@@ -205,8 +205,8 @@ Partial Public Class frmShiharai
                                             gyo = gyo + 1
 
                                             With .Range(.Cells(gyo, 1), .Cells(gyo, 15))
-                                                .Borders(8).LineStyle = 1
-                                                .Borders(9).LineStyle = 1
+                                                .Borders(xlEdgeTop).LineStyle = xlContinuous
+                                                .Borders(xlEdgeBottom).LineStyle = xlContinuous
                                             End With
 
                                             .Cells(gyo, 6).Value = FZ50ArrayList.Item(CInt(range1)).FZ50140R

@@ -14,12 +14,11 @@ Partial Public Class frmShiharai
     Private Function harMeiHeader(ByVal wsName As Object, ByRef FS10ArrayList As ArrayList, ByVal i As Integer, ByVal lngKuri As Long) As Boolean
         Try
             With wsName
-                ' -4108 is Excel's centre alignment constant.
-                .Range(.Cells(1, 6), .Cells(1, 6)).HorizontalAlignment = -4108
+                .Range(.Cells(1, 6), .Cells(1, 6)).HorizontalAlignment = xlCenter
                 .Range(.Cells(1, 6), .Cells(1, 6)).Value = "支払台帳"
-                .Range(.Cells(1, 9), .Cells(1, 9)).HorizontalAlignment = -4108
+                .Range(.Cells(1, 9), .Cells(1, 9)).HorizontalAlignment = xlCenter
                 .Range(.Cells(1, 9), .Cells(1, 9)).Value = cmbNen.Text & "年" & cmbMonth.Text & "月" & shimeChar(cmbDay.Text) & "締"
-                .Range(.Cells(1, 15), .Cells(1, 15)).HorizontalAlignment = -4108
+                .Range(.Cells(1, 15), .Cells(1, 15)).HorizontalAlignment = xlCenter
                 Dim strKei As String = keiM(cmbMonth.Text)
                 .Range(.Cells(1, 15), .Cells(1, 15)).Value = "(期首より" & strKei & "ケ月)"
                 .Cells(1, 1).Value = System.DateTime.Today & "作成"
@@ -27,10 +26,10 @@ Partial Public Class frmShiharai
                 ' leading zeros.
                 .Cells(2, 1).NumberFormat = "@"
                 .Cells(2, 1).Value = FS10ArrayList(i).kaiCode & " " & FS10ArrayList(i).kaiName
-                .Range(.Cells(3, 1), .Cells(3, 14)).HorizontalAlignment = -4108
+                .Range(.Cells(3, 1), .Cells(3, 14)).HorizontalAlignment = xlCenter
                 ' Border 8 is the top edge and 9 the bottom edge; line style 1 is continuous.
-                .Range(.Cells(3, 1), .Cells(3, 15)).Borders(8).LineStyle = 1
-                .Range(.Cells(3, 1), .Cells(3, 15)).Borders(9).LineStyle = 1
+                .Range(.Cells(3, 1), .Cells(3, 15)).Borders(xlEdgeTop).LineStyle = xlContinuous
+                .Range(.Cells(3, 1), .Cells(3, 15)).Borders(xlEdgeBottom).LineStyle = xlContinuous
                 .Cells(3, 1).Value = "伝票日付"
                 .Cells(3, 2).Value = "伝票No"
                 .Cells(3, 3).Value = "行"

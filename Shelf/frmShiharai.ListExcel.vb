@@ -85,8 +85,8 @@ Partial Public Class frmShiharai
                                     ' written, and again after the loop on the last written row.
                                     If kensu = shimeData.Count - 1 Then
                                         With .Range(.Cells(rCnt, 1), .Cells(rCnt, 9))
-                                            .Borders(8).LineStyle = 1
-                                            .Borders(9).LineStyle = 1
+                                            .Borders(xlEdgeTop).LineStyle = xlContinuous
+                                            .Borders(xlEdgeBottom).LineStyle = xlContinuous
                                         End With
                                     End If
 
@@ -100,8 +100,8 @@ Partial Public Class frmShiharai
 
                             If rCnt > 1 Then
                                 With .Range(.Cells(rCnt, 1), .Cells(rCnt, 9))
-                                    .Borders(8).LineStyle = 1
-                                    .Borders(9).LineStyle = 1
+                                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                                 End With
                             End If
 

@@ -17,9 +17,8 @@ Partial Public Class frmShiharai
                 .Cells(1, 1).Value = DateTime.Today & "作成"
                 With .Range(.Cells(1, 3), .Cells(1, 4))
                     .MergeCells = True
-                    ' -4108 is Excel's xlCenter constant, which centres the title across the
-                    ' merged cells.
-                    .HorizontalAlignment = -4108
+                    ' The title is centred across the merged cells.
+                    .HorizontalAlignment = xlCenter
                     .Value = "支払予定表"
                 End With
 
@@ -30,9 +29,9 @@ Partial Public Class frmShiharai
                 ' This range covers columns 1 to 9, one per caption below, so adding a caption
                 ' also means widening this range.
                 With .Range(.Cells(2, 1), .Cells(2, 9))
-                    .HorizontalAlignment = -4108
-                    .Borders(8).LineStyle = 1 '上罫線
-                    .Borders(9).LineStyle = 1 '下罫線
+                    .HorizontalAlignment = xlCenter
+                    .Borders(xlEdgeTop).LineStyle = xlContinuous '上罫線
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous '下罫線
                 End With
 
                 .Cells(2, 1).Value = "コード"

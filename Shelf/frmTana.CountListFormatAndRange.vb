@@ -34,13 +34,11 @@ Partial Public Class frmTana
                 .Cells(1, 1).Value = cmbNen.Text & "年" & cmbMonth.Text & "月度分"
                 With .Range(.Cells(1, 3), .Cells(1, 5))
                     .MergeCells = True
-                    ' -4108 is Excel's centre alignment. wsName is late-bound, so the numeric
-                    ' value is used.
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "棚卸差異一覧表"
                 End With
                 With .Range(.Cells(1, 6), .Cells(1, 6))
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "【" & sortKeyName() & "】"
                 End With
                 With .Range(.Cells(1, 8), .Cells(1, 8))
@@ -50,11 +48,10 @@ Partial Public Class frmTana
                 .Cells(2, 1).Value = Date.Today & "作成"
 
                 With .Range(.Cells(3, 1), .Cells(3, 11))
-                    .HorizontalAlignment = -4108
-                    ' Borders 8 and 9 are the top and bottom edges, and LineStyle 1 is a
-                    ' continuous line, so the row 3 headings get a rule above and below.
-                    .Borders(8).LineStyle = 1
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    ' The row 3 headings get a rule above and below.
+                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
 
                 .Cells(3, 1).Value = "コード"

@@ -93,7 +93,7 @@ Partial Public Class frmTana
 										ElseIf MidasiFZ60020R <> FZ60ArrayList(ix).FZ60040R Then 
 											
 											'---- 2005.02.04 ----
-											.Rows(maisu + 1).PageBreak = -4135 'xlPageBreakManual
+											.Rows(maisu + 1).PageBreak = xlPageBreakManual
 											'--------------------
 											
 											MidasiFZ60020R = FZ60ArrayList(ix).FZ60040R

@@ -29,14 +29,12 @@ Partial Public Class frmTana
                 .Cells(1, 1).Value = cmbNen.Text + "年" + cmbMonth.Text + "月度分"
                 With .Range(.Cells(1, 3), .Cells(1, 4))
                     .MergeCells = True
-                    ' -4108 is Excel's xlCenter constant. wsName is untyped and bound late, so the
-                    ' numeric value is used instead of the named constant.
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "棚卸記入表"
                 End With
 
                 With .Range(.Cells(1, 7), .Cells(1, 7))
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "【" + sortKeyName() + "】"
                 End With
 
@@ -46,11 +44,10 @@ Partial Public Class frmTana
 
                 ' Columns 1 to 9 match the nine widths set in 棚卸記入表sheetFormat.
                 With .Range(.Cells(3, 1), .Cells(3, 9))
-                    .HorizontalAlignment = -4108
-                    ' Borders 8 and 9 are the top and bottom edges, and LineStyle 1 is a
-                    ' continuous line, so the title row gets a rule above and below.
-                    .Borders(8).LineStyle = 1
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    ' The title row gets a rule above and below.
+                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
 
                 .Cells(3, 1).Value = "コード"

@@ -146,14 +146,12 @@ Partial Public Class frmTegPRT
 						'UPGRADE_WARNING: オブジェクト gLine の既定のプロパティが新しいプロパティに解決されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。
 						gLine = gLine + 1
 						'UPGRADE_WARNING: オブジェクト gLine の既定のプロパティが新しいプロパティに解決されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。
-						xlSheet.Range(xlSheet.Cells(gLine, 1), xlSheet.Cells(gLine, 2)).HorizontalAlignment = -4108
+						xlSheet.Range(xlSheet.Cells(gLine, 1), xlSheet.Cells(gLine, 2)).HorizontalAlignment = xlCenter
 						'UPGRADE_WARNING: オブジェクト xlSheet.Range().Borders().LineStyle の既定のプロパティは解決されませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。
 						With xlSheet.Range(xlSheet.Cells(gLine, 1), xlSheet.Cells(gLine, 8))
-							' Excel border indexes 8 and 9 are the top and bottom edges, and
-							' LineStyle 1 is a continuous line. This frames the grand-total row
-							' across columns 1–8.
-							.Borders(8).LineStyle = 1
-							.Borders(9).LineStyle = 1
+							' This frames the grand-total row across columns 1–8.
+							.Borders(xlEdgeTop).LineStyle = xlContinuous
+							.Borders(xlEdgeBottom).LineStyle = xlContinuous
 						End With
 						
 						'UPGRADE_WARNING: オブジェクト gLine の既定のプロパティが新しいプロパティに解決されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。
@@ -254,13 +252,13 @@ Partial Public Class frmTegPRT
 						'UPGRADE_WARNING: オブジェクト gLine の既定のプロパティが新しいプロパティに解決されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。
 						gLine = gLine + 1
 						'UPGRADE_WARNING: オブジェクト gLine の既定のプロパティが新しいプロパティに解決されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。
-						xlSheet.Range(xlSheet.Cells(gLine, 1), xlSheet.Cells(gLine, 2)).HorizontalAlignment = -4108
+						xlSheet.Range(xlSheet.Cells(gLine, 1), xlSheet.Cells(gLine, 2)).HorizontalAlignment = xlCenter
 						'UPGRADE_WARNING: オブジェクト xlSheet.Range().Borders().LineStyle の既定のプロパティは解決されませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。
 						With xlSheet.Range(xlSheet.Cells(gLine, 1), xlSheet.Cells(gLine, 8))
 							' Same top and bottom framing of the grand-total row as in the
 							' due-date layout.
-							.Borders(8).LineStyle = 1
-							.Borders(9).LineStyle = 1
+							.Borders(xlEdgeTop).LineStyle = xlContinuous
+							.Borders(xlEdgeBottom).LineStyle = xlContinuous
 						End With
 						
 						'UPGRADE_WARNING: オブジェクト gLine の既定のプロパティが新しいプロパティに解決されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm'をクリックしてください。

@@ -46,17 +46,16 @@ Partial Public Class frmTegPRT
 				End If
 				With .Range(.Cells(1, 4), .Cells(1, 4))
 					.MergeCells = True
-					' -4108 is Excel's xlCenter; Borders(9) is the bottom edge and LineStyle 1 a
-					' continuous line, underlining the header row A2:H2.
-					.HorizontalAlignment = -4108
+					' The header row A2:H2 is centred and underlined.
+					.HorizontalAlignment = xlCenter
 					.Value = "期日別" & mHead & "手形一覧表"
 				End With
 				' The date text follows the current culture's format.
 				.Cells(1, 1).Value = Today & "作成"
 				With .Range(.Cells(2, 1), .Cells(2, 8))
-					.HorizontalAlignment = -4108
-					With .Borders(9)
-						.LineStyle = 1
+					.HorizontalAlignment = xlCenter
+					With .Borders(xlEdgeBottom)
+						.LineStyle = xlContinuous
 					End With
 				End With
 				.Cells(2, 1).Value = "手形期日"

@@ -23,24 +23,22 @@ Partial Public Class frmTegPRT
             End If
 
             ' Option Strict Off lets wsName, typed Object, call Excel's Range and Cells
-            ' late-bound. The title is merged across columns 3 to 5 and centred (-4108 is Excel's
-            ' centre alignment).
+            ' late-bound. The title is merged across columns 3 to 5 and centred.
             With wsName.Range(wsName.Cells(1, 3), wsName.Cells(1, 5))
                 .MergeCells = True
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = xlCenter
                 .Value = "取引先別" & strName & "手形一覧表"
             End With
 
-            ' -4131 is Excel's left alignment. The date takes the current culture's short date
-            ' format.
-            wsName.Range(wsName.Cells(1, 1), wsName.Cells(1, 1)).HorizontalAlignment = -4131
+            ' The date takes the current culture's short date format.
+            wsName.Range(wsName.Cells(1, 1), wsName.Cells(1, 1)).HorizontalAlignment = xlLeft
             wsName.Cells(1, 1).Value = Date.Today & "作成"
 
             ' Headings in row 2 get a continuous bottom border (edge 9, line style 1), which
             ' separates them from the data.
             With wsName.Range(wsName.Cells(2, 1), wsName.Cells(2, 8))
-                .HorizontalAlignment = -4108
-                .Borders(9).LineStyle = 1
+                .HorizontalAlignment = xlCenter
+                .Borders(xlEdgeBottom).LineStyle = xlContinuous
             End With
 
             ' These headings are in customer-first order whatever opDay says, so data rows are
@@ -80,13 +78,13 @@ Partial Public Class frmTegPRT
             ' written.
             If opDay.Checked Then                                                           '手形期日別
 
-                wsName.Range(wsName.Cells(lineCnt, 4), wsName.Cells(lineCnt, 4)).HorizontalAlignment = -4131
+                wsName.Range(wsName.Cells(lineCnt, 4), wsName.Cells(lineCnt, 4)).HorizontalAlignment = xlLeft
                 ' In due-date order the label carries the key, so strName "X" gives "(X".
                 wsName.Cells(lineCnt, 4).value = "(" & strName                                          'キー処理
 
             Else                                                                            '取引先別
 
-                wsName.Range(wsName.Cells(lineCnt, 1), wsName.Cells(lineCnt, 1)).HorizontalAlignment = -4131
+                wsName.Range(wsName.Cells(lineCnt, 1), wsName.Cells(lineCnt, 1)).HorizontalAlignment = xlLeft
                 wsName.Cells(lineCnt, 1).value = "(□  取引先計  □"                                     'キー処理
             End If
 

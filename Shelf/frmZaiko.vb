@@ -1130,8 +1130,8 @@ Public Class frmZaiko
                                 End If
 
                                 With .Range(.Cells(intLine + 1, 1), .Cells(intLine + 1, totalCol))
-                                    .Borders(8).LineStyle = 1
-                                    .Borders(9).LineStyle = 1
+                                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                                 End With
 
                                 '----------
@@ -1234,14 +1234,14 @@ Public Class frmZaiko
                 .Cells(1, 1).Value = cmbNen.Text & "年" & cmbMonth.Text & "月度分"
                 With .Range(.Cells(1, 3), .Cells(1, 4))
                     .MergeCells = True
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "在庫月報"
 
                 End With
 
                 With .Range(.Cells(1, 5), .Cells(1, 5))
 
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "【" & sortName() & "】"
 
                 End With
@@ -1261,9 +1261,9 @@ Public Class frmZaiko
                 End If
 
                 With .Range(.Cells(3, 1), .Cells(3, zaiTotalCol)) 'ヘッダー部
-                    .HorizontalAlignment = -4108
-                    .Borders(8).LineStyle = 1
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
                 .Cells(3, 1).Value = "コード"
                 .Cells(3, 2).Value = "商品名"

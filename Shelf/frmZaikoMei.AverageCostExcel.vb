@@ -249,8 +249,8 @@ Partial Public Class frmZaikoMei
                             recCnt = recCnt + 1
 
                             With xlSheet.Range(xlSheet.Cells(recCnt, 1), xlSheet.Cells(recCnt, 12))
-                                .Borders(8).LineStyle = 1
-                                .Borders(9).LineStyle = 1
+                                .Borders(xlEdgeTop).LineStyle = xlContinuous
+                                .Borders(xlEdgeBottom).LineStyle = xlContinuous
                             End With
 
                             ' The valuation price is the last cost in wrkArray. The stock value is

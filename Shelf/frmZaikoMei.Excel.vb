@@ -247,13 +247,12 @@ Partial Public Class frmZaikoMei
 
                                         Next
 
-                                        ' Borders 8 and 9 are the top and bottom edges,
-                                        ' closing off the detail rows above the carry-forward
-                                        ' line.
+                                        ' The top and bottom edges close off the detail rows
+                                        ' above the carry-forward line.
                                         excelDate += 1
                                         decRange = preObj.Range(preObj.Cells(excelDate, 1), preObj.Cells(excelDate, 8))
-                                        decRange.Borders(8).LineStyle = 1
-                                        decRange.Borders(9).LineStyle = 1
+                                        decRange.Borders(xlEdgeTop).LineStyle = xlContinuous
+                                        decRange.Borders(xlEdgeBottom).LineStyle = xlContinuous
                                         decRange = Nothing
 
                                         '次月繰越金額・在庫金額取得 FZ50

@@ -21,16 +21,15 @@ Partial Public Class frmZaikoMei
                 'ヘッダー部の作成
                 .Cells(1, 1).Value = DateTime.Today & "作成"
                 With .Range(.Cells(1, 4), .Cells(1, 4))
-                    ' -4108 is Excel's xlCenter alignment constant.
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value() = "入出庫台帳"
                 End With
                 With .Range(.Cells(1, 6), .Cells(1, 6))
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value() = cmbNen.Text & "年" & cmbMonth.Text & "月度分"
                 End With
                 With .Range(.Cells(1, 8), .Cells(1, 8))
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value() = "(期首より" & keiM(cmbMonth.Text) & "ケ月)"
                 End With
                 With .Range(.Cells(2, 1), .Cells(2, 1))
@@ -45,11 +44,10 @@ Partial Public Class frmZaikoMei
                 End With
                 '開始行及び列を指定
                 With .Range(.Cells(3, 1), .Cells(3, 8))
-                    .HorizontalAlignment = -4108
-                    ' Borders 8 and 9 are the top and bottom edges, so the title row gets a line
-                    ' above and below.
-                    .Borders(8).LineStyle = 1
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    ' The title row gets a line above and below.
+                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
                 .Cells(3, 1).Value = "伝票日付"
                 .Cells(3, 2).Value = "伝票No"

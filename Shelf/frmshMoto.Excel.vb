@@ -270,8 +270,8 @@ Partial Public Class frmshMoto
 														k = k + 1
 
 														With .Range(.Cells(k, 1), .Cells(k, 15))
-															.Borders(8).LineStyle = 1
-															.Borders(9).LineStyle = 1
+															.Borders(xlEdgeTop).LineStyle = xlContinuous
+															.Borders(xlEdgeBottom).LineStyle = xlContinuous
 														End With
 
 														.Cells(k, 6).Value = FZ50ArrayList(CInt(j)).FZ50140R
@@ -289,7 +289,7 @@ Partial Public Class frmshMoto
 														' empty trailing page.
 														If j < FZ50ArrayList.Count - 1 Then
 
-															.Rows(k).PageBreak = -4135
+															.Rows(k).PageBreak = xlPageBreakManual
 
 														End If
 

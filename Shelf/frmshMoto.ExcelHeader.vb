@@ -15,17 +15,16 @@ Partial Public Class frmshMoto
         Try
             With wsName
                 With .Range(.Cells(1, 6), .Cells(1, 6))
-                    ' -4108 is Excel's xlCenter; the period and month-count cells below use the
-                    ' same value.
-                    .HorizontalAlignment = -4108
+                    ' The period and month-count cells below are centred too.
+                    .HorizontalAlignment = xlCenter
                     .Value = "仕入先元帳"
                 End With
                 With .Range(.Cells(1, 9), .Cells(1, 9))
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = cmbNen.Text + "年" + cmbMonth.Text + "月度"
                 End With
                 With .Range(.Cells(1, 13), .Cells(1, 13))
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     Dim strM As String = CStr(keiM(cmbMonth.Text))
                     .Value = "(期首より" + strM + "ケ月)"
                 End With
@@ -40,13 +39,12 @@ Partial Public Class frmshMoto
                                              FS10ArrayList(i).kaiName
 
                 With .Range(.Cells(3, 1), .Cells(3, 14))
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                 End With
                 With .Range(.Cells(3, 1), .Cells(3, 15))
-                    ' Borders 8 and 9 are the top and bottom edges; style 1 draws a continuous
-                    ' line over columns 1 to 15.
-                    .Borders(8).LineStyle = 1
-                    .Borders(9).LineStyle = 1
+                    ' The top and bottom edges run over columns 1 to 15.
+                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
                 .Cells(3, 1).Value = "伝票日付"
                 .Cells(3, 2).Value = "伝票No"

@@ -146,8 +146,8 @@ Partial Public Class frmshSyohin
                         ' 9).
                         If no = FS30ArrayList.Count - 1 Then
                             With xlsSheet.Range(xlsSheet.Cells(xlsrow, 1), xlsSheet.Cells(xlsrow, 8))
-                                .Borders(8).LineStyle = 1
-                                .Borders(9).LineStyle = 1
+                                .Borders(xlEdgeTop).LineStyle = xlContinuous
+                                .Borders(xlEdgeBottom).LineStyle = xlContinuous
                             End With
                         End If
 

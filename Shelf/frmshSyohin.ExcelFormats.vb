@@ -52,18 +52,17 @@ Partial Public Class frmshSyohin
 
             With wsName.Range(wsName.Cells(1, 3), wsName.Cells(1, 5))
                 .MergeCells = True
-                ' -4108 is Excel's xlCenter.
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = xlCenter
                 .Value = "商品仕入管理表"
             End With
 
             With wsName.Range(wsName.Cells(1, 6), wsName.Cells(1, 6))
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = xlCenter
                 .Value = cmbNen.Text & "年" & cmbMonth.Text & "月度"
             End With
 
             With wsName.Range(wsName.Cells(1, 8), wsName.Cells(1, 8))
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = xlCenter
                 .Value = "(期首より" & keiM(cmbMonth.Text) & "ケ月)"
             End With
 
@@ -71,13 +70,13 @@ Partial Public Class frmshSyohin
             ' keep that order.
             With wsName.Range(wsName.Cells(2, 3), wsName.Cells(2, 4))
                 .MergeCells = True
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = xlCenter
                 .Value = "月間"
             End With
 
             With wsName.Range(wsName.Cells(2, 5), wsName.Cells(2, 6))
                 .MergeCells = True
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = xlCenter
                 .Value = "累計"
             End With
 
@@ -87,10 +86,10 @@ Partial Public Class frmshSyohin
 
 
             With wsName.Range(wsName.Cells(3, 1), wsName.Cells(3, 8))
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = xlCenter
                 ' Border 9 is the bottom edge and line style 1 is continuous, which underlines the
                 ' header row.
-                .Borders(9).LineStyle = 1
+                .Borders(xlEdgeBottom).LineStyle = xlContinuous
             End With
 
             wsName.Cells(3, 1).Value = "コード"

@@ -46,10 +46,9 @@ Partial Public Class frmshSyohin
                 .Range(.Cells(2, 5), .Cells(2, 6)).Value = "累計"
 
                 .Range(.Cells(3, 1), .Cells(3, 6)).HorizontalAlignment = excel.Constants.xlHAlignCenter
-                ' Borders(8) and Borders(9) are the top and bottom edges; LineStyle 1 is a
-                ' continuous line across columns 1 to 9.
-                .Range(.Cells(3, 1), .Cells(3, 9)).Borders(8).LineStyle = 1
-                .Range(.Cells(3, 1), .Cells(3, 9)).Borders(9).LineStyle = 1
+                ' The top and bottom edges run across columns 1 to 9.
+                .Range(.Cells(3, 1), .Cells(3, 9)).Borders(xlEdgeTop).LineStyle = xlContinuous
+                .Range(.Cells(3, 1), .Cells(3, 9)).Borders(xlEdgeBottom).LineStyle = xlContinuous
 
                 .Cells(3, 1).Value = "コード"
                 ' Column 2 is captioned as item name on page 1 of shSyPage (rows are products),
