@@ -599,21 +599,21 @@ Public Class frmKaikake
         Dim lngRtn As Integer = 0
         Dim lngXLRow As Long = 0
         Dim lngZan As Long = 0
-        Dim sheetName As Object = New Object
+        Dim xlApp As Object = New Object
 
         Try
             Cursor.Current = Cursors.WaitCursor
 
             'excel生成
-            sheetName = CreateObject("Excel.Application") '定型
-            With sheetName
+            xlApp = CreateObject("Excel.Application") '定型
+            With xlApp
                 .Workbooks.Add()
                 With .Worksheets("Sheet1")
                     .Select() '使用するシートを選択
 
-                    If kaiFormat(sheetName.Worksheets("Sheet1")) = False Then
+                    If kaiFormat(xlApp.Worksheets("Sheet1")) = False Then
                         Call errProc("frmKaikake-seiExcel", "ｼｰﾄ定義に失敗しました。")
-                    ElseIf kaiHeader(sheetName.Worksheets("Sheet1")) = False Then
+                    ElseIf kaiHeader(xlApp.Worksheets("Sheet1")) = False Then
                         Call errProc("frmKaikake-seiExcel", "見出し作成に失敗しました。")
                     Else
 
@@ -686,7 +686,7 @@ Public Class frmKaikake
 
                         Next lngRtn
 
-                        If printSetup(sheetName.Worksheets("Sheet1"), "$1:$2", 0, 0) = False Then
+                        If printSetup(xlApp.Worksheets("Sheet1"), "$1:$2", 0, 0) = False Then
                             Call errProc("frmKaikake-seiExcel", "ﾍﾟｰｼﾞ設定に失敗しました。")
                         End If
 
@@ -708,8 +708,8 @@ Public Class frmKaikake
 
             ' Only this program's reference to Excel is released here. The application was made
             ' visible and stays open for the user.
-            If System.Runtime.InteropServices.Marshal.IsComObject(sheetName) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(sheetName)
-            sheetName = Nothing
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            xlApp = Nothing
             GC.Collect()
 
         End Try

@@ -979,7 +979,7 @@ Public Class frmZaiko
         ' to the sheet.
         Dim blnRtn As Boolean
         Dim zaikoExcelArray As New ArrayList()
-        Dim wsName As Object = New Object()
+        Dim xlApp As Object = New Object()
         Dim intLine As Long = 0
         Dim intIdx As Integer = 0
         Dim zaikosu As Single = 0
@@ -1007,13 +1007,13 @@ Public Class frmZaiko
             ' the Else branch, and Excel is not started.
             If blndate = Nothing Then
                 Cursor.Current = System.Windows.Forms.Cursors.WaitCursor  'マウスカーソルをビジー状態にする
-                wsName = CreateObject("Excel.Application")
-                With wsName
+                xlApp = CreateObject("Excel.Application")
+                With xlApp
                     .Workbooks.Add()
                     With .Worksheets("Sheet1")
                         .Select()
 
-                        If Not sheetDefine(wsName.Worksheets("Sheet1"), blnRtn) Then
+                        If Not sheetDefine(xlApp.Worksheets("Sheet1"), blnRtn) Then
                             Call errProc("frmZaiko-zaikoExcel", "ｼｰﾄの定義に失敗しました。")
 
                         Else
@@ -1021,7 +1021,7 @@ Public Class frmZaiko
                             '見出し作成
                             '----------------
 
-                            If Not hedFunc(wsName.Worksheets("Sheet1"), blnRtn) Then
+                            If Not hedFunc(xlApp.Worksheets("Sheet1"), blnRtn) Then
 
                                 Call errProc("frmZaiko-zaikoExcel", "見出し作成に失敗しました。")
 
@@ -1137,7 +1137,7 @@ Public Class frmZaiko
                                 '----------
                                 ' (ページ設定の実行) 
                                 '----------
-                                If Not printSetup(wsName.Worksheets("Sheet1"), "$1:$3", 0, 0) Then
+                                If Not printSetup(xlApp.Worksheets("Sheet1"), "$1:$3", 0, 0) Then
                                     Call errProc("clsfrmZaiko-zaikoPrt", "ﾍﾟｰｼﾞ設定に失敗しました。")
 
                                 End If
@@ -1173,14 +1173,14 @@ Public Class frmZaiko
 
         Finally
 
-            ' wsName starts as a plain Object, so the IsComObject test skips the release when
+            ' xlApp starts as a plain Object, so the IsComObject test skips the release when
             ' Excel was never started. Only the Application reference is released here; the
             ' wrappers from the late-bound Workbooks, Worksheets and Cells calls are left to
             ' GC.Collect.
-            If wsName IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(wsName) Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(wsName)
+            If xlApp IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             End If
-            wsName = Nothing
+            xlApp = Nothing
             System.GC.Collect()
         End Try
     End Function
