@@ -22,12 +22,11 @@ Partial Public Class frmShiharai
         Dim zeT As Long
         Dim bRet As Boolean
 
-        Dim sheets, myBooks, myBook, xlapp As Object
+        Dim sheets, xlapp As Object
 
-        ' These placeholders are not COM objects, so if Excel is never started the Finally block
+        ' This placeholder is not a COM object, so if Excel is never started the Finally block
         ' skips ReleaseComObject.
         xlapp = New Object
-        myBook = New Object
         r = 0
         range1 = 0
         gyo = 1
@@ -48,10 +47,8 @@ Partial Public Class frmShiharai
                 ' back on before Excel is shown.
                 xlapp.Application.DisplayAlerts = False
 
-                ' myBooks is the Application itself, so Workbooks and Worksheets refer to the
-                ' active workbook.
-                myBooks = xlapp
-                myBooks.Workbooks.Add()
+                ' Workbooks and Worksheets of the Application refer to the active workbook.
+                xlapp.Workbooks.Add()
 
                 For r = 0 To FS10ArrayList.Count - 1
                     ' har_header.Items is indexed in parallel with FS10ArrayList, so both must
@@ -65,10 +62,10 @@ Partial Public Class frmShiharai
                             If (myOOPage = 0) Then
                                 ' Excel rejects duplicate or invalid sheet names with an error,
                                 ' which the Catch rethrows.
-                                myBooks.Worksheets(1).Name = FS10ArrayList.Item(r).kaiName
+                                xlapp.Worksheets(1).Name = FS10ArrayList.Item(r).kaiName
                             Else
-                                myBooks.Worksheets.Add(after:=myBooks.Worksheets(myOOPage))
-                                myBooks.ActiveSheet.Name = FS10ArrayList.Item(r).kaiName
+                                xlapp.Worksheets.Add(after:=xlapp.Worksheets(myOOPage))
+                                xlapp.ActiveSheet.Name = FS10ArrayList.Item(r).kaiName
                             End If
 
                             If harMeiFormat(xlapp.WorkSheets(myOOPage + 1)) = False Then
@@ -83,7 +80,7 @@ Partial Public Class frmShiharai
                                 '最新の前月残高を設定
                                 zeT = FS10ArrayList.Item(r).kaizZan
 
-                                With myBooks.WorkSheets(myOOPage + 1)
+                                With xlapp.WorkSheets(myOOPage + 1)
                                     'データ数分実行
                                     For range1 = 0 To FZ50ArrayList.Count - 1
                                         ' The last FZ50ArrayList entry is a total row. It is
@@ -235,9 +232,6 @@ Partial Public Class frmShiharai
                     Call barDisp("支払台帳", r, FS10ArrayList.Count)
                 Next r
 
-                ' This clears only the alias. xlapp still holds the Application.
-                myBooks = Nothing
-
                 ' Delete the leftover default sheets. Any sheet whose name starts with "Sheet" is
                 ' removed, including an account sheet named that way, but the last sheet is kept.
                 For Each sheets In xlapp.Worksheets
@@ -269,7 +263,7 @@ Partial Public Class frmShiharai
 
         Finally
             ' Only the reference is released. The visible Excel instance stays open for the user,
-            ' and GC.Collect finalizes the remaining COM wrappers such as myBooks and sheets.
+            ' and GC.Collect finalizes the remaining COM wrappers such as sheets.
             If Not xlapp Is Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(xlapp) Then
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(xlapp)
             End If
