@@ -262,7 +262,6 @@ Partial Public Class frmNpShiire
 
         Catch ex As Exception
             ' Rethrowing keeps the original stack trace, and the Finally still releases Excel.
-            xlWS = Nothing
             If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then
                 xlApp.DisplayAlerts = False
                 xlApp.Quit()

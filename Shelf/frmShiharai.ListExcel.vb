@@ -81,15 +81,6 @@ Partial Public Class frmShiharai
 
                                     .Cells(rCnt, 9).Value = shimeData(kensu).kaiYaku
 
-                                    ' The top and bottom borders are drawn when the last entry is
-                                    ' written, and again after the loop on the last written row.
-                                    If kensu = shimeData.Count - 1 Then
-                                        With .Range(.Cells(rCnt, 1), .Cells(rCnt, 9))
-                                            .Borders(xlEdgeTop).LineStyle = xlContinuous
-                                            .Borders(xlEdgeBottom).LineStyle = xlContinuous
-                                        End With
-                                    End If
-
                                 End If
 
                                 ' Progress advances for skipped entries too, so the bar still
@@ -98,6 +89,8 @@ Partial Public Class frmShiharai
 
                             Next
 
+                            ' The last written row gets top and bottom borders, also when the
+                            ' last entries were skipped.
                             If rCnt > 1 Then
                                 With .Range(.Cells(rCnt, 1), .Cells(rCnt, 9))
                                     .Borders(xlEdgeTop).LineStyle = xlContinuous
