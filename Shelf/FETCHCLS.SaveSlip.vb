@@ -217,11 +217,11 @@ Partial Public Class FETCHCLS
                             strSQL = strSQL & "'" & SqlText(Trim(frmInpDen.shiPage.Controls("shiSyCode" & CStr(i)).Text)) & "',"
                             strSQL = strSQL & "'" & ary(rtnVal).FS30020R & "',"
 
-                            '現場で「(」と「)」を入力するようになった為、SQL文でエラーが出るようになった。
-                            '下記で「"」と「'」をスペースに置換、半角の「(」と「)」を×１にする。'11.08.02 add
-                            strSQL = strSQL & "'" & COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.shiPage.Controls("shiSyName" & CStr(i)).Text)) & "',"
-                            strSQL = strSQL & "'" & COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.shiPage.Controls("shiKikaku" & CStr(i)).Text)) & "',"
-                            strSQL = strSQL & "'" & COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.shiPage.Controls("shiTan" & CStr(i)).Text)) & "',"
+                            ' Typed text has its single quotes doubled by SqlText, so a quote stays
+                            ' inside the SQL literal.
+                            strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.shiPage.Controls("shiSyName" & CStr(i)).Text))) & "',"
+                            strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.shiPage.Controls("shiKikaku" & CStr(i)).Text))) & "',"
+                            strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.shiPage.Controls("shiTan" & CStr(i)).Text))) & "',"
                             strSQL = strSQL & "'" & ary(rtnVal).FS30110R & "',"
                             ' When FC00320Z is "0", the quantity is stored as a whole number
                             ' through CLng, which rounds halves to even, e.g. 2.5 gives 2.
@@ -235,7 +235,7 @@ Partial Public Class FETCHCLS
                             strSQL = strSQL & CLng(frmInpDen.shiPage.Controls("shiKin" & CStr(i)).Text) & ","
                             strSQL = strSQL & zeroVal & ","
                             strSQL = strSQL & zeroVal & ","
-                            strSQL = strSQL & "'" & COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.shiPage.Controls("shiBikoh").Text)) & "',"
+                            strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.shiPage.Controls("shiBikoh").Text))) & "',"
                             strSQL = strSQL & "'  ',"
                             strSQL = strSQL & "'" & COMMONMDL.shimeInt(frmInpDen.txtTrShime.Text) & "',"
                             strSQL = strSQL & "'0'," '※０を更新のために使用。
@@ -396,9 +396,9 @@ Partial Public Class FETCHCLS
                         strSQL = strSQL & "'000',"
                         strSQL = strSQL & "'000',"
                         strSQL = strSQL & "'000',"
-                        strSQL = strSQL & "'" & COMMONMDL.spaceSet(COMMONMDL.cvInpData(TgNo)) & "',"
+                        strSQL = strSQL & "'" & SqlText(COMMONMDL.spaceSet(COMMONMDL.cvInpData(TgNo))) & "',"
                         strSQL = strSQL & "'000',"
-                        strSQL = strSQL & "'" & COMMONMDL.setChar(COMMONMDL.cvInpData(TgBkName)) & "',"
+                        strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(COMMONMDL.cvInpData(TgBkName))) & "',"
                         strSQL = strSQL & "'  ',"
                         strSQL = strSQL & "'  ',"
                         strSQL = strSQL & "'0',"
@@ -407,8 +407,8 @@ Partial Public Class FETCHCLS
                         strSQL = strSQL & CLng(frmInpDen.harPage.Controls("harKin" & CStr(i)).Text) & "," '金額
                         strSQL = strSQL & zeroVal & ","
                         strSQL = strSQL & zeroVal & ","
-                        strSQL = strSQL & "'" & COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.harPage.Controls("harBikoh" & CStr(i)).Text)) & "',"
-                        strSQL = strSQL & "'" & COMMONMDL.setChar(TgDate) & "',"
+                        strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.harPage.Controls("harBikoh" & CStr(i)).Text))) & "',"
+                        strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(TgDate)) & "',"
                         strSQL = strSQL & "'" & COMMONMDL.shimeInt(frmInpDen.txtTrShime.Text) & "',"
                         strSQL = strSQL & "'0'," '※０を更新のために使用。
                         strSQL = strSQL & "'" & Date.Today & "');"
@@ -509,9 +509,9 @@ Partial Public Class FETCHCLS
                             strSQL = strSQL & "'" & ary(rtnVal).FS30020R & "',"
                             ' Name, spec and unit come from the ledger row rather than from the
                             ' form, and the price and amount columns are written as zero.
-                            strSQL = strSQL & "'" & COMMONMDL.setChar(COMMONMDL.cvInpData(ary(rtnVal).FS30030R)) & "',"
-                            strSQL = strSQL & "'" & COMMONMDL.setChar(ary(rtnVal).FS30050R) & "',"
-                            strSQL = strSQL & "'" & COMMONMDL.setChar(ary(rtnVal).FS30060R) & "',"
+                            strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(COMMONMDL.cvInpData(ary(rtnVal).FS30030R))) & "',"
+                            strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(ary(rtnVal).FS30050R)) & "',"
+                            strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(ary(rtnVal).FS30060R)) & "',"
                             strSQL = strSQL & "' ',"
                             If COMMONMDL.FC00320Z = "0" Then
                                 strSQL = strSQL & COMMONMDL.zeroSet(CLng(frmInpDen.syuPage.Controls("syuSu" & CStr(i)).Text)) & ","
@@ -522,7 +522,7 @@ Partial Public Class FETCHCLS
                             strSQL = strSQL & zeroVal & ","
                             strSQL = strSQL & zeroVal & ","
                             strSQL = strSQL & zeroVal & ","
-                            strSQL = strSQL & "'" & COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.syuPage.Controls("syuBikoh" & CStr(i)).Text)) & "',"
+                            strSQL = strSQL & "'" & SqlText(COMMONMDL.setChar(COMMONMDL.cvInpData(frmInpDen.syuPage.Controls("syuBikoh" & CStr(i)).Text))) & "',"
                             strSQL = strSQL & "'  ',"
                             strSQL = strSQL & "' ',"
                             strSQL = strSQL & "'0'," '※０を更新のための使用。

@@ -244,7 +244,7 @@ Public Class frmMT00
                 FC00upd &= "FC00160 = ' ',"
                 FC00upd &= "FC00170 = ' ',"
                 FC00upd &= "FC00180 = '" & zeiKub() & "',"
-                FC00upd &= "FC00190 = " & zei.Text & ","
+                FC00upd &= "FC00190 = " & CSng(zei.Text) & ","
                 FC00upd &= "FC00200 = '" & zeihasuKub() & "',"
                 FC00upd &= "FC00210 = '" & spaceSet(dateWork(0)) & "',"
                 ' CSng throws on empty or non-numeric text. The outer Catch then reports the error

@@ -1063,19 +1063,19 @@ Public Class frmMT30
             sqlString &= "FS30070,FS30080,FS30090,FS30100,FS30110,FS30120,FS30130) values ("
             sqlString &= "'" & Replace(Trim(sycode.Text), "'", "''") & "',"
             sqlString &= "'" & Trim(Strings.Left(cmbbuncode.Text, 3)) & "',"
-            sqlString &= "'" & spaceSet(cvInpData(syname.Text)) & "',"
+            sqlString &= "'" & Replace(spaceSet(cvInpData(syname.Text)), "'", "''") & "',"
             ' The reading is stored in katakana because kanalistDisp filters with katakana bounds.
             ' A reading typed in hiragana would otherwise fall outside every range.
-            sqlString &= "'" & spaceSet(StrConv(cvInpData(furigana.Text), VbStrConv.Katakana)) & "',"
-            sqlString &= "'" & spaceSet(cvInpData(kikaku.Text)) & "',"
-            sqlString &= "'" & spaceSet(cvInpData(tani.Text)) & "',"
+            sqlString &= "'" & Replace(spaceSet(StrConv(cvInpData(furigana.Text), VbStrConv.Katakana)), "'", "''") & "',"
+            sqlString &= "'" & Replace(spaceSet(cvInpData(kikaku.Text)), "'", "''") & "',"
+            sqlString &= "'" & Replace(spaceSet(cvInpData(tani.Text)), "'", "''") & "',"
             ' FS30070 and FS30090 are always stored as 0 on insert, and FS30130 as a single blank.
             sqlString &= 0 & ","
             ' Parsing uses the current culture, but the SQL text is written with InvariantCulture,
             ' so the decimal separator is always ".". Example: 1234.5 becomes "1234.5".
             sqlString &= CDec(tanka.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             sqlString &= 0 & ","
-            sqlString &= "'" & spaceSet(cvInpData(cmbtana.Text)) & "',"
+            sqlString &= "'" & Replace(spaceSet(cvInpData(cmbtana.Text)), "'", "''") & "',"
             sqlString &= "'" & zSet(cmbzei.Text) & "',"
             sqlString &= "'" & zaikoSet(cmbZaiko.Text) & "',"
             sqlString &= "' ')"
@@ -1104,18 +1104,18 @@ Public Class frmMT30
 
         Try
             sqlString &= "update FS30 set FS30020 = '" & Trim(Strings.Left(cmbbuncode.Text, 3)) & "',"
-            sqlString &= "FS30030 = '" & cvInpData(syname.Text) & "',"
-            sqlString &= "FS30040 = '" & StrConv(cvInpData(furigana.Text), VbStrConv.Katakana) & "',"
-            sqlString &= "FS30050 = '" & cvInpData(kikaku.Text) & "',"
-            sqlString &= "FS30060 = '" & cvInpData(tani.Text) & "',"
+            sqlString &= "FS30030 = '" & Replace(cvInpData(syname.Text), "'", "''") & "',"
+            sqlString &= "FS30040 = '" & Replace(StrConv(cvInpData(furigana.Text), VbStrConv.Katakana), "'", "''") & "',"
+            sqlString &= "FS30050 = '" & Replace(cvInpData(kikaku.Text), "'", "''") & "',"
+            sqlString &= "FS30060 = '" & Replace(cvInpData(tani.Text), "'", "''") & "',"
             sqlString &= "FS30080 = " & CDec(tanka.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
-            sqlString &= "FS30100 = '" & spaceSet(cvInpData(cmbtana.Text)) & "',"
+            sqlString &= "FS30100 = '" & Replace(spaceSet(cvInpData(cmbtana.Text)), "'", "''") & "',"
             sqlString &= "FS30110 = '" & zSet(cmbzei.Text) & "',"
             sqlString &= "FS30120 = '" & zaikoSet(cmbZaiko.Text) & "'"
             sqlString &= " where FS30010 = '" & Replace(sycode.Text, "'", "''") & "'"
 
             If FETCHCLS.exeSQL(sqlString, "FS30", FS30Array) = False Then
-                updSQL = False
+                Return False
             Else
                 ' Updates any rows of the open slip form that show this product before the inputs
                 ' are cleared. After clearing, the current tab's list is redrawn from the cached
@@ -1157,7 +1157,7 @@ Public Class frmMT30
             sqlString &= "delete from FS30 where FS30010 = '" & Replace(sycode.Text, "'", "''") & "'"
 
             If FETCHCLS.exeSQL(sqlString, "FS30", FS30Array) = False Then
-                delSQL = False
+                Return False
             Else
                 If initClr() = False Then
                     errProc("frmMT30-delSQL", "初期化に失敗しました。")

@@ -496,9 +496,9 @@ Public Class frmimportData
                     insTEMP = insTEMP & "'" & FS30arrayList1(0).FS30100R & "'," 'SyType 商品種別　※暫定処理（明細12より）
                     insTEMP = insTEMP & "'" & csvArray(i, cmbSyCode.SelectedIndex) & "'," 'SyCode 商品コード
                     insTEMP = insTEMP & "'" & FS30arrayList1(0).FS30020R & "'," 'FZ50120 空白パターン
-                    insTEMP = insTEMP & "'" & spaceSet(FS30arrayList1(0).FS30030R) & "'," 'FZ50130 商品名漢字
-                    insTEMP = insTEMP & "'" & spaceSet(FS30arrayList1(0).FS30050R) & "'," 'FZ50150 単位
-                    insTEMP = insTEMP & "'" & spaceSet(FS30arrayList1(0).FS30060R) & "'," 'FZ50160 総重量含む表示
+                    insTEMP = insTEMP & "'" & Replace(spaceSet(FS30arrayList1(0).FS30030R), "'", "''") & "'," 'FZ50130 商品名漢字
+                    insTEMP = insTEMP & "'" & Replace(spaceSet(FS30arrayList1(0).FS30050R), "'", "''") & "'," 'FZ50150 単位
+                    insTEMP = insTEMP & "'" & Replace(spaceSet(FS30arrayList1(0).FS30060R), "'", "''") & "'," 'FZ50160 総重量含む表示
                     insTEMP = insTEMP & "'" & " " & "'," 'FZ50170 軽減税率CD
                     insTEMP = insTEMP & SngzeroSet(csvArray(i, cmbSu.SelectedIndex)) & "," 'FZ50180 数量
                     insTEMP = insTEMP & 0 & "," 'FZ50190 単価    ※不要項目
@@ -508,7 +508,7 @@ Public Class frmimportData
                     If cmbBikoh.Text = "--" Then 'FZ50230 備考１
                         insTEMP = insTEMP & "' ',"
                     Else
-                        insTEMP = insTEMP & "'" & spaceSet(csvArray(i, cmbBikoh.SelectedIndex - 1)) & "',"
+                        insTEMP = insTEMP & "'" & Replace(spaceSet(csvArray(i, cmbBikoh.SelectedIndex - 1)), "'", "''") & "',"
                     End If
                     insTEMP = insTEMP & "'  '," 'FZ50240 備考２
                     insTEMP = insTEMP & "' '," 'FZ50250 空白パターン
@@ -559,9 +559,9 @@ Public Class frmimportData
                 strSql = strSql & "'" & FS30ArrayList(indexKey).FS30100R & "'," 'SyType 商品種別　※暫定処理（明細12より）
                 strSql = strSql & "'" & cvInpData(csvArray(i, cmbSyCode.SelectedIndex)) & "'," 'SyCode 商品コード
                 strSql = strSql & "'" & FS30ArrayList(indexKey).FS30020R & "'," 'FZ50120 空白パターン
-                strSql = strSql & "'" & spaceSet(FS30ArrayList(indexKey).FS30030R) & "'," 'FZ50130 商品名漢字 -- スペース編集処理追加 09/12/09
-                strSql = strSql & "'" & spaceSet(FS30ArrayList(indexKey).FS30050R) & "'," 'FZ50150 単位
-                strSql = strSql & "'" & spaceSet(FS30ArrayList(indexKey).FS30060R) & "'," 'FZ50160 総重量含む表示
+                strSql = strSql & "'" & Replace(spaceSet(FS30ArrayList(indexKey).FS30030R), "'", "''") & "'," 'FZ50130 商品名漢字 -- スペース編集処理追加 09/12/09
+                strSql = strSql & "'" & Replace(spaceSet(FS30ArrayList(indexKey).FS30050R), "'", "''") & "'," 'FZ50150 単位
+                strSql = strSql & "'" & Replace(spaceSet(FS30ArrayList(indexKey).FS30060R), "'", "''") & "'," 'FZ50160 総重量含む表示
                 strSql = strSql & "'" & " " & "'," 'FZ50170 軽減税率CD ※
                 strSql = strSql & SngzeroSet(csvArray(i, cmbSu.SelectedIndex)) & "," 'FZ50180 数量
                 strSql = strSql & 0 & "," 'FZ50190 単価    ※不要項目
@@ -571,7 +571,7 @@ Public Class frmimportData
                 If cmbBikoh.Text = "--" Then 'FZ50230 備考１
                     strSql = strSql & "' ',"
                 Else
-                    strSql = strSql & "'" & spaceSet(cvInpData(csvArray(i, cmbBikoh.SelectedIndex - 1))) & "'," 'cvInpに注意
+                    strSql = strSql & "'" & Replace(spaceSet(cvInpData(csvArray(i, cmbBikoh.SelectedIndex - 1))), "'", "''") & "'," 'cvInpに注意
                 End If
                 strSql = strSql & "'  '," 'FZ50240 備考２
                 strSql = strSql & "' '," 'FZ50250 空白パターン
@@ -606,7 +606,7 @@ Public Class frmimportData
                 If cmbBikoh.Text = "--" Then
                     strSql = strSql & "' ',"
                 Else
-                    strSql = strSql & "'" & spaceSet(cvInpData(strSaveBikoh)) & "'," 'cvInpに注意
+                    strSql = strSql & "'" & Replace(spaceSet(cvInpData(strSaveBikoh)), "'", "''") & "'," 'cvInpに注意
                 End If
                 strSql = strSql & "' ',"
                 strSql = strSql & "' ',"

@@ -20,7 +20,7 @@ Public Class InpDenTests
                 "insert into FT10 values('1','2001','二千一商店','ﾆｾﾝｲﾁ',' ',' ',' ',' ',' ',' ','31','131','1','1','1',0);" &
                 "insert into FS40 values('201','二分類');" &
                 "insert into FS30 values('20001','201','二号ねじ','ﾆｺﾞｳﾈｼﾞ','M2','本',0,100,0,'T2','1',' ',' ');" &
-                "insert into FS30 values('20002','201','二号ナット','ﾆｺﾞｳﾅｯﾄ','M2N','個',0,50,0,'T2','1',' ',' ');" &
+                "insert into FS30 values('20002','201','二号ナット','ﾆｺﾞｳﾅｯﾄ','M2N 1/4''','個',0,50,0,'T2','1',' ',' ');" &
                 "insert into FT47 values('2001','20001','201',120,'2026/01/05');" &
                 "insert into FS48 values('3','二備考');insert into BANK values('201','二銀行')"))
         End If
@@ -188,6 +188,7 @@ Public Class InpDenTests
         Ui.Run(Sub()
                    Key("txtTrCode", "2001")
                    Key("harKin5", "7000")
+                   Key("harBikoh5", "O'Neil手形")
                    Key("harTgNo", "N-77", Keys.Left)
                    Key("harTgDate", "2027/02/28", Keys.F12)
                    Key("harTgNo", Nothing, Keys.Tab Or Keys.Shift)
@@ -198,7 +199,7 @@ Public Class InpDenTests
                    F.btnSave.PerformClick()
                End Sub, "Yes")
         Dim r = Rows("4", denNo)
-        Assert.Equal({"5", "N-77", "2027/02/28"}, {r(0).FZ50020R, r(0).FZ50120R, r(0).FZ50240R})
+        Assert.Equal({"5", "N-77", "2027/02/28", "O'Neil手形"}, {r(0).FZ50020R, r(0).FZ50120R, r(0).FZ50240R, r(0).FZ50230R})
     End Sub
 
     <Fact>
@@ -226,7 +227,7 @@ Public Class InpDenTests
                End Sub, "Yes")
         Dim r = Rows("5", denNo)
         Assert.Equal(2, r.Count)
-        Assert.Equal({"20002", "二号ナット", "M2N", "個", "二出庫"}, {r(0).FZ50120R, r(0).FZ50140R, r(0).FZ50150R, r(0).FZ50160R, r(0).FZ50230R})
+        Assert.Equal({"20002", "二号ナット", "M2N 1/4'", "個", "二出庫"}, {r(0).FZ50120R, r(0).FZ50140R, r(0).FZ50150R, r(0).FZ50160R, r(0).FZ50230R})
         Assert.Equal(4.0F, r(0).FZ50180R)
         Assert.Equal({99, 0}, {r(1).FZ50060R, CInt(r(1).FZ50200R)})
         Assert.Equal("二出庫", r(1).FZ50140R)

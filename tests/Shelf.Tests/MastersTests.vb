@@ -206,7 +206,7 @@ Public Class MastersTests
                        .furigana.Text = "かきく" : .kikaku.Text = "K1" : .tani.Text = "個" : .tanka.Text = "12.5"
                        .cmbzei.SelectedItem = "内税" : .cmbtana.SelectedItem = "7-B" : .cmbZaiko.SelectedItem = "無"
                        .ToolStrip.Items(0).PerformClick()
-                       .sycode.Text = "70002" : .cmbbuncode.SelectedItem = "73 七三分類" : .syname.Text = "七商品二" : .furigana.Text = "あい"
+                       .sycode.Text = "70002" : .cmbbuncode.SelectedItem = "73 七三分類" : .syname.Text = "七商品二" : .furigana.Text = "あい" : .kikaku.Text = "2'×4'"
                        .ToolStrip.Items(0).PerformClick()
                        .sycode.Text = "70003" : .cmbbuncode.SelectedItem = "73 七三分類" : .syname.Text = "七商品" : .furigana.Text = "あ"
                        .ToolStrip.Items(0).PerformClick()
@@ -236,7 +236,7 @@ Public Class MastersTests
                        .ToolStrip.Items(1).PerformClick()
                    End With
                End Sub, "Yes", "OK")
-        Assert.Equal("七商品改", FS30("70002").FS30030R)
+        Assert.Equal({"七商品改", "2'×4'"}, {FS30("70002").FS30030R, FS30("70002").FS30050R})
         Assert.Equal("商品一覧", Sheet()(0).Split(vbTab).Last)
         Assert.Contains("70001" & vbTab & "七商品" & vbTab & "カキク" & vbTab & "72" & vbTab & "七二分類" & vbTab & "K1" & vbTab & "個" & vbTab & "12.50" & vbTab & "内税" & vbTab & "7-B" & vbTab & "無", Sheet())
         Ui.Run(Sub()
@@ -312,10 +312,10 @@ Public Class MastersTests
         For i = 1 To 11
             lines.Add(d1.ToString("yyyy/M/d") & ",7021,70021," & i & ",七備考")
         Next
-        lines.Add(d2.ToString("yyyy-MM-dd") & ",7021,70022,3,")
+        lines.Add(d2.ToString("yyyy-MM-dd") & ",7021,70022,3,O'Neil")
         lines.Add(d2.ToString("yyyy/MM/dd") & ",7021,79999,1,")
         Dim path = Csv("den_7.csv", lines.ToArray)
-        Ui.Run(Sub() exeSQL("insert into FS30 values ('70021','74','七伝票品',' ',' ','個',0,50,0,'7-C','1','1',' ');insert into FS30 values ('70022','74','七伝票品二',' ',' ','本',0,50,0,' ','1','1',' ')"))
+        Ui.Run(Sub() exeSQL("insert into FS30 values ('70021','74','七伝票品',' ',' ','個',0,50,0,'7-C','1','1',' ');insert into FS30 values ('70022','74','七伝票品''二',' ',' ','本',0,50,0,' ','1','1',' ')"))
         Dim no0 = 0L
         Ui.Run(Sub() no0 = GetDenNo(2) - 1)
         Ui.Run(Sub()
@@ -339,7 +339,8 @@ Public Class MastersTests
         Assert.Equal(want, got)
         Dim first = rows.Cast(Of FZ50TYPE).First
         Assert.Equal({"2", d1.ToString("yyyy/MM/dd"), "70021", "七備考"}, {first.FZ50020R, first.FZ50040R, first.FZ50120R, first.FZ50230R})
-        Assert.Equal(3, rows.Cast(Of FZ50TYPE).First(Function(r) r.FZ50120R = "70022").FZ50180R)
+        Dim third = rows.Cast(Of FZ50TYPE).Where(Function(r) r.FZ50050R - no0 = 3).ToList
+        Assert.Equal({"3", "七伝票品'二", "O'Neil", "O'Neil"}, {CStr(third(0).FZ50180R), third(0).FZ50140R, third(0).FZ50230R, third(1).FZ50140R})
     End Sub
 
     <Fact>
