@@ -69,7 +69,7 @@ Partial Module COMMONMDL
                             ' to "29" in every year.
                             toDate = cnvSeireki(inpDate) & sMark & Obuff(CInt(inpDateArray(1)) - 1)
                         Else
-                            fromDate = DateAdd("d", 1, ADDATE & sMark & FC00280Z)
+                            fromDate = DateAdd("d", 1, cnvSeireki(ADDATE) & sMark & FC00280Z)
                             toDate = DateAdd("m", 1, cnvSeireki(inpDate) & sMark & FC00280Z)
                         End If
                     Else

@@ -103,11 +103,10 @@ Partial Module COMMONMDL
                         Dim jjj As Long = 0
                         If Not iii = -1 And Not lstIdx = -1 Then
                             For jjj = iii To lstIdx
-                                ' A price is taken from earlier stocktakes only if at least one
-                                ' row in the block has a nonzero FZ60050. Otherwise the master
-                                ' price FS30080 is used.
+                                ' The price comes from the most recent earlier stocktake with a
+                                ' nonzero FZ60050. Without one the master price FS30080 is used.
                                 If z60020Al(jjj).FZ60050R <> 0 Then
-                                    zaiTanka = z60020Al(iii).FZ60060R
+                                    zaiTanka = z60020Al(jjj).FZ60060R
                                     flg = True
                                     Exit For
                                 End If

@@ -24,13 +24,17 @@ Partial Public Class FETCHCLS
 
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
-                ' One forbidden character decides the result, so the loop stops at the first hit.
-                For Each chkstr In strTest
-                    If InStr(rs.Fields("FS30030").Value, chkstr) > 0 Then
-                        blnRetName = False
-                        Exit For
-                    End If
-                Next
+                ' Every name is checked. One forbidden character decides the result, so the loops
+                ' stop at the first hit.
+                Do While blnRetName And Not rs.EOF
+                    For Each chkstr In strTest
+                        If InStr(rs.Fields("FS30030").Value, chkstr) > 0 Then
+                            blnRetName = False
+                            Exit For
+                        End If
+                    Next
+                    rs.MoveNext()
+                Loop
             End If
 
             rs.Close()

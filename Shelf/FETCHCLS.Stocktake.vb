@@ -388,14 +388,17 @@ Partial Public Class FETCHCLS
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
 
-                ' The loop stops at the first forbidden character found.
-                For Each cs As String In chkarr
-                    strTemp = cs
-                    If InStr(rs.Fields("FS30010").Value, strTemp) > 0 Then
-                        tgFlg = False
-                        Exit For
-                    End If
-                Next
+                ' Every code is checked, and the loops stop at the first forbidden character found.
+                Do While tgFlg And Not rs.EOF
+                    For Each cs As String In chkarr
+                        strTemp = cs
+                        If InStr(rs.Fields("FS30010").Value, strTemp) > 0 Then
+                            tgFlg = False
+                            Exit For
+                        End If
+                    Next
+                    rs.MoveNext()
+                Loop
             End If
 
             rs.Close()

@@ -120,10 +120,16 @@ Public Class ZaikoTests
     End Sub
 
     <Fact>
-    Public Sub TanaBookStockStartsFromTheLastCountAndTheMonthAfterIt()
+    Public Sub TanaBookStockAndPriceStartFromTheLastCount()
         Seed()
         ' Counted 3 in 2026/09, 1 out on 10/01 (month-end closing, FC00280 "31").
         Assert.StartsWith("60001|在庫テスト１|601|6A|2|", Row(Tana(0, "10").printView, "60001"))
+        ' 60002 counted 2 at 150 in 2026/10 and none at 170 in 2026/11: December's row takes 150.
+        Tana(0, "11")
+        Ui.Run(Sub() Shelf.FETCHCLS.exeSQL("update FZ60 set FZ60050 = 2, FZ60060 = 150 where FZ60010 = '2026/10' and FZ60020 = '60002';" &
+                                           "update FZ60 set FZ60050 = 0, FZ60060 = 170 where FZ60010 = '2026/11' and FZ60020 = '60002'"))
+        Tana(0, "12")
+        Assert.Equal(150, Fz60("60002", "2026/12").FZ60060R)
     End Sub
 
     <Fact>
@@ -251,6 +257,27 @@ Public Class ZaikoTests
             Ui.Run(Sub() Tool(f, "閉じる(&E)").PerformClick())
         Finally
             Ui.Run(Sub() Shelf.COMMONMDL.FC00310Z = "1")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ZaikoMeiSheetIsNamedByCodeWhenALaterProductNameCannotNameASheet()
+        Seed()
+        Ui.Run(Sub() Shelf.FETCHCLS.exeSQL(Fs30("60003", "在庫/テスト３", "6A", 100) & Fz50("3", "1", "2026/07/05", 600007, 1, "6001", "60003", 2, 100, 200)))
+        Try
+            ClearExcel("60003")
+            Ui.Run(Sub()
+                       Menu("在庫管理(&Z)", "入出庫台帳(&M)")
+                       Dim f = MyProject.Forms.frmZaikoMei
+                       f.cmbNen.Text = "2026"
+                       f.cmbMonth.Text = "07"
+                       Tool(f, "検索(&S)").PerformClick()
+                       Tool(f, "エクセル(&X)").PerformClick()
+                       Tool(f, "閉じる(&E)").PerformClick()
+                   End Sub, "Yes", "OK")
+            Assert.Contains(vbLf & String.Join(vbTab, "2026/07/05", "600007", "仕入", "", "2"), Excel("60003"))
+        Finally
+            Ui.Run(Sub() Shelf.FETCHCLS.exeSQL("delete from FS30 where FS30010 = '60003';delete from FZ50 where FZ50050 = 600007"))
         End Try
     End Sub
 
