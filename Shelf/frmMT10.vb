@@ -986,7 +986,7 @@ Public Class frmMT10
             End If
 
             If exeResult = False Then
-                updSQL = False
+                Return False
             Else
                 '起票中の場合に，更新をかける
                 If inUpdate() = False Then
@@ -1077,7 +1077,7 @@ Public Class frmMT10
             End If
 
             If exeResult = False Then
-                delSQL = False
+                Return False
             ElseIf initClr() = False Then
                 errProc("frmMT10-delSQL", "初期化に失敗しました。")
                 'リスト表示処理

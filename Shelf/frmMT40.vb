@@ -457,7 +457,7 @@ outstep:
             sql = sql & "'" & Replace(Trim(bunname.Text), "'", "''") & "'"
             sql = sql & " where " & "FS40010 = '" & Replace(buncode.Text, "'", "''") & "'"
             If exeSQL(sql, "FS40", bunArrray) = False Then
-                updSQL = False
+                Return False
             Else
                 ' After a successful update the fields are cleared and the list is rebuilt from
                 ' bunArrray.
@@ -486,7 +486,7 @@ outstep:
             '削除
             sql = sql & "delete from FS40 where FS40010 = '" & Replace(buncode.Text, "'", "''") & "'"
             If exeSQL(sql, "FS40", bunArrray) = False Then
-                delSQL = False
+                Return False
             Else
                 ' After a successful delete the fields are cleared and the list is rebuilt from
                 ' bunArrray.

@@ -319,7 +319,7 @@ Public Class frmMT42
             getData = getData & " where FS42010 = '" & sqlEsc(shime.Text) & "'"
 
             If Not FETCHCLS.exeSQL(getData, "FS42", shimeArray) Then            '登録失敗時
-                updSQL = False
+                Return False
             ElseIf Not initClr() Then
                 Call errProc("frmMT42-udpSQL", "初期化に失敗しました。")
             ElseIf Not listDisp() Then                                          'リスト再表示
@@ -347,7 +347,7 @@ Public Class frmMT42
 
             ' On success the text box is cleared before the list is redrawn.
             If Not FETCHCLS.exeSQL(getData, "FS42", shimeArray) Then            '登録失敗時
-                delSQL = False
+                Return False
             ElseIf Not initClr() Then
                 Call errProc("frmMT42-delSQL", "初期化に失敗しました。")
             ElseIf Not listDisp() Then
