@@ -205,13 +205,12 @@ Partial Public Class frmNpShiire
 						'消費税データ
 					Else
 						If FZ50ArrayList.Item(shiN).FZ50020R = "1" Then
-							' This assigns rather than adds, so when a slip has several tax rows
-							' only the last one counts in its subtotal, while the grand tax total
-							' adds all of them.
-							shiSubTz = FZ50ArrayList.Item(shiN).FZ50200R
+							' Every tax row of the slip adds to its subtotal, as to the grand tax
+							' total.
+							shiSubTz = shiSubTz + FZ50ArrayList.Item(shiN).FZ50200R
 							shiGokeiTz = shiGokeiTz + FZ50ArrayList.Item(shiN).FZ50200R
 						Else
-							shiSubTz = FZ50ArrayList.Item(shiN).FZ50200R * -1
+							shiSubTz = shiSubTz - FZ50ArrayList.Item(shiN).FZ50200R
 							shiGokeiTz = shiGokeiTz - FZ50ArrayList.Item(shiN).FZ50200R
 						End If
 						

@@ -265,15 +265,14 @@ Partial Public Class frmNpShiire
                                               "商品仕入日報"}
         Dim strMsg As String = Nothing
         Dim bln As Boolean = True
-        ' For the monitor tabs the FZ50 rows are fetched again for the current date range, so the
-        ' export follows the current combo values rather than the last display, and the list the
-        ' double-click reads is rebuilt from them. These calls are outside the Try, so an exception
-        ' from them is not handled here.
-        If NpPage.SelectedIndex >= 1 And NpPage.SelectedIndex <= 3 Then
-            bln = GetDispData()
-            intFunc(False)
-        End If
         Try
+            ' For the monitor tabs the FZ50 rows are fetched again for the current date range, so
+            ' the export follows the current combo values rather than the last display, and the
+            ' list the double-click reads is rebuilt from them.
+            If NpPage.SelectedIndex >= 1 And NpPage.SelectedIndex <= 3 Then
+                bln = GetDispData()
+                intFunc(False)
+            End If
             strMsg = MsgBox(winMsg(NpPage.SelectedIndex) _
             & "をエクセルに出力します", vbInformation + vbYesNo, "仕入日報")
             If strMsg = vbYes Then
