@@ -58,9 +58,10 @@ Partial Public Class frmShiharai
                             ' lngStartIndex is zero for a new company and the saved row for a
                             ' continuation page.
                             For intForCnt = lngStartIndex To FZ50ArrayList.Count - 1
-                                ' Rows 2 to 5 hold the header. Every page starts at row 5, so the
-                                ' header, with its carry-forward balance, is drawn once per page.
-                                If intGyo = 5 Then
+                                ' Rows 2 to 5 hold the header. It is drawn, with its carry-forward
+                                ' balance, before the page's first entry, once per page even when
+                                ' that entry is a skipped tax row.
+                                If intForCnt = lngStartIndex Then
                                     intPrtPage += 1
                                     harMeisaiHeadr(lngZan, FT10ArrayList, intIndex, intPrtPage)
                                 End If
@@ -94,9 +95,9 @@ Partial Public Class frmShiharai
                                             End If
                                             prtProc(intGyo, 130, String.Format("{0,9:########0}", FZ50ArrayList(intForCnt).FZ50050R))
                                             lngDenNo = FZ50ArrayList(intForCnt).FZ50050R
-                                            ' The taxable total restarts with each new voucher
-                                            ' number.
-                                            lngTotalKin = 0
+                                            ' The taxable total restarts with each new voucher,
+                                            ' at its first line, and runs on across a page.
+                                            If FZ50ArrayList(intForCnt).FZ50060R = 1 Then lngTotalKin = 0
                                         End If
 
                                         If FZ50ArrayList(intForCnt).FZ50010R = "3" Then
@@ -124,17 +125,6 @@ Partial Public Class frmShiharai
                                                 '払出支払額の単位が金額の時は、課税対象額を計算する。
                                                 If FZ50ArrayList(intForCnt).FZ50170R = "1" Then
                                                     lngTotalKin += cmpMark(FZ50ArrayList(intForCnt).FZ50010R, FZ50ArrayList(intForCnt).FZ50020R) * FZ50ArrayList(intForCnt).FZ50200R
-                                                End If
-                                            Else
-                                                If chkDenZei.Checked Then
-                                                    intGyo += 1  '行番号
-
-                                                    If FZ50ArrayList(intForCnt).FZ50200R <> 0 Then
-                                                        strMsg = "(課税対象" & lngTotalKin
-                                                        prtProc(intGyo, 280, cvCharByte(FZ50ArrayList(intForCnt).FZ50140R, 1, 36) & ")*")
-                                                        prtProc(intGyo, 890, String.Format("{0,11:###,###,##0}", FZ50ArrayList(intForCnt).FZ50200R))
-                                                    End If
-
                                                 End If
                                             End If
                                         Else
@@ -167,6 +157,16 @@ Partial Public Class frmShiharai
                                             End If
                                         Else
                                             prtProc(intGyo, 1270, cvCharByte(FZ50ArrayList(intForCnt).FZ50140R, 1, 10))
+                                        End If
+                                    ElseIf chkDenZei.Checked Then
+                                        ' A tax row prints, when asked, under its slip with the
+                                        ' slip's taxable total.
+                                        intGyo += 1  '行番号
+
+                                        If FZ50ArrayList(intForCnt).FZ50200R <> 0 Then
+                                            strMsg = "(課税対象" & lngTotalKin
+                                            prtProc(intGyo, 280, cvCharByte(strMsg, 1, 36) & ")*")
+                                            prtProc(intGyo, 890, String.Format("{0,11:###,###,##0}", cmpMark(FZ50ArrayList(intForCnt).FZ50010R, FZ50ArrayList(intForCnt).FZ50020R) * FZ50ArrayList(intForCnt).FZ50200R))
                                         End If
                                     End If
                                 ElseIf FZ50ArrayList(intForCnt).FZ50200R <> 0 Then

@@ -5,16 +5,17 @@ Partial Public Class frmTegPRT
         Const maxRow = 54
 
         Dim idx As Long
-        Dim total, subTotal As Long
+        Static total, subTotal As Long
         Dim fetchArray As ArrayList
-        Dim brKey As String
+        Static brKey As String
         Dim strSql As String = Nothing
         Dim prtArray As ArrayList
         Dim intCnt As Long = 4
-        Dim intTcnt As Integer
+        Static intTcnt As Integer
 
-        ' These Static values survive between calls, so each call draws one page and resumes at
-        ' startIdx. They go back to 0 only once the last row has been drawn.
+        ' These Static values, and the group and total ones above, survive between calls, so each
+        ' call draws one page and resumes at startIdx with the group and the total run on. They go
+        ' back to 0 only once the last row has been drawn.
         Static pageNo As Integer = 0
         Static rowIdx As Integer
         Static startIdx As Integer
@@ -22,11 +23,6 @@ Partial Public Class frmTegPRT
         fetchArray = New ArrayList
         prtArray = New ArrayList
         idx = 0
-        ' Cleared on every call, so the first row of each page prints its group label again.
-        brKey = Nothing
-        subTotal = 0
-        total = 0
-        intTcnt = 0
 
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -198,6 +194,10 @@ Partial Public Class frmTegPRT
                 ' Reset so the next print or preview starts again from page 1 and the first row.
                 startIdx = 0
                 pageNo = 0
+                brKey = Nothing
+                subTotal = 0
+                total = 0
+                intTcnt = 0
 
                 Cursor.Current = Cursors.Default
 

@@ -80,10 +80,11 @@ Public Class ShiharaiTests
     End Function
 
     ' Runs the form's print job into a preview and returns the number of pages it made.
-    Private Shared Function PrintPages(f As Object) As Integer
+    Private Shared Function PrintPages(f As Object, Optional afterPage As Action = Nothing) As Integer
         Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
         f.GetType.GetMethod("intPrint", flags).Invoke(f, Nothing)
         Dim doc = CType(f.GetType.GetField("prtDoc", flags).GetValue(f), Drawing.Printing.PrintDocument)
+        If afterPage IsNot Nothing Then AddHandler doc.PrintPage, Sub() afterPage()
         Dim pc As New Drawing.Printing.PreviewPrintController
         doc.PrintController = pc
         doc.Print()
@@ -234,6 +235,43 @@ Public Class ShiharaiTests
     End Sub
 
     <Fact>
+    Public Sub LedgerPrintNumbersEachPageOnceAndPrintsTaxRowsWhenAsked()
+        Seed()
+        ' 4005: slips of 50, 120 and 28 lines at 10, each with its tax row, so that the second
+        ' page starts with a tax row and the second slip runs over three pages.
+        Dim sql = Ft10("4005", "五十行商店", "131", "1", 0)
+        For s = 1 To 3
+            Dim lines = {50, 120, 28}(s - 1)
+            For i = 1 To lines
+                sql &= Fz50("3", "1", "2026/04/0" & s, 4005000 + s, i, "4005", "S4001", "商品A", "個", "1", 1, 10, 10, " ", " ")
+            Next
+            sql &= Fz50("3", "1", "2026/04/0" & s, 4005000 + s, lines + 1, "4005", "zeicode", "消費税", " ", "1", 0, 0, 1, " ", " ")
+        Next
+        Ui.Run(Sub() Assert.True(Shelf.FETCHCLS.exeSQL(sql)))
+        Try
+            Dim f = Shiharai(2)
+            Dim value = Function(name As String) CInt(f.GetType.GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).First(Function(x) x.Name.EndsWith("$" & name)).GetValue(f))
+            Dim numbers As New List(Of String)
+            Dim pages As New List(Of Integer)
+            Ui.Run(Sub()
+                       For Each r As ListViewItem In f.har_header.Items
+                           r.Checked = (r.Text = "4005")
+                       Next
+                       pages.Add(PrintPages(f, Sub() numbers.Add(value("intPrtPage") & ":" & value("lngTotalKin"))))
+                       ' Asked for, the tax rows take a line each and need a fifth page.
+                       f.chkDenZei.Checked = True
+                       pages.Add(PrintPages(f))
+                   End Sub)
+            ' After each page: its number, which goes back to 0 after the supplier's last, and the
+            ' taxable total of the slip in hand, which runs on across pages.
+            Assert.Equal({"1:500", "2:500", "3:1000", "0:280"}, numbers)
+            Assert.Equal({4, 5}, pages)
+        Finally
+            Ui.Run(Sub() Shelf.FETCHCLS.exeSQL("delete from FZ50 where FZ50070 = '4005';delete from FT10 where FT10020 = '4005'"))
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LedgerTickedBeforeATabChangeCanStillBePrinted()
         Seed()
         Dim f = Shiharai(2)
@@ -282,6 +320,42 @@ Public Class ShiharaiTests
         Dim xl = Sheet("Sheet1")
         Assert.Contains("取引先別未決済手形一覧表", xl)
         Assert.Contains("四〇〇二物産	2026/06/30	2026/04/22	4002003	T-4003	7,000	四井銀行", xl)
+    End Sub
+
+    <Fact>
+    Public Sub NoteListPrintRunsTheDueDateGroupAndTheTotalOnAcrossPages()
+        Seed()
+        ' 51 notes of 100 due on one day, the last in date order: a group longer than a page.
+        Dim sql = ""
+        For i = 1 To 51
+            sql &= Fz50("4", "5", "2026/04/23", 4009000 + i, 1, "4009", "T-9" & i, "四井銀行", " ", "0", 0, 0, 100, " ", "2099/12/31")
+        Next
+        Ui.Run(Sub() Assert.True(Shelf.FETCHCLS.exeSQL(sql)))
+        Try
+            Dim pages = 0
+            Ui.Run(Sub()
+                       Menu("仕入管理", "手形一覧表")
+                       Dim f = MyProject.Forms.frmTegPRT
+                       f.tgTab.SelectedIndex = 0
+                       f.opDay.PerformClick()
+                       Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+                       Dim value = Function(name As String) CLng(f.GetType.GetFields(flags).First(Function(x) x.Name.EndsWith("$" & name)).GetValue(f))
+                       Dim notes = CType(f.GetType.GetField("tegArray", flags).GetValue(f), ArrayList).Cast(Of Shelf.FETCHCLS.FZ50TYPE).ToList
+                       ' After each page but the last: the total of the notes printed so far, and
+                       ' the subtotal of the last one's due date.
+                       pages = PrintPages(f, Sub()
+                                                 Dim done = CInt(value("startIdx"))
+                                                 If done = 0 Then Return
+                                                 Dim printed = notes.Take(done)
+                                                 Dim due = notes(done - 1).FZ50240R
+                                                 Assert.Equal(printed.Sum(Function(n) n.FZ50200R), value("total"))
+                                                 Assert.Equal(printed.Where(Function(n) n.FZ50240R = due).Sum(Function(n) n.FZ50200R), value("subTotal"))
+                                             End Sub)
+                   End Sub)
+            Assert.True(pages > 1)
+        Finally
+            Ui.Run(Sub() Shelf.FETCHCLS.exeSQL("delete from FZ50 where FZ50070 = '4009'"))
+        End Try
     End Sub
 
     <Fact>
