@@ -549,13 +549,14 @@ Public Class frmMT10
                 '項目標示処理
                 If opdel.Checked = True Then
                     ' In delete mode the checkbox is unchecked and disabled, so the rounding
-                    ' combos cannot be enabled.
+                    ' combos cannot be enabled. The other modes enable it again.
                     With chktkSel
                         .Checked = False
                         .Enabled = False
                     End With
                 Else
                     chktkSel.Checked = False
+                    chktkSel.Enabled = True
                 End If
                 '項目の初期化
                 ItmArray = {"四捨五入", "切捨て", "切上げ"}

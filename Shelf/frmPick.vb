@@ -236,6 +236,10 @@ Public Class frmPick
                 Else
                     errProc("frmPick-dataDisp", "初期表示に失敗しました。")
                 End If
+            Else
+                toolStripDropDownPrint.Enabled = False
+                toolStripItemExcel.Enabled = False
+                pickView.Items.Clear()
             End If
 
             Return True

@@ -273,7 +273,8 @@ Public Class frmSySelect
 
     Private Sub syTab_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles syTab.KeyDown
         Try
-            ' On the first slip page the arrow keys wrap across all four tabs.
+            ' On the first slip page the arrow keys wrap across all four tabs, on the others across
+            ' the first three.
             If frmInpDen.DenTab.SelectedIndex = 0 Then
                 If e.KeyCode = Keys.Right Then
                     If syTab.SelectedIndex = 0 Then
@@ -303,7 +304,7 @@ Public Class frmSySelect
                     ElseIf syTab.SelectedIndex = 1 Then
                         syTab.SelectedIndex = 2
                     Else
-                        syTab.SelectedIndex = 3
+                        syTab.SelectedIndex = 0
                     End If
                 ElseIf e.KeyCode = Keys.Left Then
                     If syTab.SelectedIndex = 0 Then

@@ -218,6 +218,15 @@ Public Class InpDenTests
         Open(2)
         Dim denNo As Long
         Ui.Run(Sub()
+                   ' In the product picker on this page the arrow keys cycle the first three tabs.
+                   Key("syuSyCode1", Nothing, Keys.F1)
+                   With MyProject.Forms.frmSySelect
+                       .syTab.SelectedIndex = 2
+                       .GetType.GetMethod("syTab_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(MyProject.Forms.frmSySelect, { .syTab, New KeyEventArgs(Keys.Right)})
+                       Assert.Equal(0, .syTab.SelectedIndex)
+                       Pick(.kenlist, "20002 ")
+                       .btnOk.PerformClick()
+                   End With
                    Key("syuSyCode1", "20002")
                    Assert.Equal("二号ナット", F.syuSyName1.Text)
                    Key("syuSu1", "4")

@@ -295,6 +295,13 @@ Public Class NippoTests
                    Tool(f, "検索(&S)")
                End Sub)
         Assert.Equal({"3002|テスト出庫先B|30001|テスト商品A|3|個|A-1|テスト備考", "||30002|テスト商品B|4|個|B-2"}, Rows(f.pickView))
+        ' A day without shipments empties the list and turns print and Excel off.
+        Ui.Run(Sub()
+                   SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, "2026/03/07")
+                   Tool(f, "検索(&S)")
+                   Assert.Empty(f.pickView.Items)
+                   Assert.False(f.ToolStrip.Items.Cast(Of ToolStripItem).Any(Function(i) i.Enabled And (i.Text = "エクセル(&X)" Or i.Text = "印刷(&P)")))
+               End Sub)
         Close(f)
     End Sub
 
