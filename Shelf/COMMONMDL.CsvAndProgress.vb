@@ -119,8 +119,9 @@ Partial Module COMMONMDL
             ' digits before rounding.
             sngAns = sngSu * sngTanka
 
-            ' Any value other than "1", "2" or "3" leaves the result at 0.
-            Select Case FC00200Z
+            ' The stock rounding of 基本設定 (在庫端数, FC00300). Any value other than "1", "2" or "3"
+            ' leaves the result at 0.
+            Select Case FC00300Z
                 Case "1"
                     '四捨五入
                     If sngSu > 0 Then
@@ -135,10 +136,10 @@ Partial Module COMMONMDL
                     '切上
                     If sngSu > 0 Then
                         ' Adding 0.99 before Fix raises only fractions above 0.01; 2.02 becomes 3
-                        ' but 2.005 stays 2.
+                        ' but 2.005 stays 2. A negative quantity is raised away from zero.
                         cmpDec = Fix(sngAns + 0.99)
                     Else
-                        cmpDec = Fix(sngAns + 0.99)
+                        cmpDec = Fix(sngAns - 0.99)
                     End If
 
                 Case "3"
@@ -441,6 +442,8 @@ Partial Module COMMONMDL
             Do While tsCSV.AtEndOfStream <> True
                 csvDataGet = True
                 strDataLine = tsCSV.ReadLine()
+                ' Blank lines are skipped, as csvDataCnt does not count them.
+                If strDataLine = Nothing Then Continue Do
                 intStart = intStart + 1
                 If blnSkip = True Then
                     If intStart > 1 Then

@@ -176,7 +176,12 @@ Partial Public Class frmshSyohin
             xlsBook = Nothing
             syExcel = True
         Catch ex As Exception
-            ' The exception is rethrown unchanged, and Finally still releases the Excel reference.
+            ' The hidden application is quit; the exception is rethrown unchanged, and Finally
+            ' still releases the Excel reference.
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlsObj) Then
+                xlsObj.DisplayAlerts = False
+                xlsObj.Quit()
+            End If
             Throw
         Finally
             'プロセスの強制終了を外した

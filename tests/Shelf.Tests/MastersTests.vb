@@ -187,6 +187,9 @@ Public Class MastersTests
                        .opdel.PerformClick()
                        Choose(.tklist, "7002 ")
                        .ToolStrip.Items(0).PerformClick()
+                       ' Back in register mode the own-rounding box can be ticked again.
+                       .opent.PerformClick()
+                       Assert.True(.chktkSel.Enabled)
                        .ToolStrip.Items(2).PerformClick()
                    End With
                End Sub, "Yes")
@@ -286,7 +289,7 @@ Public Class MastersTests
 
     <Fact>
     Public Sub PartnerCsvIsImportedAsSuppliers()
-        Dim path = Csv("ft10_7.csv", "コード,名前,カナ,締日,残高", "7011,七取込先,ななとり,20,5000", "7012,七取込先二,ナナ,x,abc")
+        Dim path = Csv("ft10_7.csv", "コード,名前,カナ,締日,残高", "7011,七取込先,ななとり,20,5000", "", "7012,七取込先二,ナナ,x,abc")
         Ui.Run(Sub()
                    Menu("ファイル", "インポート", "取引先インポート")
                    With MyProject.Forms.frmImportFT10

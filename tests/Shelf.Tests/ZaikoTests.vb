@@ -159,6 +159,14 @@ Public Class ZaikoTests
         ClearExcel("Sheet1")
         Ui.Run(Sub() Tool(f, "エクセル(&X)").PerformClick(), "Yes", "OK")
         Assert.Contains(vbLf & "60002" & vbTab & "在庫テスト２" & vbTab & "601" & vbTab & "6B" & vbTab & "8" & vbTab & "7" & vbTab & "-1" & vbTab & "200.00", Excel("Sheet1"))
+        ' With 在庫端数 切上げ a shortage of 1 at 200.25 is raised to -201.
+        Dim price = "update FZ60 set FZ60060 = {0} where FZ60010 = '2026/06' and FZ60020 = '60002';update FC00 set FC00300 = '{1}'"
+        Ui.Run(Sub() Assert.True(Shelf.FETCHCLS.exeSQL(String.Format(price, "200.25", "2")) And Shelf.FETCHCLS.initDataSet()))
+        Try
+            Assert.Equal("-201", Row(Tana(2).tanaPrintView, "60002").Split("|"c)(10))
+        Finally
+            Ui.Run(Sub() Assert.True(Shelf.FETCHCLS.exeSQL(String.Format(price, "200", "1")) And Shelf.FETCHCLS.initDataSet()))
+        End Try
     End Sub
 
     <Fact>
