@@ -316,6 +316,8 @@ Public Class frmSySelect
                     End If
                 End If
             End If
+            ' The tab has been moved here, so the control does not move it a second step.
+            e.Handled = (e.KeyCode = Keys.Right Or e.KeyCode = Keys.Left)
         Catch ex As Exception
             errProc("frmsySelect-syTab_KeyDown", ex.ToString)
         End Try

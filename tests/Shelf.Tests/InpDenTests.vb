@@ -222,7 +222,7 @@ Public Class InpDenTests
                    Key("syuSyCode1", Nothing, Keys.F1)
                    With MyProject.Forms.frmSySelect
                        .syTab.SelectedIndex = 2
-                       .GetType.GetMethod("syTab_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(MyProject.Forms.frmSySelect, { .syTab, New KeyEventArgs(Keys.Right)})
+                       Raise(.syTab, "OnKeyDown", New KeyEventArgs(Keys.Right))
                        Assert.Equal(0, .syTab.SelectedIndex)
                        Pick(.kenlist, "20002 ")
                        .btnOk.PerformClick()
