@@ -91,6 +91,11 @@ Public Class ShiharaiTests
         Return pc.GetPreviewPageInfo.Length
     End Function
 
+    ' The value of a Static local of the form's print routine (held in a field named "...$name").
+    Private Shared Function StaticLocal(f As Object, name As String) As Long
+        Return CLng(f.GetType.GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).First(Function(x) x.Name.EndsWith("$" & name)).GetValue(f))
+    End Function
+
     ' The toolstrip Excel button: Yes to start, OK to the completion message.
     Private Shared Sub Excel(f As Form)
         Ui.Run(Sub() CType(f.Controls("ToolStrip"), ToolStrip).Items(2).PerformClick(), "Yes", "OK")
@@ -250,14 +255,13 @@ Public Class ShiharaiTests
         Ui.Run(Sub() Assert.True(Shelf.FETCHCLS.exeSQL(sql)))
         Try
             Dim f = Shiharai(2)
-            Dim value = Function(name As String) CInt(f.GetType.GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).First(Function(x) x.Name.EndsWith("$" & name)).GetValue(f))
             Dim numbers As New List(Of String)
             Dim pages As New List(Of Integer)
             Ui.Run(Sub()
                        For Each r As ListViewItem In f.har_header.Items
                            r.Checked = (r.Text = "4005")
                        Next
-                       pages.Add(PrintPages(f, Sub() numbers.Add(value("intPrtPage") & ":" & value("lngTotalKin"))))
+                       pages.Add(PrintPages(f, Sub() numbers.Add(StaticLocal(f, "intPrtPage") & ":" & StaticLocal(f, "lngTotalKin"))))
                        ' Asked for, the tax rows take a line each and need a fifth page.
                        f.chkDenZei.Checked = True
                        pages.Add(PrintPages(f))
@@ -339,17 +343,16 @@ Public Class ShiharaiTests
                        f.tgTab.SelectedIndex = 0
                        f.opDay.PerformClick()
                        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
-                       Dim value = Function(name As String) CLng(f.GetType.GetFields(flags).First(Function(x) x.Name.EndsWith("$" & name)).GetValue(f))
                        Dim notes = CType(f.GetType.GetField("tegArray", flags).GetValue(f), ArrayList).Cast(Of Shelf.FETCHCLS.FZ50TYPE).ToList
                        ' After each page but the last: the total of the notes printed so far, and
                        ' the subtotal of the last one's due date.
                        pages = PrintPages(f, Sub()
-                                                 Dim done = CInt(value("startIdx"))
+                                                 Dim done = CInt(StaticLocal(f, "startIdx"))
                                                  If done = 0 Then Return
                                                  Dim printed = notes.Take(done)
                                                  Dim due = notes(done - 1).FZ50240R
-                                                 Assert.Equal(printed.Sum(Function(n) n.FZ50200R), value("total"))
-                                                 Assert.Equal(printed.Where(Function(n) n.FZ50240R = due).Sum(Function(n) n.FZ50200R), value("subTotal"))
+                                                 Assert.Equal(printed.Sum(Function(n) n.FZ50200R), StaticLocal(f, "total"))
+                                                 Assert.Equal(printed.Where(Function(n) n.FZ50240R = due).Sum(Function(n) n.FZ50200R), StaticLocal(f, "subTotal"))
                                              End Sub)
                    End Sub)
             Assert.True(pages > 1)
